@@ -1,0 +1,593 @@
+using System;
+using System.Xml;
+namespace Garmebex
+{
+    public partial class ClassXLMLARGA : automlib.Clasedata
+    {
+        /// <summary>
+        /// Any exception ends the whole scan without a report, and elements already started stay
+        /// open on the writer, so one short record stops every record after it.
+        /// </summary>
+        protected internal void AnejoH(System.Xml.XmlWriter wlm, string[] datadeanejoh, string clienteid, string qeee,string[] heding)  
+        {
+            //Graba dato de anejo hhhhhhhhhhh
+            try
+            {
+
+                // Ano is passed as the year argument of the start-date conversion below.
+                Ano = "2021";
+                
+                bool tl = false;
+                // Each field of a record sits at a fixed offset from the index where DSP was
+                // found, so the array must hold at least i + 171 elements (the largest offset is
+                // 170). The scan does not stop at the first match: every position equal to DSP
+                // that passes the flag check writes its own ScheduleH.
+                for (int i = 0; i < (datadeanejoh.Length); i++)
+                {
+                    if (DSP == datadeanejoh[i])
+                    {
+                        tl = false;
+                        string ccr = "";
+
+                        if (qeee == "h")
+                        {
+                            // For "h" the selection flag is at offset 77. For "w" it is at offset
+                            // 62.
+                            ccr = datadeanejoh[77 + i];
+                        }
+                        if (qeee == "w")
+                        {
+                            ccr = datadeanejoh[62 + i];
+                        }
+                       
+                        // Only a flag of exactly "1" writes the record. For any qeee other than
+                        // "h" or "w", ccr stays "" and nothing is written.
+                        if (ccr == "1")
+                        {
+                            tl = true;
+                        }
+                        if (tl == true)
+                        {
+                            wlm.WriteStartElement("ScheduleH");
+                           
+                            ccr = "";
+                            // The default is "Taxpayer". Only a "2" in the recipient field (74 for
+                            // "h", 55 for "w") switches it to "Spouse".
+                            ccr = "Taxpayer";
+
+
+
+
+                            if ((qeee == "h") && ((datadeanejoh[74 + i]) == "2")) { ccr = "Spouse"; }
+                            if ((qeee == "w") && ((datadeanejoh[55 + i]) == "2")) { ccr = "Spouse"; }
+                            
+                            wlm.WriteElementString("H_RecipientOfPension",ccr);
+                            // For "h", either flag at 65 or 70 gives "Annuity". For "w" the flag
+                            // at 160 is tested last, so it wins when both 160 and 168 are "1".
+                            ccr = "Pension";
+                            if (qeee == "h")
+                            {
+                                if ((datadeanejoh[65 + i]) == "1") { ccr = "Annuity"; }
+                                if ((datadeanejoh[70 + i]) == "1") { ccr = "Annuity"; }
+                            }
+                            if (qeee == "w")
+                            {
+                                if ((datadeanejoh[168 + i]) == "1") { ccr = "Pension"; }
+                                if ((datadeanejoh[160 + i]) == "1") { ccr = "Annuity"; }
+                            }
+                            wlm.WriteElementString("H_TypeOfIncome", ccr);
+                            ccr = "";
+                            
+                            if (qeee == "h")
+                            {
+                                // The default is "ELA". The flag at 158 is tested after 157, so
+                                // "PVT" wins when both are "1". "w" records are always "FED".
+                                ccr = "ELA";
+                                if ((datadeanejoh[157 + i]) == "1") { ccr = "FED"; }
+                                if ((datadeanejoh[158 + i]) == "1") { ccr = "PVT"; }
+                            }
+                            if (qeee == "w")
+                            {
+                                ccr = "FED";
+                            }
+
+                            wlm.WriteElementString("H_PensionGranter", ccr);
+                            ccr = "";
+
+                            // Both statement types read offsets 169 and 170. "NQP" wins when both
+                            // are "1", and the element is written empty when neither is.
+                            if (qeee == "h")
+                            {
+                                if ((datadeanejoh[169 + i]) == "1") { ccr = "ELA"; }
+                                if ((datadeanejoh[170 + i]) == "1") { ccr = "NQP"; }
+
+                            }
+                            if (qeee == "w")
+                            {
+                                if ((datadeanejoh[169 + i]) == "1") { ccr = "ELA"; }
+                                if ((datadeanejoh[170 + i]) == "1") { ccr = "NQP"; }
+                            }
+
+
+                            wlm.WriteElementString("H_GrantedPrivateBusinessSub", ccr);
+                            // XmlWriter only accepts attributes before content, so H_OtherDesc has
+                            // to be written before WriteValue. It is added whenever field 104 is
+                            // non-empty, whichever place flag is set.
+                            wlm.WriteStartElement("H_PlaceServicePerformed");
+                            ccr = "";
+                            if (qeee == "h")
+                            {
+                                if ((datadeanejoh[104 + i]) != "") { wlm.WriteAttributeString("H_OtherDesc", c.iso3contryE(datadeanejoh[104 + i])); }
+                                // The flags are tested in order, so a later one wins: with 153 and
+                                // 155 both "1" the value is "Other". With no flag set the element
+                                // is written empty.
+                                if ((datadeanejoh[153 + i]) == "1") { ccr = "PR"; }
+                                if ((datadeanejoh[154 + i]) == "1") { ccr = "USA"; }
+                                if ((datadeanejoh[155 + i]) == "1") { ccr = "Other"; }
+                                wlm.WriteValue(ccr);
+                            }
+
+                            if (qeee == "w")
+                            {
+                                if ((datadeanejoh[104 + i]) != "") { wlm.WriteAttributeString("H_OtherDesc", c.iso3contryE(datadeanejoh[104 + i])); }
+                                
+                                ccr = "";
+                                if ((datadeanejoh[153 + i]) == "1") { ccr = "PR"; }
+                                if ((datadeanejoh[154 + i]) == "1") { ccr = "USA"; }
+                                if ((datadeanejoh[155 + i]) == "1") { ccr = "Other"; }
+                                wlm.WriteValue(ccr);
+                            }
+                            wlm.WriteEndElement();
+                            if (qeee == "w")
+                            {
+                                // The three fields are joined day-position first with hyphens:
+                                // "15", "06", "98" give "15-06-98", passed together with Ano. The
+                                // "h" and "w" branches build the same string.
+                                ccr = fc.fConviertedd_mm_YYaCCYY_MM_DDE(datadeanejoh[103 + i] + "-" + datadeanejoh[102 + i] + "-" + datadeanejoh[101 + i], Ano);
+                            }
+                            if (qeee == "h")
+                            {
+                                ccr = fc.fConviertedd_mm_YYaCCYY_MM_DDE(datadeanejoh[103 + i] + "-" + datadeanejoh[102 + i] + "-" + datadeanejoh[101 + i], Ano);
+                            }
+
+                            wlm.WriteElementString("H_DateStartedPension", ccr);
+                            ccr = "";
+                          
+                            if (qeee == "w")
+                            {
+                                // The payer name comes from offset 24 for "w" and offset 150 for
+                                // "h".
+                                ccr = (datadeanejoh[24 + i]);
+                            }
+                            if (qeee == "h")
+                            { 
+                                ccr =(datadeanejoh[150 + i]);
+                           }
+                            
+
+                            wlm.WriteElementString("H_PensionerPayerName",ccr);
+                            // The ID type is the same fixed value for both statement types.
+                            wlm.WriteElementString("H_PensionPayerIDType","FEIN");
+                            if (qeee == "h")
+                            {
+                                // Hyphens are stripped, so "66-0123456" becomes "660123456". The
+                                // field is at 12 for "h" and 32 for "w".
+                                ccr = (datadeanejoh[12 + i]).Replace("-", "");
+                            }
+                            if (qeee == "w")
+                            {
+                                 ccr = (datadeanejoh[32 + i]).Replace("-", "");
+
+                            }
+                            wlm.WriteElementString("H_PensionerID",ccr);
+                            wlm.WriteStartElement("H_PensionReportedForm");
+                            if (qeee == "h")
+                            {
+
+                                // Each control or confirmation attribute is written only when its
+                                // field is non-empty, and always before the element value.
+                                if ((datadeanejoh[19 + i]) != "") { wlm.WriteAttributeString("H_ControlNumber4807C", (datadeanejoh[19 + i])); }
+                                if ((datadeanejoh[44 + i]) != "") { wlm.WriteAttributeString("H_ConfirmationNumber4807C", (datadeanejoh[44 + i])); }
+
+                            // "h" records always report "7C" and "w" records always report "1099".
+                            // No other field affects this value.
+                            ccr = "7C";
+
+                            wlm.WriteValue(ccr);
+                            }
+                            if (qeee == "w")
+                            {
+                                 ccr = "1099";
+
+                                wlm.WriteValue(ccr);
+
+
+                            }
+                            wlm.WriteEndElement();
+                            // Part1 holds Items 1 to 6 and is closed at 457.
+                            wlm.WriteStartElement("Part1");
+                            if (qeee == "w")
+                            {
+                                 ccr = (datadeanejoh[105 + i]);
+                            }
+                            if (qeee == "h")
+                            {
+                                ccr = (datadeanejoh[105 + i]);
+                            }
+                        
+
+                            // Item 1 comes from offset 105. Amounts go through Formatint, and
+                            // years go through Formatintb.
+                            wlm.WriteElementString("H_Item1",c.Formatint(ccr));
+                            // Years 119-122 pair with amounts 123-126 (the year offset plus 4).
+                            // The fifth pair is reversed: year 144, amount 143. A pair is written
+                            // only when its year field is non-empty, so an amount with no year is
+                            // dropped.
+                            wlm.WriteStartElement("H_Item2");
+                            if (qeee == "w")
+                            { 
+                                ccr = (datadeanejoh[119 + i]);
+                          }if(qeee=="h")
+                          {
+                                ccr = (datadeanejoh[119 + i]);
+                            }
+                            // All attributes must be written before the element text at 261, or
+                            // XmlWriter throws.
+                            if (ccr != "")
+                            {
+                                wlm.WriteAttributeString("H_Year1",c.Formatintb(datadeanejoh[119 + i]));
+                                wlm.WriteAttributeString("H_Amount1",c.Formatint(datadeanejoh[123 + i]));
+                            }
+                            if (qeee == "h")
+                            { 
+                                ccr = (datadeanejoh[120 + i]);
+                       }
+                            if (qeee == "w")
+                            { 
+                                ccr = (datadeanejoh[120 + i]);
+                            }
+                            if (ccr != "")
+                            {
+                                wlm.WriteAttributeString("H_Year2",c.Formatintb(datadeanejoh[120 + i]));
+                                wlm.WriteAttributeString("H_Amount2",c.Formatint(datadeanejoh[124 + i]));
+                            }
+                            if (qeee == "h")
+                            {
+                                ccr = (datadeanejoh[121 + i]);
+                            }
+                            if (qeee == "w")
+                            {
+                                ccr = (datadeanejoh[121 + i]);
+                            }
+                            if (ccr != "")
+                            {
+                                wlm.WriteAttributeString("H_Year3",c.Formatintb(datadeanejoh[121 + i]));
+                                wlm.WriteAttributeString("H_Amount3",c.Formatint(datadeanejoh[125 + i]));
+                            }
+                            if (qeee == "h")
+                            {
+                                ccr = (datadeanejoh[122 + i]);
+                            }
+                            if (qeee == "w")
+                            {
+                                ccr = (datadeanejoh[122 + i]);
+                            }
+                            if (ccr != "")
+                            {
+                                wlm.WriteAttributeString("H_Year4",c.Formatintb(datadeanejoh[122 + i]));
+                                wlm.WriteAttributeString("H_Amount4",c.Formatint(datadeanejoh[126 + i]));
+                            }
+                            if (qeee == "h")
+                            {
+                                ccr = (datadeanejoh[144 + i]);
+                            }
+                            if (qeee == "w")
+                            {
+                                ccr = (datadeanejoh[144 + i]);
+                            }
+                            if ((datadeanejoh[144 + i]) != "")
+                            {
+                                wlm.WriteAttributeString("H_Year5",c.Formatintb(datadeanejoh[144 + i]));
+                                wlm.WriteAttributeString("H_Amount5",c.Formatint(datadeanejoh[143 + i]));
+
+                            }
+
+
+                            if (qeee == "w")
+                            {
+                                ccr = (datadeanejoh[106 + i]);
+                            }
+                            if (qeee == "h")
+                            {
+                                ccr = (datadeanejoh[106 + i]);
+                            }
+                            
+                            wlm.WriteValue(c.Formatint(ccr));
+                            wlm.WriteEndElement();
+                            // Years 127-130 pair with amounts 131-134, and the fifth pair is year
+                            // 146 with amount 145. Each pair depends only on its year field.
+                            wlm.WriteStartElement("H_Item3A");
+                            if (qeee == "w")
+                            {
+                                ccr = (datadeanejoh[127 + i]);
+                            }
+                            if (qeee == "h")
+                            {
+                                ccr = (datadeanejoh[127 + i]);
+                            }
+
+                            if (ccr != "")
+                            {
+                                wlm.WriteAttributeString("H_Year1",c.Formatintb(datadeanejoh[127 + i]));
+                                wlm.WriteAttributeString("H_Amount1",c.Formatint(datadeanejoh[131 + i]));
+                            }
+                            if (qeee == "h")
+                            {
+                                ccr = (datadeanejoh[128 + i]);
+                            }
+                            if (qeee == "w")
+                            {
+                                ccr = (datadeanejoh[128 + i]);
+                            }
+
+                            if (ccr != "")
+                            {
+                                wlm.WriteAttributeString("H_Year2",c.Formatintb(datadeanejoh[128 + i]));
+                                wlm.WriteAttributeString("H_Amount2",c.Formatint(datadeanejoh[132 + i]));
+                            }
+                            if (qeee == "w")
+                            {
+                                ccr = (datadeanejoh[129 + i]);
+                            }
+                            if (qeee == "h")
+                            {
+                                ccr = (datadeanejoh[129 + i]);
+                            }
+
+                            if ((datadeanejoh[129 + i]) != "")
+                            {
+                                wlm.WriteAttributeString("H_Year3",c.Formatintb(datadeanejoh[129 + i]));
+                                wlm.WriteAttributeString("H_Amount3",c.Formatint(datadeanejoh[133 + i]));
+                            }
+                            if (qeee == "w")
+                            {
+                                ccr = (datadeanejoh[130 + i]);
+                            }
+                            if (qeee == "h")
+                            {
+                                ccr = (datadeanejoh[130 + i]);
+                            }
+
+                            if ((datadeanejoh[130 + i]) != "")
+                            {
+                                wlm.WriteAttributeString("H_Year4",c.Formatintb(datadeanejoh[130 + i]));
+                                wlm.WriteAttributeString("H_Amount4",c.Formatint(datadeanejoh[134 + i]));
+                            }
+                            if (qeee == "w")
+                            {
+                                ccr = (datadeanejoh[146 + i]);
+                            }
+                            if (qeee == "h")
+                            {
+                                ccr = (datadeanejoh[146 + i]);
+                            }
+
+                            if ((datadeanejoh[146 + i]) != "")
+                            {
+                                wlm.WriteAttributeString("H_Year5",c.Formatintb(datadeanejoh[146 + i]));
+                                wlm.WriteAttributeString("H_Amount5",c.Formatint(datadeanejoh[145 + i]));
+                            }
+                            if (qeee == "w")
+                            {
+                                ccr = (datadeanejoh[107 + i]);
+                            }
+                            if (qeee == "h")
+                            {
+                                ccr = (datadeanejoh[107 + i]);
+                            }
+                            
+                            wlm.WriteValue(c.Formatint(ccr));
+                            wlm.WriteEndElement();
+                            // Years 135-138 pair with amounts 139-142, and the fifth pair is year
+                            // 148 with amount 147. Each pair depends only on its year field.
+                            wlm.WriteStartElement("H_Item3B");
+                            if (qeee == "w")
+                            {
+                                ccr = (datadeanejoh[135 + i]);
+                            }
+                            if (qeee == "h")
+                            {
+                                ccr = (datadeanejoh[135 + i]);
+                            }
+
+                            if (ccr != "")
+                            {
+                                wlm.WriteAttributeString("H_Year1",c.Formatintb(datadeanejoh[135 + i]));
+                                wlm.WriteAttributeString("H_Amount1",c.Formatint(datadeanejoh[139 + i]));
+                            }
+                            if (qeee == "w")
+                            {
+                                ccr = (datadeanejoh[136 + i]);
+                            }
+                            if (qeee == "h")
+                            {
+                                ccr = (datadeanejoh[136 + i]);
+                            }
+
+                            if (ccr != "")
+                            {
+                                wlm.WriteAttributeString("H_Year2",c.Formatintb(datadeanejoh[136 + i]));
+                                wlm.WriteAttributeString("H_Amount2",c.Formatint(datadeanejoh[140 + i]));
+                            }
+                            if (qeee == "w")
+                            {
+                                ccr = (datadeanejoh[137 + i]);
+                            }
+                            if (qeee == "h")
+                            {
+                                ccr = (datadeanejoh[137 + i]);
+                            }
+
+                            if (ccr != "")
+                            {
+                                wlm.WriteAttributeString("H_Year3",c.Formatintb(datadeanejoh[137 + i]));
+                                wlm.WriteAttributeString("H_Amount3",c.Formatint(datadeanejoh[141 + i]));
+                            }
+                            if (qeee == "h")
+                            {
+                                ccr = (datadeanejoh[138 + i]);
+                            }
+                            if (qeee == "w")
+                            {
+                                ccr = (datadeanejoh[138 + i]);
+                            }
+
+                            if (ccr != "")
+                            {
+                                wlm.WriteAttributeString("H_Year4",c.Formatintb(datadeanejoh[138 + i]));
+                                wlm.WriteAttributeString("H_Amount4",c.Formatint(datadeanejoh[142 + i]));
+                            }
+                            if (qeee == "h")
+                            {
+                                ccr = (datadeanejoh[148 + i]);
+                            }
+                            if (qeee == "w")
+                            {
+                                ccr = (datadeanejoh[148 + i]);
+                            }
+
+                            if (ccr != "")
+                            {
+                                wlm.WriteAttributeString("H_Year5",c.Formatintb(datadeanejoh[148 + i]));
+                                wlm.WriteAttributeString("H_Amount5",c.Formatint(datadeanejoh[147 + i]));
+                            }
+                            
+                            if (qeee == "w")
+                            {
+                                ccr = (datadeanejoh[108 + i]);
+                            }
+                            if (qeee == "h")
+                            {
+                                ccr = (datadeanejoh[108 + i]);
+                            }
+                            
+                            wlm.WriteValue(c.Formatint(ccr));
+                            wlm.WriteEndElement();
+                            
+                            if (qeee == "w")
+                            {
+                                ccr = (datadeanejoh[109 + i]);
+                            }
+                            if (qeee == "h")
+                            {
+                                ccr = (datadeanejoh[109 + i]);
+                            }
+                            wlm.WriteElementString("H_Item4",c.Formatint(ccr));
+                            if (qeee == "h")
+                            {
+                                ccr = (datadeanejoh[110 + i]);
+                            }
+                            if (qeee == "w")
+                            {
+                                ccr = (datadeanejoh[110 + i]);
+                            }
+                            wlm.WriteElementString("H_Item5",c.Formatint(ccr));
+                            
+                            if (qeee == "h")
+                            {
+                                ccr = (datadeanejoh[111 + i]);
+                            }
+                            if (qeee == "w")
+                            {
+                                ccr = (datadeanejoh[111 + i]);
+                            }
+                            wlm.WriteElementString("H_Item6",c.Formatint(ccr));
+                            // The closing order matters. This call closes Part1, 518 closes Part2,
+                            // and 519 closes the ScheduleH opened at 42.
+                            wlm.WriteEndElement();
+                            wlm.WriteStartElement("Part2");
+                            if (qeee == "w")
+                            {
+                                ccr = (datadeanejoh[112 + i]);
+                            }
+                            if (qeee == "h")
+                            {
+                                ccr = (datadeanejoh[112 + i]);
+                            }
+                            wlm.WriteElementString("H_Item7",c.Formatint(ccr));
+                             // Item 8 reads offset 113 without checking qeee.
+                             ccr = (datadeanejoh[113 + i]);
+                            
+                            
+                            wlm.WriteElementString("H_Item8",c.Formatint(ccr));
+                            
+                            if (qeee == "h")
+                            {
+                                ccr = (datadeanejoh[114 + i]);
+                            }
+                            if (qeee == "w")
+                            {
+                                ccr = (datadeanejoh[114 + i]);
+                            }
+                            wlm.WriteElementString("H_Item9",c.Formatint(ccr));
+                            if (qeee == "h")
+                            {
+                                ccr = (datadeanejoh[115 + i]);
+                            }
+                            if (qeee == "w")
+                            {
+                                ccr = (datadeanejoh[115 + i]);
+                            }
+                            wlm.WriteElementString("H_Item10",c.Formatint(ccr));
+                            if (qeee == "w")
+                            {
+                                ccr = (datadeanejoh[116 + i]);
+                            }
+                            if (qeee == "h")
+                            {
+                                ccr = (datadeanejoh[116 + i]);
+                            }
+                            wlm.WriteElementString("H_Item11",c.Formatint(ccr));
+                            if (qeee == "w")
+                            {
+                                ccr = (datadeanejoh[117 + i]);
+                            }
+                            if (qeee == "h")
+                            {
+                                ccr = (datadeanejoh[117 + i]);
+                            }
+                            wlm.WriteElementString("H_Item12",c.Formatint(ccr));
+                            if (qeee == "w")
+                            {
+                                ccr = (datadeanejoh[118 + i]);
+                            }
+                            if (qeee == "h")
+                            {
+                                ccr = (datadeanejoh[118 + i]);
+                            }
+                            wlm.WriteElementString("H_Item13",c.Formatint(ccr));
+                            wlm.WriteEndElement();
+                            wlm.WriteEndElement();
+                        }
+
+                    }
+
+
+
+                }
+
+
+
+
+
+
+            }
+
+
+            catch { }
+        }
+
+
+    }
+   
+    }

@@ -1,0 +1,121 @@
+using System;
+using System.Xml.Schema;
+using System.Windows.Forms;
+using System.Xml;
+using System.IO;
+
+
+
+
+namespace Garmebex
+{
+    public class Classxlvalidator
+    {
+
+        int tipoplanilla;
+        bool lla18pru = false;
+
+         string servr = "";
+        automlib.Classfechas1 fc = new automlib.Classfechas1();
+        automlib.Cautom c = new automlib.Cautom();
+        string mmm = "", mmm1 = "Yes";
+        string marbcolp = "", macolp = "", macolpx = "";
+
+        public int TipoPlanilla { get => tipoplanilla; set => tipoplanilla = value; }
+        public string Servidor { get => servr; set => servr = value; }
+        public string CantidadaReintNeto { get => mmm; set => mmm = value; }
+        public string Verciongratis { get => mmm1; set => mmm1 = value; }
+
+        public string TSoftwareIdm { get => marbcolp; set => marbcolp = value; }
+        public string TFormVersion { get => macolp; set => macolp = value; }
+        public string TSoftwareVersion { get => macolpx; set => macolpx = value; }
+        public bool Prueva { get => lla18pru; set => lla18pru = value; }
+        /// <summary>
+        /// Static, so the error list is shared by every instance; validarXlm clears it before each
+        /// run.
+        /// </summary>
+        static string listaqerrores = "";
+        public string ErrorMessage = "";
+
+        int ErrorsCount;
+        string urlpath = "RTN.IITPRM.xsd";
+
+        /// <summary>
+        /// Not wired to the reader settings; validarXlm uses booksSettingsValidationEventHandler
+        /// instead.
+        /// </summary>
+        public void ValidationHandler(object sender, ValidationEventArgs args)
+        {
+            ErrorsCount++;
+            ErrorMessage+=(args.Message + " Cantidad erores" +ErrorsCount.ToString() + "\r\n");
+            MessageBox.Show(ErrorMessage);
+        }
+        public Classxlvalidator()
+        {
+        }
+
+
+        public bool validarXlm(string strXMLDoc)
+        {
+            try
+            {
+                Boolean xxx = true;
+           
+
+
+                XmlReaderSettings settings = new XmlReaderSettings();
+                 ErrorMessage = "";
+                 listaqerrores = "";
+                 // The schema path is relative, so it resolves against the current working
+                 // directory.
+                 settings.Schemas.Add("http://suri.hacienda.pr.gov.IITPRM2021.schema", urlpath);
+
+              
+                settings.ValidationFlags = System.Xml.Schema.XmlSchemaValidationFlags.ReportValidationWarnings;
+                settings.ValidationType = ValidationType.Schema;
+                settings.ValidationEventHandler += new ValidationEventHandler(booksSettingsValidationEventHandler);
+
+                // The reader is not disposed here, so the file stays open until it is collected.
+                XmlReader reader = XmlReader.Create(strXMLDoc, settings);
+                while (reader.Read()) ;
+               
+
+                // Any collected error fails validation; an empty list means the file passed.
+                if (listaqerrores != "")
+                {
+                    string xyz = listaqerrores;
+                    ErrorMessage = xyz;
+                    xxx = false;
+                }
+
+
+
+                // Returns false on schema errors or on any exception, such as a missing file or
+                // unreadable schema.
+                return xxx;
+            }
+            catch (Exception e)
+            {
+                MessageBox.Show("XML validation failed.\r\nError Message: " + e.Message);
+                return false;
+            }
+
+
+        }
+
+        /// <summary>
+        /// Collects only Error severity; warnings reach this handler but are dropped, so they never
+        /// make validarXlm return false.
+        /// </summary>
+        private static void booksSettingsValidationEventHandler(object sender, System.Xml.Schema.ValidationEventArgs e)
+        {
+            // Each entry carries the line number of the failing node.
+            if (e.Severity == XmlSeverityType.Error)
+            {
+                listaqerrores += "ERROR: " + e.Message + " " + e.Exception.LineNumber.ToString() + "\n";
+            }
+        }
+
+
+    }
+}

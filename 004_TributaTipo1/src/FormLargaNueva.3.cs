@@ -1,0 +1,999 @@
+using System;
+using System.Drawing;
+using System.Windows.Forms;
+using automlib;
+
+namespace TributaTipo1
+{
+    public partial class FormLargaNueva : Form
+    {
+        /// <summary>
+        /// Runs after the user leaves a field: each block normally acts only when sender is that
+        /// field, but the date, month, year and out-of-Puerto-Rico income blocks also run when
+        /// unosrnderdostodo is 2, so a value of 2 re-checks all of them whatever the sender.
+        /// </summary>
+        private void salir(object sender, int unosrnderdostodo)
+        {
+            textBox281.Text = c.quitacaracteresEspeciales(textBox281.Text);
+            textBox282.Text = c.quitacaracteresEspeciales(textBox282.Text);
+            if (sender == textBox34)
+            {
+                textBox34.Text = c.quitacaracteresEspeciales(textBox34.Text);
+                textBox34.Text = textBox34.Text.Trim();
+                textBox34.Text = c.quitacnumerosconsecutybo(textBox34.Text, textBox34.Text.Length);
+            }
+            if (sender == textBox81)
+            {
+                if (textBox81.Text != textBox82.Text)
+                    textBox81.BackColor = Color.Red;
+                else
+                    textBox81.BackColor = Color.White;
+            }
+            // Clearing either of textBox33 or textBox34 also clears textBox35, whichever field was
+            // left.
+            if (textBox33.Text == "") textBox35.Text = "";
+            if (textBox34.Text == "") textBox35.Text = ""; 
+            if (sender == textBox83)
+            {
+
+                string nujus1j2 = patcim.numeroruta(textBox83.Text);
+                textBox83.Text = nujus1j2;
+            }
+            if (sender == textBox30)
+            {
+                textBox30.Text = c.formatear_seguro_sexsual(textBox30.Text, 1);
+                textBox30.Text = c.listaldedependientes(textBox30.Text, Heading, Clientid, Servidor, false);
+            }
+            // An empty textBox30 always empties textBox31, which anejoaautomatico later subtracts
+            // as pensions.
+            if (textBox30.Text == "") textBox31.Text = "";
+            if(sender==textBox60 || unosrnderdostodo==2)
+            {
+                textBox60.Text = c.quitaletras(textBox60.Text);
+            }
+            if (sender == textBox61 || unosrnderdostodo == 2)
+            {
+                // Month first, then day in textBox60, so the day is validated against the
+                // corrected month; the same pairing holds for textBox87 with textBox68.
+                textBox61.Text = fc.verifMes(textBox61.Text);
+                textBox60.Text = fc.verifDia(textBox60.Text,textBox61.Text);
+            }
+            if (sender == textBox62 || unosrnderdostodo == 2)
+            {
+                textBox62.Text = fc.verifAno(textBox62.Text,Ano);
+            }
+            if (sender == textBox68 || unosrnderdostodo == 2)
+            {
+                textBox68.Text = c.quitaletras(textBox68.Text);
+            }
+            // The confirmation box opens only when the amount converts to more than zero;
+            // answering anything but Yes clears the contribution and recalculates at once.
+            if (sender == textBox72 && c.tranformacadealong(textBox72.Text) > 0 &&
+                MessageBox.Show(this, "ESTA DE ACUERDO CON LA CANTIDAD APORTADA AL FONDO ESPECIAL PARA LA UPR", "TRIBUTA", MessageBoxButtons.YesNo) != DialogResult.Yes)
+            {
+                textBox72.Text = "";
+                suma();
+            }
+            if (sender == textBox71 && c.tranformacadealong(textBox71.Text) > 0 &&
+                MessageBox.Show(this, "ESTA DE ACUERDO CON LA CANTIDAD APORTADA AL FONDO ESPECIAL PARA EL ESTUARIO", "TRIBUTA", MessageBoxButtons.YesNo) != DialogResult.Yes)
+            {
+                textBox71.Text = ""; suma();
+            }
+             // The order here is the reverse of textBox30: listaldedependientes runs before
+             // formatear_seguro_sexsual.
+             if(sender==textBox33)
+            {
+                textBox33.Text = c.listaldedependientes(textBox33.Text, Heading, Clientid, Servidor, false);
+                textBox33.Text = c.formatear_seguro_sexsual(textBox33.Text, 1);
+            }
+            if (sender == textBox64)
+            {
+                textBox64.Text = c.quitaletras(textBox64.Text);
+                textBox64.Text = textBox64.Text.Replace(" ", "");
+            }
+            if (sender == textBox87 || unosrnderdostodo == 2)
+            {
+                textBox87.Text = fc.verifMes(textBox87.Text);
+                textBox68.Text = fc.verifDia(textBox68.Text, textBox87.Text);
+            }
+            if (sender == textBox90 || unosrnderdostodo == 2)
+            {
+                textBox90.Text = fc.verifAno(textBox90.Text , Ano);
+            }
+            if (sender == textBox91 || unosrnderdostodo == 2)
+            {
+                // These only ever check the boxes when the amount is above zero; an amount of zero
+                // or blank leaves the box as it was, never unchecking it.
+                if (c.tranformacadealong(textBox91.Text) > 0) checkBox39.Checked = true;
+            }
+            if (sender == textBox92 || unosrnderdostodo == 2)
+            {
+                if (c.tranformacadealong(textBox92.Text) > 0) checkBox40.Checked = true;
+            }
+            if (sender == textBox94 || unosrnderdostodo == 2)
+            {
+                // The month is normalised before the day is checked, because verifDia takes the
+                // month as its second argument; reversing the two calls would test the day against
+                // the month as typed.
+                textBox94.Text = fc.verifMes(textBox94.Text);
+                textBox263.Text = fc.verifDia(textBox263.Text, textBox94.Text);
+            }
+            if (sender == textBox95 || unosrnderdostodo == 2)
+            {
+                // The year in textBox95 is checked against Ano plus one rather than Ano, unlike
+                // the other year fields; if Ano does not convert, tranformacadeainte's result
+                // decides the bound.
+                int hhu = c.tranformacadeainte(Ano);
+                hhu++;
+                textBox95.Text = fc.verifAno(textBox95.Text, hhu.ToString());
+            }
+            if (sender == textBox268 || unosrnderdostodo == 2)
+            {
+                textBox268.Text = fc.verifAno(textBox268.Text, Ano);
+            }
+
+                // suma runs twice here, as in the other handlers; a second pass lets totals that
+                // depend on results of the first pass settle, so dropping one call can leave
+                // totals stale.
+                suma();
+            suma();
+        }
+
+        private void linkLabel6_LinkClicked(object sender, LinkLabelLinkClickedEventArgs e)
+        {
+
+            // Schedules need a final-of-year personal status; with none set, message 5 is shown
+            // and nothing runs.
+            if (estadopersonalfinalano != "")
+            {
+                // The dependents form is shown first so the counts it returns are in place before
+                // the IE schedule and the work credit run; each schedule is followed by suma so
+                // the next one reads updated totals.
+                usaradependientes(false);
+                anejoieautomatico(true);
+                suma();
+                suma();
+                anejjOP(false);
+                suma();
+                CREDITOPORTRABAJO(true);
+                // Set after CREDITOPORTRABAJO so later code can tell the work credit has been run
+                // from here.
+                Flagdecreditotrabajo = true;
+                suma();
+            }
+            else mesagee(5);
+        }
+
+        public int Cantidadmenoresde17Nde
+        {
+            get { return carlingwerwerwer; }
+            set { carlingwerwerwer = value; }
+        }
+
+        public int Cantidadmenoresde17NdeCompartido
+        {
+            get { return carlingwerwerwerwf; }
+            set { carlingwerwerwerwf = value; }
+        }
+
+        public int Cantidaddependientenocompatido
+        {
+            get { return carlingwerwerwer1; }
+            set { carlingwerwerwer1 = value; }
+        }
+
+        public int CantidaddedependienteCompartido
+        {
+            get { return carlingwerwerwer2; }
+            set { carlingwerwerwer2 = value; }
+        }
+
+        /// <summary>
+        /// syletetru true loads and counts dependents without showing the form; false shows it
+        /// modally with the second part switched off. Either way the counts are read back
+        /// afterwards, so the field values are taken from the form after it returns.
+        /// </summary>
+        private void usaradependientes(bool syletetru)//USAR DEPENDIENTES
+        {
+            try
+            {
+                automlib.dependietes asq = new dependietes();
+                asq.Heading = Heading;
+                asq.SoydependienteTru = true;
+                asq.Ano = Ano;
+                asq.formalarga = true;
+                asq.Servidor = Servidor;
+                asq.soydiag = true;
+                asq.EfileConfirmado = EfileConfirmado;
+                asq.Clientid = Clientid;
+                asq.estadopersonalfinalano = estadopersonalfinalano;
+                asq.Ciudadano = checkBox1.Checked;
+                asq.Residente = checkBox2.Checked;
+                if (syletetru)
+                {
+                    asq.carga();
+                    asq.cuantosdepsonPorCat();
+                }
+                else
+                {
+                    asq.apagasegundaparte(true);
+                    asq.ShowDialog(this);
+                }
+                textBox17.Text = asq.NoCompartido.ToString();
+                Cantidaddependientenocompatido = asq.NoCompartido;
+                textBox19.Text = asq.Compartido.ToString();
+                CantidaddedependienteCompartido = asq.Compartido;
+                // The form is closed only in the silent case, after the counts are read; the modal
+                // case closes itself when the user leaves it.
+                if (syletetru)
+                    asq.Close();
+                Cantidadmenoresde17Nde = asq.Cantidadmenoresde17Nde;
+                Cantidadmenoresde17NdeCompartido = asq.Cantidadmenoresde17NdeCompartido;
+                dendientes = asq.creditotRABAJO;
+            }
+            catch (Exception)
+            {
+                c.trampa(1, "errordepend");
+            }
+        }
+
+        private void checkBox24_CheckedChanged(object sender, EventArgs e)
+        {
+            try
+            {
+                // Checking one of checkBox24 or checkBox25 always unchecks the other, so at most
+                // one stays checked; both handlers fill the same name fields.
+                if (checkBox24.Checked == true)
+                {
+
+                    // Only status "1" fills the second name line from Heading entries 43, 59, 44
+                    // and 45; every other status clears it.
+                    if (estadopersonalfinalano == "1")
+                    {
+                        textBox84.Text = Heading[24] + " " + Heading[23] + " " + Heading[22] + " " + Heading[29];
+                        textBox85.Text = Heading[43] + " " + Heading[59] + " " + Heading[44] + " " + Heading[45];
+                    }
+                    else
+                    {
+                        textBox84.Text = Heading[24] + " " + Heading[23] + " " + Heading[22] + " " + Heading[29];
+                        textBox85.Text = "";
+                    }
+                    checkBox25.Checked = false;
+                }
+            }
+            catch (Exception)
+            {
+                c.trampa(1,"juc");
+            }
+        }
+
+        private void checkBox25_CheckedChanged(object sender, EventArgs e)
+        {
+            try
+            {
+                if (checkBox25.Checked == true)
+                {
+                    if (estadopersonalfinalano == "1")
+                    {
+                        textBox84.Text = Heading[24] + " " + Heading[23] + " " + Heading[22] + " " + Heading[29];
+                        textBox85.Text = Heading[43] + " " + Heading[59] + " " + Heading[44] + " " + Heading[45];
+                    }
+                    else
+                    {
+                        textBox84.Text = Heading[24] + " " + Heading[23] + " " + Heading[22] + " " + Heading[29];
+                        textBox85.Text = "";
+                    }
+                    checkBox24.Checked = false;
+                }
+            }
+            catch (Exception)
+            {
+                c.trampa(1, "juc");
+            }
+           
+        }
+
+        private void linkLabel7_LinkClicked(object sender, LinkLabelLinkClickedEventArgs e)
+        {
+            // With anejx set, message 5 is shown instead of running schedule A; without anejx, an
+            // empty status skips it silently.
+            if (!anejx)
+            {
+                if (estadopersonalfinalano != "")
+                {
+                    anejoaautomatico(false);
+                    // The wait form is shown and DoEvents lets it paint before the schedules run
+                    // on this thread; parar at the end removes it.
+                    var forme = new FormFavorEsperer { MdiParent = MdiParent };
+                    forme.Show();
+                    Application.DoEvents();
+                    suma();
+                    anejoieautomatico(false);
+                    suma();
+                    suma();
+                    anejjOP(false);
+                    anejjOO(false);
+                    suma();
+                    forme.parar();
+                }
+            }
+            else mesagee(5);
+          
+        }
+
+        public string limiteHypotecIEsinH
+        {
+            get { return noscx2ts; }
+            set { noscx2ts = value; }
+        }
+
+        /// <summary>
+        /// //////////ANEJO A
+        /// </summary>
+        /// <param name="sylenteSy">ESTO ES QUE CORRA EN SEGUNDO PLANO OSEA QUE NO APARECE LA FORMA O SI</param>
+        protected internal void anejoaautomatico(bool sylenteSy)//ANEJO A
+        {
+            try
+            {
+                // With UsarCO set, schedule A is skipped and textBox37 keeps its value.
+                if (!UsarCO)
+                {
+                    long doloresdepnascadespecial = 0;
+                    var a = new fa();
+                    a.datasalidasyactivado = datasalidasyactivado;
+                    a.Registradotrue = Registradotrue;
+                    a.lineaquellama = "llp";
+                    a.NesesitaProrateo = checkBox5.Checked;
+                    a.residentedepr = checkBox2.Checked;
+                    a.UsarCO = false;
+                    a.retirado = checkBox15.Checked;//retirado
+
+                    a.Ano = Ano;
+                    a.Heading = Heading;
+                    a.formalarga = true;
+                    a.Servidor = Servidor;
+                    a.estadopersonalfinalano = estadopersonalfinalano;
+                    a.soydiag = true;
+                    a.Clientid = Clientid;
+                    // Adjusted gross income is passed on only when it converts to more than zero;
+                    // otherwise fa keeps its own value.
+                    if (c.tranformacadealong(textBox36.Text) > 0)
+                    {
+                        a.Ingresobrutoajustado = textBox36.Text;
+                    }
+
+                    // Contributor income for schedule A is textBox32 less each income kind listed
+                    // below. Example: 50000 in textBox32, 2000 rent and 1000 pensions gives 47000.
+                    doloresdepnascadespecial = c.tranformacadealong(textBox32.Text);
+                    doloresdepnascadespecial = doloresdepnascadespecial -
+                                               c.tranformacadealong(textBox5.Text); //Gain(loss) from sale of property
+                    doloresdepnascadespecial = doloresdepnascadespecial -
+                                               c.tranformacadealong(textBox9.Text); //interest of state 1099 interm
+                    doloresdepnascadespecial = doloresdepnascadespecial -
+                                               c.tranformacadealong(textBox10.Text); //dividends of state 1099 dividend
+                    doloresdepnascadespecial = doloresdepnascadespecial -
+                                               c.tranformacadealong(textBox12.Text); //dividends of state 1099 inter exempt
+                    doloresdepnascadespecial = doloresdepnascadespecial -
+                                               c.tranformacadealong(textBox13.Text); //interest of state 1099 interm exempt
+                    doloresdepnascadespecial = doloresdepnascadespecial -
+                                               c.tranformacadealong(textBox14.Text); //ganancia 1099 state
+                    doloresdepnascadespecial = doloresdepnascadespecial -
+                                               c.tranformacadealong(textBox21.Text); //rent
+                    doloresdepnascadespecial = doloresdepnascadespecial -
+                                               c.tranformacadealong(textBox22.Text); //regalias
+                    doloresdepnascadespecial = doloresdepnascadespecial -
+                                               c.tranformacadealong(textBox27.Text); //ir.es
+                    doloresdepnascadespecial = doloresdepnascadespecial -
+                                               c.tranformacadealong(textBox28.Text); //ir.es1
+                    doloresdepnascadespecial = doloresdepnascadespecial -
+                                               c.tranformacadealong(textBox31.Text); //pensions
+                    // IRA distributions are subtracted unless AnejoNcomoprincipalUnosyIRA is "1".
+                    if (AnejoNcomoprincipalUnosyIRA != "1")
+                        doloresdepnascadespecial = doloresdepnascadespecial -
+                                                   c.tranformacadealong(textBox290.Text); //IRA DISTROBUTIONS
+
+                    a.IngresobrutoajustadoContryb = doloresdepnascadespecial.ToString();
+                    // Spouse income is the salary text plus the federal salary amount, e.g.
+                    // "30000" plus 5000 gives "35000".
+                    doloresdepnascadespecial =
+                        c.tranformacadealong(IngresoSalariosConyuge); //sueldo y salari
+                    doloresdepnascadespecial = doloresdepnascadespecial + IngresoSalariosConyugeFED;
+                    a.IngresobrutoajustadoConyug = doloresdepnascadespecial.ToString();
+                    a.limiteHypotecIEsinH = limiteHypotecIEsinH;
+                    // Income from outside Puerto Rico is the two out-of-PR amounts added together,
+                    // the same fields that set checkBox39 and checkBox40.
+                    doloresdepnascadespecial = c.tranformacadealong(textBox91.Text);
+                    doloresdepnascadespecial =
+                        doloresdepnascadespecial + c.tranformacadealong(textBox92.Text);
+
+                    a.IngresofueradePR = doloresdepnascadespecial.ToString();
+                    a.EfileConfirmado = EfileConfirmado;
+
+                    a.w2decontrybuyente = w2decontrybuyente;
+                    a.w2deconyuge = w2deconyuge;
+                    a.totalGastosRembolsados = totalGastosRembolsados;
+                    a.totalGastosRembolsadosconyu = totalGastosRembolsadosconyu;
+                    a.AportacionesSistemasgubernamentalesPensionesORretiro =
+                        AportacionesSistemasgubernamentalesPensionesORretiro;
+                    // Both the contributor's and the spouse's retirement contributions are added
+                    // and passed in the spouse field, so the form receives their total there.
+                    doloresdepnascadespecial = c.tranformacadealong(AportacionesSistemasgubernamentalesPensionesORretiro7);
+                    doloresdepnascadespecial = 
+                        doloresdepnascadespecial + c.tranformacadealong(AportacionesSistemasgubernamentalesPensionesORretiro7C);
+                    a.AportacionesSistemasgubernamentalesPensionesORretiro7C = doloresdepnascadespecial.ToString();
+                    // Silent mode loads, recalculates and saves schedule A without showing it; the
+                    // 1099 mortgage step runs only when l1099sola is set.
+                    if (sylenteSy)
+                    {
+                        a.carga();
+                        if (l1099sola) a.anejoshypoteca(true);
+                        a.suma();
+                        a.guarda();
+                    }
+                    else
+                    {
+                        a.ShowDialog(this);
+                    }
+
+                    // The result is read from textBox76 when proration was needed and from
+                    // textBox43 otherwise, based on the flag as the form left it.
+                    if (a.NesesitaProrateo)
+                    {
+                        textBox37.Text = c.FormatNumeroComayCent(a.textBox76.Text, 8);
+                    }
+                    else
+                    {
+                        textBox37.Text = c.FormatNumeroComayCent(a.textBox43.Text, 8);
+                    }
+
+                    if (sylenteSy) a.Close();
+
+                }
+            }
+            catch (Exception errr)
+            {
+                c.trampa(1, "errorcerando"+errr.StackTrace); //"error cerrando forma larga
+            }
+        }
+
+        public string CanIEparachekearajustegradualtotexensionbContry
+        {
+            get { return pxxxlo1; }
+            set { pxxxlo1 = value; }
+        }
+
+        public string CanIEparachekearajustegradualtotexensionbConyu
+        {
+            get { return pxxxlo2; }
+            set { pxxxlo2 = value; }
+        }
+
+        public string totalcontribbasicaaltIEcontry
+        {
+            get { return pxxexlo2c; }
+            set { pxxexlo2c = value; }
+        }
+
+        public string totalcontribbasicaaltIEconyu
+        {
+            get { return pito; }
+            set { pito = value; }
+        }
+
+        public string totalIEparte3Alinea1IE
+        {
+            get { return pito1; }
+            set { pito1 = value; }
+        }
+
+        public string totalIEparte3Alinea1IEContry
+        {
+            get { return pito2; }
+            set { pito2 = value; }
+        }
+
+        public string totalIEparte3Alinea1IEConyu
+        {
+            get { return pito3; }
+            set { pito3 = value; }
+        }
+
+        public long IEingresospensionadosbajos
+        {
+            get { return sashagray; }
+            set { sashagray = value; }
+        }
+
+        public long IEingresospensionadosbajos2
+        {
+            get { return sashagray2; }
+            set { sashagray2 = value; }
+        }
+
+        public long IEingresospensionadosbajos3
+        {
+            get { return sashagray3; }
+            set { sashagray3 = value; }
+        }
+
+        public bool AbiertoInicio
+        {
+            get { return dfgfkkk; }
+            set { dfgfkkk = value; }
+        }
+
+        public long totalIESSA1099
+        {
+            get { return tot0fmgtlccx; }
+            set { tot0fmgtlccx = value; }
+        }
+
+        public long totalIESSA1099C
+        {
+            get { return tot0fmgtlccxx; }
+            set { tot0fmgtlccxx = value; }
+        }
+
+        public double extrade40porjobenesleyW2
+        {
+            get { return tot0fmgtlccxx1; }
+            set { tot0fmgtlccxx1 = value; }
+        }
+
+        public long extrade40porjobenesleyK
+        {
+            get { return tot0fmgtlccxx1k; }
+            set { tot0fmgtlccxx1k = value; }
+        }
+
+        public long extrade40porjobenesleyL
+        {
+            get { return tot0fmgtlccxx1l; }
+            set { tot0fmgtlccxx1l = value; }
+        }
+
+        public long extrade40porjobenesleyM
+        {
+            get { return tot0fmgtlccxx1m; }
+            set { tot0fmgtlccxx1m = value; }
+        }
+
+        public long extrade40porjobenesleyN
+        {
+            get { return tot0fmgtlccxx1n; }
+            set { tot0fmgtlccxx1n = value; }
+        }
+
+        public long extrade40porjobenesleyJ
+        {
+            get { return tot0fmgtlccxx1kj; }
+            set { tot0fmgtlccxx1kj = value; }
+        }
+
+        public long extrade40porjobenesleyJC
+        {
+            get { return tot0fmgtlccxx11kj; }
+            set { tot0fmgtlccxx11kj = value; }
+        }
+
+        public double extrade40porjobenesleyW2C
+        {
+            get { return tot0fmgtlccxx11; }
+            set { tot0fmgtlccxx11 = value; }
+        }
+
+        public long extrade40porjobenesleyKC
+        {
+            get { return tot0fmgtlccxx11k; }
+            set { tot0fmgtlccxx11k = value; }
+        }
+
+        public long extrade40porjobenesleyLC
+        {
+            get { return tot0fmgtlccxx11l; }
+            set { tot0fmgtlccxx11l = value; }
+        }
+
+        public long extrade40porjobenesleyMC
+        {
+            get { return tot0fmgtlccxx11m; }
+            set { tot0fmgtlccxx11m = value; }
+        }
+
+        public long extrade40porjobenesleyNC
+        {
+            get { return tot0fmgtlccxx11n; }
+            set { tot0fmgtlccxx11n = value; }
+        }
+
+        public long ingresosumarrcreditotrab
+        {
+            get { return itsikitcahkk; }
+            set { itsikitcahkk = value; }
+        }
+
+        public long ingresosumarrcreditotrabc
+        {
+            get { return itsikitcahkkf; }
+            set { itsikitcahkkf = value; }
+        }
+        public long ingresosumarrcreditotrabsinrebolsos
+        {
+            get { return itsikitcahkkf226; }
+            set { itsikitcahkkf226 = value; }
+        }
+
+        public long ingresosumarrcreditotrabsinrebolsosc
+        {
+            get { return itsikitcahkkf226s; }
+            set { itsikitcahkkf226s = value; }
+        }
+
+        public long ingresodenegosiosyexentosparacredtrab
+        {
+            get { return itsikitcahkkfusp; }
+            set { itsikitcahkkfusp = value; }
+        }
+
+        public long ingresodenegosiosyexentosparacredtrabc
+        {
+            get { return itsikitcahkkfuspc; }
+            set { itsikitcahkkfuspc = value; }
+        }
+
+        public long calculadoralineaporcientodescuento
+        {
+            get { return tot0fmgtlccxx1defiori; }
+            set { tot0fmgtlccxx1defiori = value; }
+        }
+
+        public long calculadoralineaporcientodescuentoC
+        {
+            get { return tot0fmgtlccxx1deac; }
+            set { tot0fmgtlccxx1deac = value; }
+        }
+
+        /// <summary>
+        /// SE CORRRE IE/////////////////////////////
+        /// </summary>
+        /// <param name="sylentetrue">ESTO ES QUE CORRA EN SEGUNDO PLANO OSEA QUE NO APARECE LA FORMA O SI</param>
+        protected internal void anejoieautomatico(bool sylentetrue)//ANEJO IE
+        {
+            // estadopersonal decides whether the IE schedule may run; if not, message 5 is shown.
+            if (estadopersonal(sylentetrue))
+            {
+                try
+                {
+                    double sum=0;
+                    bool cerradoActualmente = false;
+                    // If a form named "AnejoIE" is already open among the MDI children, nothing is
+                    // opened or copied back and the checkboxes keep their state.
+                    for (int zc = 0; zc < MdiChildren.Length; zc++)
+                    {
+                        if (MdiChildren[zc].Name == "AnejoIE")
+                        {
+                            cerradoActualmente = true;
+                        }
+                    }
+
+                    if (!cerradoActualmente)
+                    {
+                        var aie = new AnejoIE();
+                        aie.estadopersonalfinalano = estadopersonalfinalano;
+                        aie.Heading = Heading;
+                        aie.Ano = Ano;
+                        aie.UsarCO = UsarCO;
+                        aie.Formalargasy = true;
+                        aie.EfileConfirmado = EfileConfirmado;
+                        aie.Servidor = Servidor;
+                        aie.Clientid = Clientid;
+                        aie.calladoporfavor = sylentetrue;
+                        aie.IngresodefuentesfueradePuertoRico = textBox91.Text;
+                        aie.IngresodefuentesfueradePuertoRicoc = textBox92.Text;
+                        aie.IngresodefedralexentoNoco = textBox58.Text;
+                        aie.IngresoexentoJobenesfedco = IngresoexentoJobenesfedco;
+                        if (sylentetrue)
+                        {
+                            // guarda runs only when carga succeeds; in the CO case
+                            // casoCoautomatico runs between load and save.
+                            if (aie.carga())
+                            {
+                                if (UsarCO)
+                                {
+                                    aie.casoCoautomatico();
+                                }
+
+                                aie.guarda();
+                            }
+                        }
+                        else aie.ShowDialog(Owner);
+
+                        CanIEparachekearajustegradualtotexensionbContry = aie.CanIEparachekearajustegradualtotexensionbContry;
+                        CanIEparachekearajustegradualtotexensionbConyu = aie.CanIEparachekearajustegradualtotexensionbConyu;
+                        IErembolsosnegocioscontry = aie.IErembolsosnegocioscontry;
+                        IErembolsosnegociosconyu = aie.IErembolsosnegociosconyu;
+                        totalcontribbasicaaltIEcontry = aie.totalcontribbasicaaltIEcontry;
+                        totalcontribbasicaaltIEconyu = aie.totalcontribbasicaaltIEconyu;
+                        limiteHypotecIEsinH = aie.limiteHypotecIEsinH;
+
+                        totalIESSA1099 = aie.totalIESSA1099;
+                        totalIESSA1099C = aie.totalIESSA1099C;
+                        // For status "1" the spouse values are copied; for other statuses the
+                        // spouse totals are cleared, so a single filer carries no spouse amounts.
+                        if (estadopersonalfinalano == "1")
+                        {
+                            IEingresospensionadosbajos = aie.restass;
+                            IEingresospensionadosbajos2 = aie.restassc;
+                            totalIEparte3Alinea1IEContry = aie.totalIEparte3Alinea1Contry;
+                            totalIEparte3Alinea1IEConyu = aie.totalIEparte3Alinea1Conyu;
+                            IEDesempleo = aie.IEDesempleo;
+                            IEDesempleoConyu = aie.IEDesempleoConyu;
+                        }
+                        else
+                        {
+                            totalIEparte3Alinea1IE = "";
+                            totalIEparte3Alinea1IEContry = aie.totalIEparte3Alinea1Contry;
+                            totalIEparte3Alinea1IEConyu = "";
+                            IEingresospensionadosbajos = aie.restass;
+                            IEingresospensionadosbajos2 = aie.restassc;
+                            IEDesempleo = aie.IEDesempleo;
+                        }
+
+
+                        ingresodenegosiosyexentosparacredtrab = aie.ingresodenegosiosyexentosparacredtrab;
+                        ingresodenegosiosyexentosparacredtrabc = aie.ingresodenegosiosyexentosparacredtrabc;
+                        ingresosumarrcreditotrab = aie.ingresosumarcreditotrab;
+                        ingresosumarrcreditotrabc = aie.ingresosumarcreditotrabc;
+
+                        ingresosumarrcreditotrabsinrebolsos = aie.ingresosumarrcreditotrabsinrebolsos;
+                        ingresosumarrcreditotrabsinrebolsosc = aie.ingresosumarrcreditotrabsinrebolsosc;
+
+                        calculadoralineaporcientodescuento = aie.calculadoralineaporcientodescuento;
+                        calculadoralineaporcientodescuentoC = aie.calculadoralineaporcientodescuentoC;
+
+                        PensionesExentasIE = aie.PensionesExentasIE;
+                        PensionesExentasIECony = aie.PensionesExentasIECony;
+                        ingreexejobenes = aie.ingreexejobenes;
+                        ingreexejobenesc = aie.ingreexejobenesc;
+                        if (sylentetrue) aie.Close();
+                        // Any positive amount checks checkBox6 and unchecks checkBox4, otherwise
+                        // the reverse, so exactly one is checked afterwards. Some terms
+                        // (totalcontribbasicaaltIEcontry, totalIEparte3Alinea1IEContry) are added
+                        // twice; only the sign of sum is used.
+                        sum = sum + c.tranformacadeadouble(CanIEparachekearajustegradualtotexensionbContry);
+                        sum = sum + c.tranformacadeadouble(CanIEparachekearajustegradualtotexensionbConyu);
+                        sum = sum + c.tranformacadeadouble(totalIEparte3Alinea1IE);
+                        sum = sum + c.tranformacadeadouble(totalcontribbasicaaltIEcontry);
+                        sum = sum + c.tranformacadeadouble(totalcontribbasicaaltIEconyu);
+                        sum = sum + c.tranformacadeadouble(totalIEparte3Alinea1IEContry);
+                        sum = sum + c.tranformacadeadouble(totalIEparte3Alinea1IEConyu);
+                        sum = sum + c.tranformacadeadouble(totalcontribbasicaaltIEcontry);
+                        sum = sum + c.tranformacadeadouble(totalIEparte3Alinea1IEContry);
+                        sum = sum + c.tranformacadeadouble(IErembolsosnegocioscontry);
+                        sum = sum + c.tranformacadeadouble(IErembolsosnegociosconyu);
+                        if (sum > 0)
+                        {
+                            checkBox6.Checked = true;
+                            checkBox4.Checked = false;
+                        }
+                        else
+                        {
+                            checkBox4.Checked = true;
+                            checkBox6.Checked = false;
+                        }
+                    }
+                    
+                }
+                catch (Exception)
+                {
+                    c.trampa(1, "errorcerando"); //"error cerrando forma larga
+                }
+            }
+            else mesagee(5);
+        }
+
+        public long COContribucretenidosal
+        {
+            get { return ingrdfdgdgdesocfx; }
+            set { ingrdfdgdgdesocfx = value; }
+        }
+
+        public string CoIngresoBrutoajust
+        {
+            get { return ingrdfdgdgdesocf; }
+            set { ingrdfdgdgdesocf = value; }
+        }
+
+        public string CoIngresoBrutoajustConyu
+        {
+            get { return ingrdfdgdgdesocf1; }
+            set { ingrdfdgdgdesocf1 = value; }
+        }
+
+        public string ContriDeterminadaInd
+        {
+            get
+            {
+                return pueblo;
+            }
+            set
+            {
+                pueblo = value;
+            }
+        }
+        public string ContriDeterminadaIndconyu
+        {
+            get { return pueblo1; }
+            set { pueblo1 = value; }
+        }
+        public string PENSIONES
+        {
+            get { return pensiones; }
+            set { pensiones = value; }
+        }
+        public void anejoCOcontrolrem(bool sylentetrue)//ANEJO CO
+        {
+            try
+            {
+                    var esp_AnejoCO = new AnejoCOLargEFILE();
+                    esp_AnejoCO.Ano = Ano;
+                    esp_AnejoCO.Heading = Heading;
+                    
+                    esp_AnejoCO.calculadoralineaporcientodescuento = calculadoralineaporcientodescuento;
+                    esp_AnejoCO.calculadoralineaporcientodescuentoC= calculadoralineaporcientodescuentoC;
+
+                    esp_AnejoCO.tienef1true = checkBox28.Checked;
+
+                    esp_AnejoCO.Clientid = Clientid;
+                    // ResidentePr and ciudadanoUS are set only when checked, so the CO form's own
+                    // defaults apply otherwise.
+                    if (checkBox2.Checked)
+                    {
+                        esp_AnejoCO.ResidentePr = true;
+                    }
+                    if (checkBox1.Checked)
+                    {
+                        esp_AnejoCO.ciudadanoUS = true;
+                    }
+                    esp_AnejoCO.AnejoXn = checkBox145.Checked;
+                    esp_AnejoCO.Medicoa142017Cont = Medicoa142017Cont;
+                    esp_AnejoCO.Medicoa142017Yuge = Medicoa142017Yuge;
+                    esp_AnejoCO.retirado = checkBox15.Checked;//retirado
+                    esp_AnejoCO.inf487creoHAnual = inf487creoHAnual;
+                    esp_AnejoCO.datasalidasyactivado = datasalidasyactivado;
+                    esp_AnejoCO.Registradotrue = Registradotrue;
+                    esp_AnejoCO.Servidor = Servidor;
+                    esp_AnejoCO.EfileConfirmado = EfileConfirmado;
+                    esp_AnejoCO.AportacionesSistemasgubernamentalesPensionesORretiro7 = AportacionesSistemasgubernamentalesPensionesORretiro7;
+                    esp_AnejoCO.AportacionesSistemasgubernamentalesPensionesORretiro7C = AportacionesSistemasgubernamentalesPensionesORretiro7C;
+
+                
+                    esp_AnejoCO.autoris = autoris;
+                    esp_AnejoCO.MdiParent = this.MdiParent;
+                    esp_AnejoCO.estadopersonalfinalano = estadopersonalfinalano;
+                    esp_AnejoCO.CanIEparachekearajustegradualtotexensionbContry = CanIEparachekearajustegradualtotexensionbContry;
+                    esp_AnejoCO.CanIEparachekearajustegradualtotexensionbConyu = CanIEparachekearajustegradualtotexensionbConyu;
+                    esp_AnejoCO.totalcontribbasicaaltIEcontry = totalcontribbasicaaltIEcontry;
+                    esp_AnejoCO.totalcontribbasicaaltIEconyu = totalcontribbasicaaltIEconyu;
+                    esp_AnejoCO.totalIEparte3Alinea1IEContry = totalIEparte3Alinea1IEContry;
+                    esp_AnejoCO.totalIEparte3Alinea1IEConyu = totalIEparte3Alinea1IEConyu;
+                    esp_AnejoCO.limiteHypotecIEsinH = limiteHypotecIEsinH;
+                    esp_AnejoCO.IErembolsosnegocioscontry = IErembolsosnegocioscontry;
+                    esp_AnejoCO.IErembolsosnegociosconyu = IErembolsosnegociosconyu;
+
+
+                    esp_AnejoCO.silencioso = sylentetrue;
+                    esp_AnejoCO.IEDesempleo = IEDesempleo;
+                    esp_AnejoCO.IEDesempleoConyu = IEDesempleoConyu;
+                    // Proration and out-of-PR income go to schedule CO only when checkBox5 is
+                    // checked.
+                    if (checkBox5.Checked)
+                    {
+                        esp_AnejoCO.NesesitaProrateo = true;
+                        esp_AnejoCO.IngresofueradePR = textBox91.Text;
+                        esp_AnejoCO.IngresofueradePRConyu = textBox92.Text;
+                    }
+                    if (sylentetrue)
+                    {
+                        // Silent mode loads schedule CO and copies its results back; the visible
+                        // mode instead shows it at the top-left and closes this form.
+                        esp_AnejoCO.SoyControlrem = true;
+                        esp_AnejoCO.carga();
+                        inf487creoHAnual = esp_AnejoCO.inf487creoHAnual;
+                        hay480a = esp_AnejoCO.hay480a;
+                        hay480b = esp_AnejoCO.hay480b;
+                        esp_AnejoCO.creditotrabajosuma();
+                        GananciaIndustriaoNegocioCtConyCo = esp_AnejoCO.GananciaIndustriaoNegocioCtCony;
+                        GananciaIndustriaoNegocioCtCo = esp_AnejoCO.GananciaIndustriaoNegocioCt;
+                        IngresoexentoJobenesfedco = esp_AnejoCO.textBox120.Text;
+                        ingresosCOaverificarparacreditotrabajo = esp_AnejoCO.SalariosSueldospropinasCt;
+                        ingresosCOaverificarparacreditotrabajoCony = esp_AnejoCO.SalariosSueldospropinasCtCony;
+                        sueldoscomisionesypropinas = c.tranformacadealong(esp_AnejoCO.textBox6.Text);
+                        sueldoscomisionesypropinasConyu = c.tranformacadealong(esp_AnejoCO.textBox7.Text);
+                        IngresoSalariosConyuge = esp_AnejoCO.textBox7.Text;
+                        sueldosgobiernofederal = c.tranformacadealong(esp_AnejoCO.textBox9.Text);
+                        sueldosgobiernofederalConyu = c.tranformacadealong(esp_AnejoCO.textBox10.Text);
+                        CoIngresoBrutoajust = esp_AnejoCO.textBox47.Text;
+                        CoIngresoBrutoajustConyu = esp_AnejoCO.textBox48.Text;
+                        ContriDeterminadaInd = esp_AnejoCO.ContriDeterminadaInd;
+                        // Heading is replaced by the CO form's Heading, so later schedules see
+                        // whatever CO changed.
+                        Heading = esp_AnejoCO.Heading;
+                        long pc = c.tranformacadealong(esp_AnejoCO.textBox25.Text);
+                        pc += c.tranformacadealong(esp_AnejoCO.textBox26.Text);
+                        PENSIONES = pc.ToString();
+                        // PENSIONES holds contributor plus spouse pensions, e.g. 1200 and 800 give
+                        // "2000"; PENSIONESconyug is only set true here, never cleared.
+                        if (c.tranformacadealong(esp_AnejoCO.textBox26.Text) > 0)
+                            PENSIONESconyug = true;
+                        pc = c.tranformacadealong(ContriDeterminadaInd);
+                        textBox50.Text = c.FormatNumeroComayCent(pc.ToString(), 8);
+
+                        COContribucretenidosal = c.tranformacadealong(esp_AnejoCO.textBox5.Text);
+                        COContribucretenidosal += c.tranformacadealong(esp_AnejoCO.textBox8.Text);
+                        // Deductions K, L, M and N are totalled separately for contributor and
+                        // spouse.
+                        pc = c.tranformacadealong(esp_AnejoCO.DeducioneskT);
+                        pc += c.tranformacadealong(esp_AnejoCO.DeducionesLT);
+                        pc += c.tranformacadealong(esp_AnejoCO.DeducionesMT);
+                        pc += c.tranformacadealong(esp_AnejoCO.DeducionesNT);
+                        DeducionesTotalCO = pc.ToString();
+
+                        pc = c.tranformacadealong(esp_AnejoCO.DeducioneskCONYUT);
+                        pc += c.tranformacadealong(esp_AnejoCO.DeducionesLConyuT);
+                        pc += c.tranformacadealong(esp_AnejoCO.DeducionesMconyT);
+                        pc += c.tranformacadealong(esp_AnejoCO.DeducionesNconyT);
+                        DeducionesTotalCOyuge = pc.ToString();
+
+                    }
+                    else
+                    {
+                        esp_AnejoCO.SoyControlrem = false;
+                        esp_AnejoCO.Show();
+                        esp_AnejoCO.Top = 0;
+                        esp_AnejoCO.Left = 0;
+                        Close();
+                    }
+                    
+                    // These are read in both modes, including after this form has been closed in
+                    // the visible case.
+                    IngresoexentoJobenesfedco = esp_AnejoCO.textBox120.Text;
+                    nuevamierrdaM = esp_AnejoCO.nuevamierrdaM;
+                    nuevamierrdaL = esp_AnejoCO.nuevamierrdaL;
+                    nuevamierrdaK = esp_AnejoCO.nuevamierrdaK;
+                    if (sylentetrue)
+                    {
+                        esp_AnejoCO.Close();
+                    }
+            }
+            catch (Exception)
+            {
+                c.trampa(1,"errorcerando");
+            }
+        }
+
+        private void linkLabel1_LinkClicked(object sender, LinkLabelLinkClickedEventArgs e)
+        {
+            if (estadopersonalfinalano != "")
+            {
+                // The A2 schedule runs only without anejx; with anejx the labels instead note that
+                // schedule X is used without CO and without A2.
+                if (!anejx)
+                {
+                    var forme = new FormFavorEsperer { MdiParent = MdiParent };
+                    forme.Show();
+                    anejoA2auto(false);
+                    forme.parar();
+                }
+                if (anejx)
+                {
+                
+                label151.Text = "PLANILLA CON ANEJO X Sin CO No USA A2";
+                label146.Text = label151.Text;
+                }
+            }
+            else mesagee(5);
+          
+        }
+    }
+}
