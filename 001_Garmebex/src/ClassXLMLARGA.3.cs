@@ -8,17 +8,13 @@ using System.Linq;
 
 
 
-using ITaxSystem;
 
-using ITaxSystem.Screens;
 
-using ITaxSystem.ModelManager;
 
 using automlib;
 
 using System.Xml;
 
-using TributaTipo1;
 
 
 

@@ -8,10 +8,10 @@ namespace Garmebex
 	/// <summary>
 	/// Description of CLASE_XLM_LARGA_FORMAT.
 	/// </summary>
-public class ClassXLMLARGA :Clasedata
+public partial class ClassXLMLARGA :Clasedata
 	{
-	Classfechas1 fc;
-		Cautom c;
+	Classfechas1 fc = new Classfechas1();
+		Cautom c = new Cautom();
 		public string listaqerrores;
 				public string Servidor {get;set;}
 		// staement 18
