@@ -38,5 +38,9 @@ namespace automlib
         public string AnejDETA4 = "AnejDETA4";
         public string AnejDETA25 = "AnejDETA25";
         public string AnejDETA29 = "AnejDETA29";
+        /// <summary>Schedule H's pension entries (anejoH), in the layout Garmebex's AnejoH writer reads.</summary>
+        public string AnejoHdatos = "AnejoHdatos";
+        /// <summary>Schedule R's entries (AnejoR2020), in the layout Garmebex's anejoR1 writer reads.</summary>
+        public string AnejoR1datos = "AnejoR1datos";
     }
 }
