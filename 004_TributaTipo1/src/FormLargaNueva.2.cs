@@ -425,6 +425,7 @@ namespace TributaTipo1
 				{
 					array[135] = "0";
 				}
+				array[136] = checkBox36.Checked ? "1" : "0";
 				if (checkBox37.Checked)
 				{
 					array[137] = "1";

@@ -13,7 +13,7 @@ namespace TributaTipo1
 			label146.Text = label151.Text;
 			if (estadopersonalfinalano != "")
 			{
-				informativaB(silente: true);
+				informativaB(esenasy: true);
 				AnejoBautomat(silentetrue: false);
 				suma();
 				// Schedule F runs here only when at least one of the two start options is used and
@@ -45,9 +45,9 @@ namespace TributaTipo1
 		{
 			if (estadopersonalfinalano != "")
 			{
-				informativaDD(silente: true);
+				informativaDD(esenasy: true);
 				suma();
-				anejoieautomatico(silentetrue: false);
+				anejoieautomatico(sylentetrue: false);
 				suma();
 			}
 			else if (!SOysilente)
@@ -62,15 +62,15 @@ namespace TributaTipo1
 			label146.Text = label151.Text;
 			if (estadopersonalfinalano != "")
 			{
-				informativa487c(silente: true);
+				informativa487c(esenasy: true);
 				if (inf487creoHAnual)
 				{
-					anejoHHHH(silentetrue: false);
+					anejoHHHH(sylentetru: false);
 				}
 				suma();
 				AnejoBautomat(silentetrue: false);
 				suma();
-				anejoieautomatico(silentetrue: false);
+				anejoieautomatico(sylentetrue: false);
 				suma();
 				if (nesesitaDDDD)
 				{
@@ -159,7 +159,7 @@ namespace TributaTipo1
 		{
 			if (estadopersonalfinalano != "")
 			{
-				informativa(silente: true);
+				informativa(esenasy: true);
 				suma();
 				int num = 0;
 				if (UsaFInicioa)
@@ -215,7 +215,7 @@ namespace TributaTipo1
 				form.ShowDialog(MdiParent);
 				if (!UsarCO)
 				{
-					anejjOO(silente: true);
+					anejjOO(sylentetrue: true);
 				}
 				AnejoBautomat(silentetrue: false);
 				suma();
@@ -240,19 +240,19 @@ namespace TributaTipo1
 				// closed, so none of the later steps run.
 				if (UsarCO)
 				{
-					anejoCOcontrolrem(silentetrue: false);
+					anejoCOcontrolrem(sylentetrue: false);
 					Close();
 					return;
 				}
-				anejoaautomatico(silentetrue: false);
+				anejoaautomatico(sylenteSy: false);
 				// Lets pending screen updates run before the totals are recomputed.
 				Application.DoEvents();
 				suma();
-				anejoieautomatico(silentetrue: false);
+				anejoieautomatico(sylentetrue: false);
 				suma();
 				suma();
-				anejjOP(silente: false);
-				anejjOO(silente: false);
+				anejjOP(sylentetrue: false);
+				anejjOO(sylentetrue: false);
 				suma();
 			}
 			else if (!SOysilente)
@@ -373,7 +373,7 @@ namespace TributaTipo1
 
 		private void linkLabel18_LinkClicked_1(object sender, LinkLabelLinkClickedEventArgs e)
 		{
-			anejoRllamar(silentetrue: false);
+			anejoRllamar(sylentetrue: false);
 		}
 
 		private void linkLabel20_LinkClicked(object sender, LinkLabelLinkClickedEventArgs e)
@@ -389,11 +389,11 @@ namespace TributaTipo1
 				// either way.
 				if (!checkBox111.Checked)
 				{
-					informativa1098(silente: true);
+					informativa1098(esenasy: true);
 					// The flag is set only around this call and cleared right after, so later
 					// calls of the schedule run without it.
 					l1099sola = true;
-					anejoaautomatico(silentetrue: true);
+					anejoaautomatico(sylenteSy: true);
 					l1099sola = false;
 					suma();
 				}
@@ -451,7 +451,7 @@ namespace TributaTipo1
 					suma();
 					AnejoBautomat(silentetrue: true);
 					suma();
-					anejoieautomatico(silentetrue: false);
+					anejoieautomatico(sylentetrue: false);
 					suma();
 					label146.Text = "";
 					Flagdecreditotrabajo = true;
@@ -598,12 +598,12 @@ namespace TributaTipo1
 				formFavorEsperer.Show();
 				Application.DoEvents();
 				suma();
-				anejoaautomatico(silentetrue: true);
-				anejoieautomatico(silentetrue: true);
+				anejoaautomatico(sylenteSy: true);
+				anejoieautomatico(sylentetrue: true);
 				suma();
 				suma();
-				anejjOP(silente: false);
-				anejjOO(silente: false);
+				anejjOP(sylentetrue: false);
+				anejjOO(sylentetrue: false);
 				suma();
 				// The wait form is stopped only after every recomputation finishes; an exception
 				// above would leave it shown.
@@ -1015,7 +1015,7 @@ namespace TributaTipo1
 			label146.Text = label151.Text;
 			if (estadopersonalfinalano != "")
 			{
-				informativasp(silente: true);
+				informativasp(esenasy: true);
 				AnejoBautomat(silentetrue: false);
 				suma();
 				Flagdecreditotrabajo = true;
@@ -1161,8 +1161,8 @@ namespace TributaTipo1
 			anejoMcontrol(silentetrue: true);
 			anejoKKKK(silentetrue: true);
 			prosesaw2controlremotp(silentetrue: false);
-			usaradependientes(silentetrue: true);
-			anejoieautomatico(silentetrue: true);
+			usaradependientes(syletetru: true);
+			anejoieautomatico(sylentetrue: true);
 			CREDITOPORTRABAJO(silentetrue: false);
 		}
 

@@ -386,7 +386,7 @@ namespace TributaTipo1
                     if (russ[146] == "1") { checkBox146.Checked = true; }
                     else { checkBox146.Checked = false; }
                     if (russ[160] == "1") { permiteNeteoPrimeros3AnosL = true; }
-                    if (russ[161] == "1") { permiteNeteoPrimeros3AnosLC = false; }
+                    if (russ[161] == "1") { permiteNeteoPrimeros3AnosLC = true; }
                     if (russ[162] == "1") { permiteNeteoPrimeros3AnosK = true; }
                     if (russ[163] == "1") { permiteNeteoPrimeros3AnosKC = true; }
                     if (russ[164] == "1") { permiteNeteoPrimeros3AnosM = true; }

@@ -7,6 +7,13 @@ namespace TributaTipo1
 {
     public partial class anejoJ : Form
     {
+        automlib.Cautom c = new automlib.Cautom();
+
+        public anejoJ()
+        {
+            InitializeComponent();
+        }
+
         private void textBox41_Validated(object sender, EventArgs e)
         {
             // Runs after the box loses focus and passes validation; the typed text is replaced by

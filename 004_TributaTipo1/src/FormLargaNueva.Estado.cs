@@ -1,0 +1,123 @@
+using System;
+using automlib;
+
+namespace TributaTipo1
+{
+    /// <summary>
+    /// The return's state: the context its opener sets, the helpers, the workflow flags, the values
+    /// kept in the main record and the values copied from the schedules. Strings start as "" because
+    /// the code tests them with == "" and != "" (the status, and the values carga fills only while
+    /// still empty).
+    /// </summary>
+    public partial class FormLargaNueva
+    {
+        #region contexto que fija quien abre la planilla
+        public string[] Heading = new string[153];
+        public string Clientid = "";
+        public string Servidor = "";
+        public string Ano = "2021";
+        public int EfileConfirmado = 0;
+        public bool UsarCO = false;
+        public bool SOysilente = false;
+        public bool SinAnejosFalso = false;
+        public string Vercionedicion = "";
+        /// <summary>Set by the opener; carga() runs on Load only when it equals toauto.</summary>
+        public double VR { get; set; }
+        public bool datasalidasyactivado = false;
+        public bool Registradotrue = false;
+        public bool autoris = false;
+        /// <summary>The same value as estadopersonalfinalano ("1", "2", "3" or "").</summary>
+        public string Estadopersonalfinalano { get { return estadopersonalfinalano; } set { estadopersonalfinalano = value; } }
+        public string estadopersonalfinalano = "";
+        // The names used in some files for the client id and the header.
+        string clien { get { return Clientid; } }
+        string[] heding { get { return Heading; } }
+        #endregion
+
+        #region herramientas
+        automlib.Cautom c = new automlib.Cautom();
+        /// <summary>The name FormLargaNueva.4.cs uses for c.</summary>
+        automlib.Cautom herramientas { get { return c; } }
+        automlib.Classfechas1 fc = new automlib.Classfechas1();
+        automlib.Clasedata dt = new automlib.Clasedata();
+        Efiledataextra efas;
+        ClaseRuta patcim = new ClaseRuta();
+
+        /// <summary>Checks a bank routing number on leaving its box.</summary>
+        class ClaseRuta
+        {
+            /// <summary>
+            /// The nine digits of an ABA routing number whose check digit is right (weights 3, 7,
+            /// 1); "" for anything else, so a wrong number is not sent with the refund.
+            /// </summary>
+            public string numeroruta(string ruta)
+            {
+                string d = System.Text.RegularExpressions.Regex.Replace(ruta ?? "", "[^0-9]", "");
+                if (d.Length != 9) return "";
+                int s = 0;
+                for (int i = 0; i < 9; i++) s += (d[i] - '0') * new[] { 3, 7, 1 }[i % 3];
+                return s % 10 == 0 ? d : "";
+            }
+        }
+        #endregion
+
+        #region banderas del proceso
+        bool decarga, terminodecargar, rononeceO, Flagdecreditotrabajo, l1099sola, anejx;
+        public bool UsarX, nesesitaf, nesesitaDDDD, nesesitaAnejoF1, hay480a, hay480b, inf487creoHAnual;
+        bool UsaFInicioa, UsaFIniciob;
+        bool PENSIONESconyug, PENSIONEScontry, PENSIONESFEDconyug, PENSIONESFEDicontry;
+        bool contribquierecoX, conyuquierecoX;
+        bool permiteNeteoPrimeros3AnosL, permiteNeteoPrimeros3AnosLC, permiteNeteoPrimeros3AnosK, permiteNeteoPrimeros3AnosKC, permiteNeteoPrimeros3AnosM, permiteNeteoPrimeros3AnosMC;
+        bool usar135joben40w2, usar135joben40wK, usar135joben40wL, usar135joben40wM, usar135joben40wN;
+        bool usar135joben40w2y, usar135joben40wKy, usar135joben40wLy, usar135joben40wMy, usar135joben40wNy;
+        bool VentaActivosporK, VentaActivosporL, VentaActivosporM, VentaActivosporN, VentaActivosporJ;
+        #endregion
+
+        #region valores guardados en el registro principal
+        string AnejoNcomoprincipalUnosyIRA = "", ingresonetodelA2 = "", nuevamierrdaK = "", nuevamierrdaL = "", nuevamierrdaM = "";
+        public string variabledebp3apararestab = "", contribucionTparaCO = "", creditoscontrybdeCO = "";
+        public string AportacionesSistemasgubernamentalesPensionesORretiro7 = "", AportacionesSistemasgubernamentalesPensionesORretiro7C = "";
+        string Deducionesk = "", DeducioneskT = "", DeducionesN = "", DeducionesNT = "", DeducionesM = "", DeducionesMT = "", DeducionesL = "", DeducionesLT = "", DeducionesJ = "", DeducionesJT = "";
+        string IngresoexentoJobenesfedco = "";
+        string ELbuferDElB2 = "", ELbuferDElB3 = "", ELbuferDElB4 = "", ELbuferDElB41 = "", ELbuferDElB5 = "";
+        string OtrosIngresosCtCo = "", OtrosIngresosCtCoCony = "";
+        public long ingrescreditopensionadosInform, ingrescreditopensionadosInformconyu;
+        int Tubonegocio, TubonegocioConyu;
+        long Ley135_2014500Contry, dendientes;
+        string[] daley142017, singresosconyuParacredit, singresoscontryparaTrabajo;
+        #endregion
+
+        #region valores que traen los anejos
+        string IEDesempleo = "", IEDesempleoConyu = "", IErembolsosnegocioscontry = "", IErembolsosnegociosconyu = "";
+        long DistribC, DistribD, DistribE;
+        string Cantydaexentap2l8 = "", Cantydaexentap2l8Conyuge = "";
+        string GananciaIndustriaoNegocioCtCo = "", GananciaIndustriaoNegocioCtConyCo = "";
+        long ingresosCOaverificarparacreditotrabajo, ingresosCOaverificarparacreditotrabajoCony;
+        long sueldoscomisionesypropinas, sueldoscomisionesypropinasConyu, sueldosgobiernofederal, sueldosgobiernofederalConyu;
+        string IngresoSalariosConyuge = "";
+        long IngresoSalariosConyugeFED;
+        double IngresoPensionfed, IngresoPensionfedy;
+        // Filled by the W-2 step and passed to schedule A.
+        string w2decontrybuyente = "", w2deconyuge = "", totalGastosRembolsados = "", totalGastosRembolsadosconyu = "";
+        string AportacionesSistemasgubernamentalesPensionesORretiro = "";
+        string DeducionesTotalCO = "", DeducionesTotalCOyuge = "";
+        #endregion
+
+        #region campos de las propiedades declaradas
+        long hk45testmah1x, hk45testmah11;
+        bool stidvd, valffme320, autocl79e, autocl79ee, dfgfkkk, valbool320;
+        bool autocl = true;
+        int carlingwerwerwer, carlingwerwerwerwf, carlingwerwerwer1, carlingwerwerwer2;
+        string noscx2ts = "", pxxxlo1 = "", pxxxlo2 = "", pxxexlo2c = "", pito = "", pito1 = "", pito2 = "", pito3 = "";
+        long sashagray, sashagray2, sashagray3, tot0fmgtlccx, tot0fmgtlccxx;
+        double tot0fmgtlccxx1, tot0fmgtlccxx11;
+        long tot0fmgtlccxx1k, tot0fmgtlccxx1l, tot0fmgtlccxx1m, tot0fmgtlccxx1n, tot0fmgtlccxx11k, tot0fmgtlccxx11l, tot0fmgtlccxx11m, tot0fmgtlccxx11n, tot0fmgtlccxx1kj, tot0fmgtlccxx11kj;
+        long itsikitcahkk, itsikitcahkkf, itsikitcahkkf226, itsikitcahkkf226s, itsikitcahkkfusp, itsikitcahkkfuspc;
+        long tot0fmgtlccxx1defiori, tot0fmgtlccxx1deac, ingrdfdgdgdesocfx;
+        string ingrdfdgdgdesocf = "", ingrdfdgdgdesocf1 = "", pueblo = "", pueblo1 = "", pensiones = "";
+        long valor3mk, valor3demk;
+        string valtpsta = "", valtpsth = "";
+        long conyugem, conyugemp, conyugemps, conyugempp;
+        #endregion
+    }
+}
