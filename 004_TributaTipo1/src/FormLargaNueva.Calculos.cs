@@ -170,7 +170,7 @@ namespace TributaTipo1
                 string[] w2 = c.BinRecordLectorI(Clientid + dt.W2data, Servidor);
                 c.encripta = false;
                 if (w2 == null) return;
-                long sueldo = 0, sueldoy = 0, fed = 0, fedy = 0, retenido = 0, retenidoy = 0, gastos = 0, gastosy = 0, retiro = 0;
+                long sueldo = 0, sueldoy = 0, fedy = 0, retenido = 0, retenidoy = 0, gastos = 0, gastosy = 0, retiro = 0;
                 double pension = 0, pensiony = 0;
                 int cuantas = 0;
                 for (int i = 0; i + 152 < w2.Length; i++)
@@ -190,7 +190,7 @@ namespace TributaTipo1
                         if (conyuge) PENSIONESconyug = true; else PENSIONEScontry = true;
                     }
                     else if (conyuge) { sueldoy += cantidad; if (esfederal) fedy += cantidad; }
-                    else { sueldo += cantidad; if (esfederal) fed += cantidad; }
+                    else { sueldo += cantidad; }
                     if (conyuge) { retenidoy += c.tranformacadealong(w2[i + 7]); gastosy += c.tranformacadealong(w2[i + 6]); }
                     else { retenido += c.tranformacadealong(w2[i + 7]); gastos += c.tranformacadealong(w2[i + 6]); }
                     retiro += c.tranformacadealong(w2[i + 8]);

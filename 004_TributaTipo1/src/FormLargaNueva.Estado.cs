@@ -11,8 +11,14 @@ namespace TributaTipo1
     /// </summary>
     public partial class FormLargaNueva
     {
+        public FormLargaNueva()
+        {
+            InitializeComponent();
+        }
+
         #region contexto que fija quien abre la planilla
-        public string[] Heading = new string[153];
+        /// <summary>The client header; Load reads it from the Intro record while it is shorter than 101 entries.</summary>
+        public string[] Heading = new string[0];
         public string Clientid = "";
         public string Servidor = "";
         public string Ano = "2021";
@@ -41,24 +47,8 @@ namespace TributaTipo1
         automlib.Classfechas1 fc = new automlib.Classfechas1();
         automlib.Clasedata dt = new automlib.Clasedata();
         Efiledataextra efas;
-        ClaseRuta patcim = new ClaseRuta();
-
-        /// <summary>Checks a bank routing number on leaving its box.</summary>
-        class ClaseRuta
-        {
-            /// <summary>
-            /// The nine digits of an ABA routing number whose check digit is right (weights 3, 7,
-            /// 1); "" for anything else, so a wrong number is not sent with the refund.
-            /// </summary>
-            public string numeroruta(string ruta)
-            {
-                string d = System.Text.RegularExpressions.Regex.Replace(ruta ?? "", "[^0-9]", "");
-                if (d.Length != 9) return "";
-                int s = 0;
-                for (int i = 0; i < 9; i++) s += (d[i] - '0') * new[] { 3, 7, 1 }[i % 3];
-                return s % 10 == 0 ? d : "";
-            }
-        }
+        /// <summary>The routing-number check on leaving textBox83.</summary>
+        ClassRutaBancaria patcim = new ClassRutaBancaria();
         #endregion
 
         #region banderas del proceso
