@@ -6537,6 +6537,7 @@ namespace tormetra
                     writer.WriteElementString("error", listaqerrores);
                     writer.WriteEndElement();
                     writer.Flush();
+                    writer.Close();
                     if (listaqerrores != "")
                     {
                         new automlib.lasador_de_programas(datos).Launch();
