@@ -105,6 +105,7 @@ namespace automlib
             // 
             this.textBox40.TextAlign = System.Windows.Forms.HorizontalAlignment.Right;
             this.textBox40.ReadOnly = true;
+            this.textBox40.TabStop = false;
             this.textBox40.Location = new System.Drawing.Point(356, 50);
             this.textBox40.Name = "textBox40";
             this.textBox40.Size = new System.Drawing.Size(110, 20);
@@ -123,6 +124,7 @@ namespace automlib
             // 
             this.textBox41.TextAlign = System.Windows.Forms.HorizontalAlignment.Right;
             this.textBox41.ReadOnly = true;
+            this.textBox41.TabStop = false;
             this.textBox41.Location = new System.Drawing.Point(356, 76);
             this.textBox41.Name = "textBox41";
             this.textBox41.Size = new System.Drawing.Size(110, 20);
@@ -141,6 +143,7 @@ namespace automlib
             // 
             this.textBox42.TextAlign = System.Windows.Forms.HorizontalAlignment.Right;
             this.textBox42.ReadOnly = true;
+            this.textBox42.TabStop = false;
             this.textBox42.Location = new System.Drawing.Point(356, 102);
             this.textBox42.Name = "textBox42";
             this.textBox42.Size = new System.Drawing.Size(110, 20);
@@ -423,6 +426,7 @@ namespace automlib
             // 
             this.textBox17.TextAlign = System.Windows.Forms.HorizontalAlignment.Right;
             this.textBox17.ReadOnly = true;
+            this.textBox17.TabStop = false;
             this.textBox17.Location = new System.Drawing.Point(356, 334);
             this.textBox17.Name = "textBox17";
             this.textBox17.Size = new System.Drawing.Size(110, 20);
@@ -432,6 +436,7 @@ namespace automlib
             // 
             this.textBox18.TextAlign = System.Windows.Forms.HorizontalAlignment.Right;
             this.textBox18.ReadOnly = true;
+            this.textBox18.TabStop = false;
             this.textBox18.Location = new System.Drawing.Point(476, 334);
             this.textBox18.Name = "textBox18";
             this.textBox18.Size = new System.Drawing.Size(110, 20);
@@ -450,6 +455,7 @@ namespace automlib
             // 
             this.textBox16.TextAlign = System.Windows.Forms.HorizontalAlignment.Right;
             this.textBox16.ReadOnly = true;
+            this.textBox16.TabStop = false;
             this.textBox16.Location = new System.Drawing.Point(476, 364);
             this.textBox16.Name = "textBox16";
             this.textBox16.Size = new System.Drawing.Size(110, 20);

@@ -327,6 +327,7 @@ namespace automlib
             // 
             this.textBox17.TextAlign = System.Windows.Forms.HorizontalAlignment.Right;
             this.textBox17.ReadOnly = true;
+            this.textBox17.TabStop = false;
             this.textBox17.Location = new System.Drawing.Point(356, 230);
             this.textBox17.Name = "textBox17";
             this.textBox17.Size = new System.Drawing.Size(110, 20);
@@ -336,6 +337,7 @@ namespace automlib
             // 
             this.textBox18.TextAlign = System.Windows.Forms.HorizontalAlignment.Right;
             this.textBox18.ReadOnly = true;
+            this.textBox18.TabStop = false;
             this.textBox18.Location = new System.Drawing.Point(476, 230);
             this.textBox18.Name = "textBox18";
             this.textBox18.Size = new System.Drawing.Size(110, 20);
@@ -354,6 +356,7 @@ namespace automlib
             // 
             this.textBox16.TextAlign = System.Windows.Forms.HorizontalAlignment.Right;
             this.textBox16.ReadOnly = true;
+            this.textBox16.TabStop = false;
             this.textBox16.Location = new System.Drawing.Point(476, 260);
             this.textBox16.Name = "textBox16";
             this.textBox16.Size = new System.Drawing.Size(110, 20);

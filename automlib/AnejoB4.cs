@@ -20,9 +20,9 @@ namespace automlib
         public string Clientid = "";
         public string estadopersonalfinalano = "";
         /// <summary>The filer's total, set when the form loads and closes.</summary>
-        public long salida;
+        public long salida { get; set; }
         /// <summary>The spouse's total (0 unless the status is "1").</summary>
-        public long salida2;
+        public long salida2 { get; set; }
 
         public AnejoB4()
         {

@@ -98,6 +98,7 @@ namespace automlib
             // 
             this.textBox40.TextAlign = System.Windows.Forms.HorizontalAlignment.Right;
             this.textBox40.ReadOnly = true;
+            this.textBox40.TabStop = false;
             this.textBox40.Location = new System.Drawing.Point(356, 50);
             this.textBox40.Name = "textBox40";
             this.textBox40.Size = new System.Drawing.Size(110, 20);
@@ -347,6 +348,7 @@ namespace automlib
             // 
             this.textBox17.TextAlign = System.Windows.Forms.HorizontalAlignment.Right;
             this.textBox17.ReadOnly = true;
+            this.textBox17.TabStop = false;
             this.textBox17.Location = new System.Drawing.Point(356, 256);
             this.textBox17.Name = "textBox17";
             this.textBox17.Size = new System.Drawing.Size(110, 20);
@@ -356,6 +358,7 @@ namespace automlib
             // 
             this.textBox18.TextAlign = System.Windows.Forms.HorizontalAlignment.Right;
             this.textBox18.ReadOnly = true;
+            this.textBox18.TabStop = false;
             this.textBox18.Location = new System.Drawing.Point(476, 256);
             this.textBox18.Name = "textBox18";
             this.textBox18.Size = new System.Drawing.Size(110, 20);
@@ -374,6 +377,7 @@ namespace automlib
             // 
             this.textBox16.TextAlign = System.Windows.Forms.HorizontalAlignment.Right;
             this.textBox16.ReadOnly = true;
+            this.textBox16.TabStop = false;
             this.textBox16.Location = new System.Drawing.Point(476, 286);
             this.textBox16.Name = "textBox16";
             this.textBox16.Size = new System.Drawing.Size(110, 20);

@@ -37,9 +37,9 @@ namespace automlib
         /// <summary>Net income of the filer (owner "1"), formatted.</summary>
         public string sumadetodoslosanejosaexpotrtarCONTRY = "";
         /// <summary>Gross income of both owners.</summary>
-        public long sumadetodoslosanejosaexpotrtarBrutoA;
+        public long sumadetodoslosanejosaexpotrtarBrutoA { get; set; }
         /// <summary>Gross income of the filer.</summary>
-        public long sumadetodoslosanejosaexpotrtarBruto;
+        public long sumadetodoslosanejosaexpotrtarBruto { get; set; }
 
         public AnejoR2020()
         {

@@ -312,6 +312,7 @@ namespace automlib
             // 
             this.textBox19.TextAlign = System.Windows.Forms.HorizontalAlignment.Right;
             this.textBox19.ReadOnly = true;
+            this.textBox19.TabStop = false;
             this.textBox19.Location = new System.Drawing.Point(356, 282);
             this.textBox19.Name = "textBox19";
             this.textBox19.Size = new System.Drawing.Size(110, 20);
@@ -330,6 +331,7 @@ namespace automlib
             // 
             this.textBox10.TextAlign = System.Windows.Forms.HorizontalAlignment.Right;
             this.textBox10.ReadOnly = true;
+            this.textBox10.TabStop = false;
             this.textBox10.Location = new System.Drawing.Point(356, 312);
             this.textBox10.Name = "textBox10";
             this.textBox10.Size = new System.Drawing.Size(110, 20);

@@ -309,6 +309,7 @@ namespace automlib
             // 
             this.textBox17.TextAlign = System.Windows.Forms.HorizontalAlignment.Right;
             this.textBox17.ReadOnly = true;
+            this.textBox17.TabStop = false;
             this.textBox17.Location = new System.Drawing.Point(356, 204);
             this.textBox17.Name = "textBox17";
             this.textBox17.Size = new System.Drawing.Size(110, 20);
@@ -318,6 +319,7 @@ namespace automlib
             // 
             this.textBox18.TextAlign = System.Windows.Forms.HorizontalAlignment.Right;
             this.textBox18.ReadOnly = true;
+            this.textBox18.TabStop = false;
             this.textBox18.Location = new System.Drawing.Point(476, 204);
             this.textBox18.Name = "textBox18";
             this.textBox18.Size = new System.Drawing.Size(110, 20);
@@ -336,6 +338,7 @@ namespace automlib
             // 
             this.textBox10.TextAlign = System.Windows.Forms.HorizontalAlignment.Right;
             this.textBox10.ReadOnly = true;
+            this.textBox10.TabStop = false;
             this.textBox10.Location = new System.Drawing.Point(476, 234);
             this.textBox10.Name = "textBox10";
             this.textBox10.Size = new System.Drawing.Size(110, 20);

@@ -36,6 +36,7 @@ namespace automlib
             // 
             this.textBox1.Multiline = true;
             this.textBox1.ReadOnly = true;
+            this.textBox1.TabStop = false;
             this.textBox1.ScrollBars = System.Windows.Forms.ScrollBars.Vertical;
             this.textBox1.Location = new System.Drawing.Point(12, 12);
             this.textBox1.Name = "textBox1";

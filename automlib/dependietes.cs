@@ -35,13 +35,13 @@ namespace automlib
         public bool Ciudadano;
         public bool Residente;
         /// <summary>Dependents not in shared custody.</summary>
-        public int NoCompartido;
+        public int NoCompartido { get; set; }
         /// <summary>Dependents in shared custody.</summary>
-        public int Compartido;
-        public int Cantidadmenoresde17Nde;
-        public int Cantidadmenoresde17NdeCompartido;
+        public int Compartido { get; set; }
+        public int Cantidadmenoresde17Nde { get; set; }
+        public int Cantidadmenoresde17NdeCompartido { get; set; }
         /// <summary>Dependents that count for the work credit.</summary>
-        public long creditotRABAJO;
+        public long creditotRABAJO { get; set; }
 
         public dependietes()
         {
