@@ -11,8 +11,15 @@ namespace TributaTipo1
     /// </summary>
     public partial class FormLargaNueva
     {
-        long L(TextBox caja) { return c.tranformacadealong(caja.Text); }
-        string F(long valor) { return c.FormatNumeroComayCent(valor.ToString(), 8); }
+        /// <summary>The amount in a box, and an amount as the boxes show it ("1,200").</summary>
+        long cantidad(TextBox caja) { return c.tranformacadealong(caja.Text); }
+        string formato(long valor) { return c.FormatNumeroComayCent(valor.ToString(), 8); }
+        long sumacajas(params TextBox[] cajas)
+        {
+            long total = 0;
+            foreach (TextBox caja in cajas) total += cantidad(caja);
+            return total;
+        }
 
         /// <summary>
         /// One pass over the return's totals; callers run it twice where a total feeds another.
@@ -38,39 +45,40 @@ namespace TributaTipo1
             if (!autocalcular) return;
             try
             {
-                long bruto = L(textBox16) + L(textBox5) + L(textBox9) + L(textBox10) + L(textBox12) + L(textBox13) + L(textBox14)
-                    + L(textBox21) + L(textBox22) + L(textBox23) + L(textBox24) + L(textBox25) + L(textBox26) + L(textBox27)
-                    + L(textBox28) + L(textBox29) + L(textBox31) + L(textBox35) + L(textBox38) + L(textBox55) + L(textBox283)
-                    + L(textBox290) + L(textBox293) + L(textBox302) + L(textBox303) + L(textBox304) + L(textBox305) + L(textBox306);
-                textBox32.Text = F(bruto);
-                long ajustado = bruto + L(textBox6);
-                textBox36.Text = F(ajustado);
-                long deducciones = L(textBox37) + L(textBox39) + L(textBox40) + L(textBox41);
-                textBox42.Text = F(deducciones);
+                long bruto = sumacajas(textBox16, textBox5, textBox9, textBox10, textBox12, textBox13, textBox14, textBox21, textBox22,
+                    textBox23, textBox24, textBox25, textBox26, textBox27, textBox28, textBox29, textBox31, textBox35, textBox38,
+                    textBox55, textBox283, textBox290, textBox293, textBox302, textBox303, textBox304, textBox305, textBox306);
+                textBox32.Text = formato(bruto);
+                long ajustado = bruto + cantidad(textBox6);
+                textBox36.Text = formato(ajustado);
+                long deducciones = sumacajas(textBox37, textBox39, textBox40, textBox41);
+                textBox42.Text = formato(deducciones);
                 long neto = Math.Max(0, ajustado - deducciones);
-                textBox43.Text = F(neto);
+                textBox43.Text = formato(neto);
                 // The rate also ticks checkBox330 or checkBox331, which are saved with the return.
                 double tasa = Sumaingresosparael9295();
                 if (!UsarCO)
                 {
                     if (checkBox20.Checked)
-                    { textBox44.Text = F((long)Math.Round(contribucionnormal(neto) * tasa, MidpointRounding.AwayFromZero)); }
+                    { textBox44.Text = formato((long)Math.Round(contribucionnormal(neto) * tasa, MidpointRounding.AwayFromZero)); }
                     if (checkBox8.Checked) { textBox44.Text = "0"; }
                 }
-                textBox46.Text = F(L(textBox44) + L(textBox45));
-                textBox52.Text = F(c.tranformacadealong(ELbuferDElB2) + c.tranformacadealong(ELbuferDElB3) + c.tranformacadealong(ELbuferDElB4)
-                    + c.tranformacadealong(ELbuferDElB41) + c.tranformacadealong(ELbuferDElB5));
+                textBox46.Text = formato(sumacajas(textBox44, textBox45));
+                long anejoB = 0;
+                foreach (string b in new[] { ELbuferDElB2, ELbuferDElB3, ELbuferDElB4, ELbuferDElB41, ELbuferDElB5 })
+                { anejoB += c.tranformacadealong(b); }
+                textBox52.Text = formato(anejoB);
                 if (!UsarCO)
-                { textBox50.Text = F(Math.Max(0, L(textBox46) + L(textBox49) + L(textBox299) - L(textBox47) - L(textBox57) - L(textBox52))); }
-                long pagos = L(textBox54) + L(textBox56) + L(textBox300) + L(textBox301);
-                textBox63.Text = F(pagos);
-                long responsabilidad = L(textBox50) + L(textBox51) + L(textBox88);
+                { textBox50.Text = formato(Math.Max(0, sumacajas(textBox46, textBox49, textBox299) - sumacajas(textBox47, textBox57, textBox52))); }
+                long pagos = sumacajas(textBox54, textBox56, textBox300, textBox301);
+                textBox63.Text = formato(pagos);
+                long responsabilidad = sumacajas(textBox50, textBox51, textBox88);
                 long reintegro = Math.Max(0, pagos - responsabilidad);
-                textBox69.Text = F(reintegro);
-                textBox74.Text = F(Math.Max(0, responsabilidad - pagos));
-                textBox73.Text = F(Math.Max(0, reintegro - L(textBox70) - L(textBox71) - L(textBox72)));
-                long sinCubrir = Math.Max(0, L(textBox71) + L(textBox72) - Math.Max(0, reintegro - L(textBox70)));
-                textBox80.Text = F(L(textBox74) + L(textBox76) + L(textBox77) + L(textBox78) + L(textBox79) + sinCubrir);
+                textBox69.Text = formato(reintegro);
+                textBox74.Text = formato(Math.Max(0, responsabilidad - pagos));
+                textBox73.Text = formato(Math.Max(0, reintegro - sumacajas(textBox70, textBox71, textBox72)));
+                long sinCubrir = Math.Max(0, sumacajas(textBox71, textBox72) - Math.Max(0, reintegro - cantidad(textBox70)));
+                textBox80.Text = formato(sumacajas(textBox74, textBox76, textBox77, textBox78, textBox79) + sinCubrir);
                 chekeoanejoT();
                 // Messages only once loading has finished; while loading, the worksheet line 270
                 // is taken from Detalle 8 when nothing is there yet.
@@ -177,20 +185,22 @@ namespace TributaTipo1
                 {
                     if (w2[i] != dt.DSP) continue;
                     cuantas++;
-                    bool conyuge = w2[i + 152] == "1" || (w2[i + 151] != "1" && Heading.Length > 46 && c.formatsse(w2[i + 1]) != "" && c.formatsse(w2[i + 1]) == c.formatsse(Heading[46]));
-                    long cantidad = c.tranformacadealong(w2[i + 2]) + c.tranformacadealong(w2[i + 3]) + c.tranformacadealong(w2[i + 4]) + c.tranformacadealong(w2[i + 5]);
+                    string seguro = c.formatsse(w2[i + 1]);
+                    bool conyuge = w2[i + 152] == "1" || (w2[i + 151] != "1" && seguro != "" && Heading.Length > 46 && seguro == c.formatsse(Heading[46]));
+                    long monto = 0;
+                    for (int k = 2; k <= 5; k++) monto += c.tranformacadealong(w2[i + k]);
                     bool espension = w2[i + 35] == "1" || w2[i + 62] == "1";
                     bool esfederal = w2[i + 36] == "1" || w2[i + 62] == "1";
                     if (espension && esfederal)
                     {
-                        if (conyuge) { PENSIONESFEDconyug = true; pensiony += cantidad; } else { PENSIONESFEDicontry = true; pension += cantidad; }
+                        if (conyuge) { PENSIONESFEDconyug = true; pensiony += monto; } else { PENSIONESFEDicontry = true; pension += monto; }
                     }
                     else if (espension)
                     {
                         if (conyuge) PENSIONESconyug = true; else PENSIONEScontry = true;
                     }
-                    else if (conyuge) { sueldoy += cantidad; if (esfederal) fedy += cantidad; }
-                    else { sueldo += cantidad; }
+                    else if (conyuge) { sueldoy += monto; if (esfederal) fedy += monto; }
+                    else { sueldo += monto; }
                     if (conyuge) { retenidoy += c.tranformacadealong(w2[i + 7]); gastosy += c.tranformacadealong(w2[i + 6]); }
                     else { retenido += c.tranformacadealong(w2[i + 7]); gastos += c.tranformacadealong(w2[i + 6]); }
                     retiro += c.tranformacadealong(w2[i + 8]);
@@ -207,9 +217,9 @@ namespace TributaTipo1
                 if (!decarga)
                 {
                     bool conjunta = estadopersonalfinalano == "1";
-                    textBox16.Text = F(sueldo);
-                    textBox6.Text = conjunta ? F(sueldoy) : "";
-                    textBox54.Text = F(retenido + (conjunta ? retenidoy : 0));
+                    textBox16.Text = formato(sueldo);
+                    textBox6.Text = conjunta ? formato(sueldoy) : "";
+                    textBox54.Text = formato(retenido + (conjunta ? retenidoy : 0));
                     if (!silentetrue) { label146.Text = "W-2 PROCESADOS: " + cuantas; }
                 }
             }
@@ -251,10 +261,10 @@ namespace TributaTipo1
                 if (checkBox21.Checked)
                 {
                     suma();
-                    long neto = L(textBox43);
+                    long neto = cantidad(textBox43);
                     ingresonetodelA2 = neto.ToString();
-                    textBox44.Text = F(contribucionnormal(neto));
-                    if (anejomuestrarvariableTrue) { label146.Text = "ANEJO A2: INGRESO NETO " + F(neto) + " CONTRIBUCION " + textBox44.Text; }
+                    textBox44.Text = formato(contribucionnormal(neto));
+                    if (anejomuestrarvariableTrue) { label146.Text = "ANEJO A2: INGRESO NETO " + formato(neto) + " CONTRIBUCION " + textBox44.Text; }
                 }
                 suma();
             }
