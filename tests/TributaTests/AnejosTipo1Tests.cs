@@ -1,4 +1,5 @@
 using System.IO;
+using System.Windows.Forms;
 using System.Xml;
 using automlib;
 using TributaTipo1;
@@ -312,6 +313,15 @@ namespace TributaTests
             }
         }
 
+        /// <summary>Schedule H closed as its dialog closes, without showing it.</summary>
+        private class anejoHCerrado : anejoH
+        {
+            public void Cierra()
+            {
+                OnFormClosing(new FormClosingEventArgs(CloseReason.UserClosing, false));
+            }
+        }
+
         private class EscritorH : Garmebex.ClassXLMLARGA
         {
             public string Escribe(string[] datos)
@@ -333,9 +343,9 @@ namespace TributaTests
                 string clave = "c1" + new Clasedata().AnejoHdatos;
                 r.Guarda(clave, Entrada("150", "RETIRO ELA", "12", "66-0123456", "19", "C-1", "74", "2", "65", "1", "158", "1",
                     "153", "1", "103", "15", "102", "06", "101", "1998", "105", "100", "112", "20,000", "118", "4,000"));
-                var h = new anejoH { estadopersonalfinalano = "1", Clientid = "c1", Servidor = r.Servidor };
-                h.Show();
-                h.Close();
+                var h = new anejoHCerrado { estadopersonalfinalano = "1", Clientid = "c1", Servidor = r.Servidor };
+                h.cargaexp();
+                h.Cierra();
                 string xml = new EscritorH().Escribe(r.c.BinRecordLectorI(clave, r.Servidor));
                 Assert.Contains("<H_RecipientOfPension>Spouse</H_RecipientOfPension><H_TypeOfIncome>Annuity</H_TypeOfIncome>"
                     + "<H_PensionGranter>PVT</H_PensionGranter>", xml);
