@@ -1,6 +1,10 @@
 using System;
 using System.IO;
 using automlib;
+using Xunit;
+
+// Windows Forms under Mono is not safe to drive from several test threads at once.
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
 
 namespace TributaTests
 {
