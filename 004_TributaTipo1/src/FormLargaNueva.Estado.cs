@@ -31,7 +31,7 @@ namespace TributaTipo1
         public double VR { get; set; }
         public bool datasalidasyactivado = false;
         public bool Registradotrue = false;
-        public bool autoris = false;
+        public string autoris = "";
         /// <summary>The same value as estadopersonalfinalano ("1", "2", "3" or "").</summary>
         public string Estadopersonalfinalano { get { return estadopersonalfinalano; } set { estadopersonalfinalano = value; } }
         public string estadopersonalfinalano = "";
