@@ -137,8 +137,9 @@ namespace TributaTipo1
                 estadopersonalfinalano = estado;
                 if (estado != "")
                 {
-                    // The reminder of message 5 painted these red.
+                    // The reminder of message 5 painted these red and wrote its text in the labels.
                     label1.ForeColor = checkBox97.ForeColor = checkBox98.ForeColor = checkBox9.ForeColor = SystemColors.ControlText;
+                    if (label151.Text.Contains("ESTADO PERSONAL")) { mesagee(20); }
                 }
             }
             catch (Exception ex)
