@@ -326,10 +326,9 @@ Public Class Efile4
 
         Catch ex As Exception
             ' Any exception during login is recorded as error code 11 through codigoerr, which
-            ' saves the failure and shows the summary box.
-            If ServiceTiket.ResponseCode = 0 Then
-                flaglogeado = True
-            End If
+            ' saves the failure and shows the summary box; the login counts as failed.
+            flaglogeado = False
+            logeartruefalseno = False
             codigoerr("11")
             cc.trampa(1, ex.Message)
             Exit Sub
@@ -350,12 +349,14 @@ Public Class Efile4
                 If logeartruefalseno = True Then
                     textBox3.Text = ""
                     TextBox4.Text = "IMPORTANTE, PRESIONE EL BOTON AMARILLO YA QUE TIENE 2 MINUTOS PARA ENVIAR LA PLANILLA"
+                    Button7.Visible = True
                     ' After a good login the counters were just reset and the timer starts again,
                     ' giving the two-minute sending window that the message text announces.
                     Timer.Start()
                 Else
                     textBox3.Text = "FALLO LOGIN " & mensage1
                     TextBox4.Text = mensage2 & mensage3
+                    LinkLabel1.Visible = True
                 End If
             Else
                 MsgBox(e.Error.ToString)
@@ -403,7 +404,7 @@ Public Class Efile4
             ' 10:00" is stored as "31/12/2016 10:00". efilefechadelserverdeaciendasinmod keeps the
             ' text unchanged.
             Dim arrstr() As String = strp.Split("/")
-            If arrstr.Length > 1 Then
+            If arrstr.Length > 2 Then
                 efs.EFFechaHoradeRadicacion = CStr(arrstr(1) & "/") & arrstr(0) & "/" & arrstr(2)
             End If
 
@@ -452,6 +453,200 @@ Public Class Efile4
             werror = True
         End If
         textBox3.Text = mensage1
+    End Sub
+
+    Private Sub Efile4_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' Timer_Tick counts each tick as one second.
+        Timer.Interval = 1000
+        ' The test-only buttons: generate the XML without sending (button2) and send it directly
+        ' (Button1).
+        button2.Visible = muestrabotones
+        Button1.Visible = muestrabotones
+    End Sub
+
+    ''' <summary>
+    ''' A look at the header before the XML is written: TextBox4 lists the taxpayer values the
+    ''' return and the service need and the header lacks (name, last name, SSN).
+    ''' </summary>
+    Private Sub diagnosticover()
+        Dim faltan As String = ""
+        If Trim(heading(24)) = "" Then faltan &= "NOMBRE. "
+        If Trim(heading(22)) = "" Then faltan &= "APELLIDO. "
+        If Replace(Trim(heading(28)), "-", "").Length <> 9 Then faltan &= "SEGURO SOCIAL. "
+        If faltan = "" Then
+            TextBox4.Text = "DIAGNOSTICO: DATOS DEL CONTRIBUYENTE COMPLETOS"
+        Else
+            TextBox4.Text = "DIAGNOSTICO, FALTA: " & faltan
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The yellow button: after a good login, writes the return's XML and sends it (BackgroundLarga
+    ''' with True); the confirmation then prints with " /p".
+    ''' </summary>
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
+        Try
+            If flaglogeado = False OrElse logeartruefalseno = False Then
+                textBox3.Text = "FAVOR HACER LOGIN CONTRIBUYENTE PRIMERO"
+                Exit Sub
+            End If
+            If BackgroundLarga.IsBusy Then Exit Sub
+            textBox3.ForeColor = Color.Black
+            TextBox4.ForeColor = Color.Black
+            respuetacrostread = "0"
+            botongenerarxlm = False
+            werror = False
+            i1 = 0
+            i2 = 0
+            Timer.Start()
+            progress.Visible = True
+            textBox3.Text = "Favor Esperar Procesando"
+            diagnosticover()
+            efs.EileHorarad = f1.horahuy
+            efs.EileFechaadicional = f1.horahuy
+            efs.EFFechaHoradeRadicacion = f1.fechahuy & " " & f1.horahuy
+            BackgroundLarga.WorkerReportsProgress = True
+            BackgroundLarga.WorkerSupportsCancellation = True
+            BackgroundLarga.RunWorkerAsync(True)
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Tributa ")
+            Exit Sub
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Writes the return's XML to outxml through xL and validates it. When Button7 started the run
+    ''' (e.Argument True) it uploads the file through the proxy versionpruevaHacienda picks and
+    ''' records the answer as Button1_Click does. It touches no control: the completion shows the
+    ''' result.
+    ''' </summary>
+    Private Sub BackgroundLarga_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundLarga.DoWork
+        Try
+            outxml = "xlm" & heading(28).Replace("-", "") & ".xml"
+            xL.Servidor = Servidor
+            If Not CObj(xL).Guarda_FormaLargaxlm(outxml, clienteauasarse, heading) Then
+                mensage1 = "NO SE PUDO GENERAR EL XML DE LA PLANILLA"
+                mensage2 = xL.listaqerrores
+                mensage3 = ""
+                werror = True
+                Exit Sub
+            End If
+            xL.Valida_FormaLargaxlm(outxml)
+            If Trim(xL.listaqerrores) <> "" Then
+                mensage1 = "EL XML DE LA PLANILLA TIENE ERRORES"
+                mensage2 = xL.listaqerrores
+                mensage3 = ""
+                werror = True
+                Exit Sub
+            End If
+            If Not CBool(e.Argument) Then
+                mensage1 = "XML GENERADO: " & outxml
+                mensage2 = ""
+                mensage3 = ""
+                Exit Sub
+            End If
+
+            fileReader = System.IO.File.ReadAllText(outxml, System.Text.Encoding.UTF8)
+            Dim respuesta As String
+            Dim mensaje As String
+            Dim recibo As String
+            If versionpruevaHacienda = True Then
+                MyResponseT = WSProcessTransactionT.Upload(fileReader)
+                respuesta = MyResponseT.ResponseCode
+                mensaje = MyResponseT.ResponseMessage
+                recibo = MyResponseT.ReceiptNumber
+            Else
+                MyResponse = WSProcessTransaction.Upload(fileReader)
+                respuesta = MyResponse.ResponseCode
+                mensaje = MyResponse.ResponseMessage
+                recibo = MyResponse.ReceiptNumber
+            End If
+
+            If Trim(respuesta) = "0" Then
+                ' The service's date comes as mm/dd/yyyy and is kept as dd/mm/yyyy, as in Button1.
+                efs.EileUltimomensaje = mensaje
+                efs.Eileconfirmacionnum = Trim(recibo)
+                efs.efilefechadelserverdeaciendasinmod = mensaje
+                efs.EFFechaHoradeRadicacion = mensaje
+                Eileconfirmacionnumcaptura = Trim(recibo)
+                Dim arrstr() As String = Trim(mensaje).Split("/"c)
+                If arrstr.Length > 2 Then
+                    efs.EFFechaHoradeRadicacion = arrstr(1) & "/" & arrstr(0) & "/" & arrstr(2)
+                End If
+                mensage1 = "Enviada Correctamente OK"
+                mensage2 = "# CONFIRMACION: " & Trim(recibo)
+                mensage3 = ""
+                efs.EileTipoforma = "Planilla Hacienda " & Ano & " - Hacienda Return " & Ano
+                If especialista = True Then
+                    efs.TipopreparadorEsp1ind2 = 1
+                Else
+                    efs.TipopreparadorEsp1ind2 = 2
+                End If
+                efs.EileFechaadicional = f1.fechahuyDD_MM_YYYY
+                If efs.Eileconfirmacionnum = "" Then
+                    efs.EfileConfirmado = 0
+                Else
+                    efs.EfileConfirmado = 2
+                End If
+                efs.Tipodeplanilla = "2"
+                efs.IBAafl = IBA
+                efs.DATAD6 = ""
+                efs.guarda()
+                Eileconfirmacioerror = "NE"
+                werror = False
+                e.Result = "enviada"
+            Else
+                Eileconfirmacioerror = "EE"
+                efs.EfileConfirmado = 0
+                efs.Tipodeplanilla = "0"
+                efs.EileUltimomensaje = respuesta
+                efs.guarda2()
+                codigoerr(respuesta)
+                ' Already filed (-113, -112104) or code 10: the completion opens the confirmation
+                ' lookup.
+                If respuesta = -113 OrElse respuesta = 10 OrElse respuesta = -112104 Then
+                    respuetacrostread = "10"
+                End If
+                werror = True
+            End If
+        Catch ex As Exception
+            mensage1 = "Error de comunicacion"
+            mensage2 = ex.Message
+            mensage3 = ""
+            werror = True
+            cc.trampa(1, ex.Message)
+        End Try
+    End Sub
+
+    Private Sub BackgroundLarga_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundLarga.RunWorkerCompleted
+        Try
+            Timer.Stop()
+            i1 = 0
+            i2 = 0
+            progress.Visible = False
+            Button9.Visible = True
+            If e.Error IsNot Nothing Then
+                mensage1 = "Error"
+                mensage2 = e.Error.Message
+                mensage3 = ""
+            End If
+            textBox3.Text = mensage1
+            TextBox4.Text = mensage2 & mensage3
+            LinkLabel1.Visible = werror AndAlso numeroerrorparaing <> ""
+            If e.Error Is Nothing AndAlso CStr(e.Result) = "enviada" Then
+                label5.Text = "# CONFIRMACION: " & efs.Eileconfirmacionnum
+                label5.Visible = True
+                mandaaimprimir()
+            End If
+            If respuetacrostread = "10" Then
+                Queacerdespues = 10
+                Dim Frm As New Formrecuperarconfirm2a
+                Frm.MdiParent = Me.MdiParent
+                Frm.Show()
+            End If
+        Catch ex As Exception
+            cc.trampa(1, ex.Message)
+        End Try
     End Sub
 
 End Class

@@ -119,7 +119,8 @@ Public Class Formrecuperarconfirm2a
                     End If
                     MyResponseT = WSProcessTransactionT.GetTaxFormConfirmationNumber(pasoano, pasossperso, pasosrefond, pasosdeuda, pasosnombre, TSoftwareIdm, tipoformaParaRecuperaT)
                     ringi = True
-
+                Else
+                    MyResponseT = New WebReferenceTest.Response With {.ResponseCode = CStr(ServiceTiketT.ResponseCode)}
                 End If
                 If Val(MyResponseT.ResponseCode) = 0 Then
                     texto1 = MyResponseT.ReceiptNumber
@@ -130,7 +131,7 @@ Public Class Formrecuperarconfirm2a
                     ' "03/15/2024 10:30" becomes "15/03/2024 10:30". The unmodified text is kept
                     ' in efilefechadelserverdeaciendasinmod.
                     resultadofecha = efs.EFFechaHoradeRadicacion.Split("/"c)
-                    If resultadofecha.Length > 1 Then
+                    If resultadofecha.Length > 2 Then
                         efs.EFFechaHoradeRadicacion = resultadofecha(1) & "/" & resultadofecha(0) & "/" & resultadofecha(2)
                     End If
 
@@ -154,10 +155,10 @@ Public Class Formrecuperarconfirm2a
                     efs.TSoftwareIdm = TSoftwareIdm
                     ' Cutting the third part to four characters drops any time, so "2024 10:30"
                     ' leaves the date-only "15/03/2024" for EileFechaadicional.
-                    If resultadofecha(2).Length > 4 Then
+                    If resultadofecha.Length > 2 AndAlso resultadofecha(2).Length > 4 Then
                         resultadofecha(2) = resultadofecha(2).Substring(0, 4)
                     End If
-                    efs.EileFechaadicional = resultadofecha(1) & "/" & resultadofecha(0) & "/" & resultadofecha(2)
+                    If resultadofecha.Length > 2 Then efs.EileFechaadicional = resultadofecha(1) & "/" & resultadofecha(0) & "/" & resultadofecha(2)
                     werror = False
                     ' The record is saved before printing, so the receipt number and status
                     ' persist even if PDF generation or the reader launch fails.
@@ -208,7 +209,7 @@ Public Class Formrecuperarconfirm2a
                 Else
                     If werror = True Then
                         codigoerr1(MyResponseT.ResponseCode)
-                        MsgBox(mensage1 & " " & mensage2 & " " & mensage2, , "SERVICIOFISCAL.EXAMPLE ")
+                        MsgBox(mensage1 & " " & mensage2 & " " & mensage3, , "SERVICIOFISCAL.EXAMPLE ")
                     End If
                 End If
 
@@ -237,7 +238,8 @@ Public Class Formrecuperarconfirm2a
 
                     MyResponse = WSProcessTransaction.GetTaxFormConfirmationNumber(pasoano, pasossperso, pasosrefond, pasosdeuda, pasosnombre, TSoftwareIdm, tipoformaParaRecupera)
                     ringi = True
-
+                Else
+                    MyResponse = New Response With {.ResponseCode = CStr(ServiceTiket.ResponseCode)}
                 End If
                 If Val(MyResponse.ResponseCode) = 0 Then
                     texto1 = MyResponse.ReceiptNumber
@@ -245,7 +247,7 @@ Public Class Formrecuperarconfirm2a
                     efs.EFFechaHoradeRadicacion = MyResponse.ResponseMessage.ToString
                     efs.efilefechadelserverdeaciendasinmod = MyResponse.ResponseMessage.ToString
                     resconfirma = efs.EFFechaHoradeRadicacion.Split("/"c)
-                    If resconfirma.Length > 1 Then
+                    If resconfirma.Length > 2 Then
                         efs.EFFechaHoradeRadicacion = resconfirma(1) & "/" & resconfirma(0) & "/" & resconfirma(2)
                     End If
 
@@ -264,10 +266,10 @@ Public Class Formrecuperarconfirm2a
                     End If
                     efs.nombreprograma = nombreprograma
                     efs.TSoftwareIdm = TSoftwareIdm
-                    If resconfirma(2).Length > 4 Then
+                    If resconfirma.Length > 2 AndAlso resconfirma(2).Length > 4 Then
                         resconfirma(2) = resconfirma(2).Substring(0, 4)
                     End If
-                    efs.EileFechaadicional = resconfirma(1) & "/" & resconfirma(0) & "/" & resconfirma(2)
+                    If resconfirma.Length > 2 Then efs.EileFechaadicional = resconfirma(1) & "/" & resconfirma(0) & "/" & resconfirma(2)
                     werror = False
                     efs.guarda()
                     mandaaimprimir()
@@ -308,7 +310,7 @@ Public Class Formrecuperarconfirm2a
                 Else
                     If werror = True Then
                         codigoerr1(MyResponse.ResponseCode)
-                        MsgBox(mensage1 & " " & mensage2 & " " & mensage2, , "SERVICIOFISCAL.EXAMPLE ")
+                        MsgBox(mensage1 & " " & mensage2 & " " & mensage3, , "SERVICIOFISCAL.EXAMPLE ")
                     End If
 
                 End If
@@ -360,7 +362,7 @@ Public Class Formrecuperarconfirm2a
                 If werror = True Then
                     estadopdf.Mensage2 = mensage2
                     estadopdf.Mensage3 = mensage3
-                    MsgBox(mensage1 & " " & mensage2 & " " & mensage2, , "SERVICIOFISCAL.EXAMPLE ")
+                    MsgBox(mensage1 & " " & mensage2 & " " & mensage3, , "SERVICIOFISCAL.EXAMPLE ")
                 Else
                     Dim pdf_imp As Boolean = False
                     estadopdf.Direcion_Generar_pdf = ""
@@ -391,5 +393,55 @@ Public Class Formrecuperarconfirm2a
 
     End Sub
 
+
+    Private Sub Timer_Tick(ByVal sender As Object, ByVal e As EventArgs)
+        Try
+            i1 = i1 + 1
+            If i1 < 10 Then
+                tSecond = "0" & CStr(i1)
+            Else
+                tSecond = CStr(i1)
+            End If
+
+            If tSecond = "60" Then
+                i1 = 0
+                tSecond = "00"
+                i2 = i2 + 1
+                If i2 < 10 Then
+                    tMinute = "0" & CStr(i2)
+                Else
+                    tMinute = CStr(i2)
+                End If
+            End If
+            Label12.Text = "Tiempo =" & tMinute & "." & tSecond
+            ' After three minutes the clock stops and the counters reset.
+            If i2 > 2 Then
+                Timer.Stop()
+                i1 = 0
+                i2 = 0
+            End If
+        Catch ex As Exception
+            cc.trampa(1, ex.Message)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Shows what DoWork left in texto1/texto2 (the confirmation number and date, or the
+    ''' service's message) and resets the clock and the progress bar.
+    ''' </summary>
+    Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+        Try
+            TextBox1.Text = texto1
+            TextBox2.Text = texto2
+            progress.Visible = False
+            progress.Value = 0
+            Timer.Stop()
+            i1 = 0
+            i2 = 0
+            Label12.Text = ""
+        Catch ex As Exception
+            cc.trampa(1, ex.Message)
+        End Try
+    End Sub
 
 End Class
