@@ -615,6 +615,7 @@ Partial Public Class efile25
             ' value is replaced with the success text.
             If mensage1 = "0" Then
                 mensage1 = "EL USUARIO HA SIDO REGISTRADO EXITOSAMENTE"
+                Button9.Visible = True
             End If
             TextBox4.Text = mensage1
             TextBox5.Text = mensage2
