@@ -33,7 +33,7 @@ namespace ServicioEtie
 
         private class Usuario { public string Clave, Seguro, Nombre, Apellido, Apellido2; }
         private class Sesion { public string Rol, Usuario; }
-        private class Radicada { public string Recibo, Fecha, Ano, Nombre, Apellido; public long Reintegro, Deuda; }
+        private class Radicada { public string Recibo, Fecha, Ano, Nombre, Apellido; public long? Reintegro, Deuda; }
 
         private readonly object candado = new object();
         private readonly Dictionary<string, Usuario> usuarios = new Dictionary<string, Usuario>(StringComparer.OrdinalIgnoreCase);
@@ -246,8 +246,8 @@ namespace ServicioEtie
             return null;
         }
 
-        /// <summary>First amount in the return whose element name matches the pattern (0 when none).</summary>
-        private static long Cantidad(XmlDocument planilla, string patron)
+        /// <summary>First amount in the return whose element name matches the pattern; null when none.</summary>
+        private static long? Cantidad(XmlDocument planilla, string patron)
         {
             foreach (XmlElement e in planilla.GetElementsByTagName("*"))
             {
@@ -256,7 +256,7 @@ namespace ServicioEtie
                 decimal d;
                 if (decimal.TryParse(e.InnerText.Replace(",", "").Trim(), NumberStyles.Number, CultureInfo.InvariantCulture, out d)) return (long)Math.Round(d);
             }
-            return 0;
+            return null;
         }
 
         private string[] Sube(string llave, string xml)
@@ -300,7 +300,8 @@ namespace ServicioEtie
             long reintegro, deuda;
             long.TryParse(V(p, "refund"), out reintegro);
             long.TryParse(V(p, "balanceDue"), out deuda);
-            if (reintegro != r.Reintegro || deuda != r.Deuda || !nombre.Contains(" " + r.Nombre.ToUpperInvariant() + " ") || !nombre.Contains(" " + r.Apellido.ToUpperInvariant() + " "))
+            // An amount the stand-in could not read from the return is not compared.
+            if ((r.Reintegro.HasValue && reintegro != r.Reintegro) || (r.Deuda.HasValue && deuda != r.Deuda) || !nombre.Contains(" " + r.Nombre.ToUpperInvariant() + " ") || !nombre.Contains(" " + r.Apellido.ToUpperInvariant() + " "))
                 return Error("-2100", "At least one of the values sent does not match the return filed");
             return new[] { "0", r.Fecha, r.Recibo };
         }
