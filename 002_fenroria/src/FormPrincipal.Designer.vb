@@ -21,6 +21,7 @@ Partial Class FormPrincipal
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.MenuStrip1 = New System.Windows.Forms.MenuStrip()
+        Me.PlanillaMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.EfilingMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.RegistracionMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.EfileMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -31,11 +32,17 @@ Partial Class FormPrincipal
         '
         'MenuStrip1
         '
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.EfilingMenuItem, Me.SalirMenuItem})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.PlanillaMenuItem, Me.EfilingMenuItem, Me.SalirMenuItem})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New System.Drawing.Size(800, 24)
         Me.MenuStrip1.TabIndex = 0
+        '
+        'PlanillaMenuItem
+        '
+        Me.PlanillaMenuItem.Name = "PlanillaMenuItem"
+        Me.PlanillaMenuItem.Size = New System.Drawing.Size(70, 20)
+        Me.PlanillaMenuItem.Text = "PLANILLA"
         '
         'EfilingMenuItem
         '
@@ -85,6 +92,7 @@ Partial Class FormPrincipal
 
     End Sub
     Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents PlanillaMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents EfilingMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents RegistracionMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents EfileMenuItem As System.Windows.Forms.ToolStripMenuItem

@@ -12,7 +12,24 @@ Public Class FormPrincipal
         forma.Show()
     End Sub
 
-    ' The return's screen (FormLargaNueva) gets its own entry here, beside these three.
+    ''' <summary>
+    ''' Opens the client's return with the context its Load reads: the header, the client id, the
+    ''' data folder and the tax year; SinAnejosFalso makes it copy the e-filing status and run its
+    ''' automatic schedules on opening. VR is left unset: nothing in the program holds the value
+    ''' Load compares it with before carga(), so only carga2 restores the saved line amounts.
+    ''' </summary>
+    Private Sub PlanillaMenuItem_Click(sender As Object, e As EventArgs) Handles PlanillaMenuItem.Click
+        Dim planilla As New TributaTipo1.FormLargaNueva
+        planilla.Heading = heading
+        planilla.Clientid = clienteauasarse
+        planilla.Servidor = Servidor
+        planilla.Ano = Ano
+        planilla.SinAnejosFalso = True
+        planilla.datasalidasyactivado = datasalidasyactivadoLth
+        planilla.Vercionedicion = " " & Ano
+        planilla.WindowState = FormWindowState.Maximized
+        abre(planilla)
+    End Sub
 
     Private Sub RegistracionMenuItem_Click(sender As Object, e As EventArgs) Handles RegistracionMenuItem.Click
         abre(New efile25)
