@@ -1,4 +1,3 @@
-using System;
 using automlib;
 
 namespace TributaTipo1
