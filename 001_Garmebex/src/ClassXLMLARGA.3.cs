@@ -862,6 +862,7 @@ namespace Garmebex
                                     wlm.WriteElementString("Stm17_TypeOfProperty", vFormula[i1 + 1]);
                                     if(vFormula[i1 + 1].Length <= 2)
                                     {
+                                        wlm.WriteEndElement();
                                         break;
                                     }
                                     
@@ -921,6 +922,7 @@ namespace Garmebex
                                     wlm.WriteElementString("Stm17_TypeOfProperty", vFormula4[i1 + 1]);
                                     if (vFormula4[i1 + 1].Length <= 2)
                                     {
+                                        wlm.WriteEndElement();
                                         break;
                                     }
 
@@ -976,6 +978,7 @@ namespace Garmebex
                                     wlm.WriteElementString("Stm17_TypeOfProperty", vFormula6[i1 + 1]);
                                     if (vFormula6[i1 + 1].Length <= 2)
                                     {
+                                        wlm.WriteEndElement();
                                         break;
                                     }
                                     string vFormula61 = "";
@@ -1031,6 +1034,7 @@ namespace Garmebex
                                     wlm.WriteElementString("Stm17_TypeOfProperty", vFormula8[i1 + 1]);
                                     if (vFormula8[i1 + 1].Length <= 2)
                                     {
+                                        wlm.WriteEndElement();
                                         break;
                                     }
                                     string vFormula81 = "";
@@ -1085,6 +1089,7 @@ namespace Garmebex
                                     wlm.WriteElementString("Stm17_TypeOfProperty", vFormula10[i1 + 1]);
                                     if (vFormula10[i1 + 1].Length <= 2)
                                     {
+                                        wlm.WriteEndElement();
                                         break;
                                     }
 

@@ -730,10 +730,11 @@ public partial class ClassXLMLARGA :Clasedata
 			Classxlvalidator vaxl=new Classxlvalidator();
 			// Validation errors are not thrown. They are kept as text in listaqerrores for the
 			// caller to read.
-			vaxl.validarXlm(achivoaguardar);
+			bool valido=vaxl.validarXlm(achivoaguardar);
 			listaqerrores=vaxl.ErrorMessage;
-            // The return is always true, whatever the validator found. Callers must check
-            // listaqerrores to learn the outcome.
-            return true;
+            // A check that could not run (no schema, unreadable file) leaves no message, so one is
+            // given here: listaqerrores is empty only when the file passed.
+            if (!valido && listaqerrores == "") { listaqerrores = "NO SE PUDO VALIDAR " + achivoaguardar + " CON RTN.IITPRM.xsd"; }
+            return valido;
 		} }
 }

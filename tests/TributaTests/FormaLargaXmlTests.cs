@@ -1,0 +1,138 @@
+using System;
+using System.IO;
+using System.Linq;
+using System.Xml.Linq;
+using Garmebex;
+using Xunit;
+
+namespace TributaTests
+{
+    /// <summary>
+    /// The long-form return's XML: ClassXLMLARGA.Guarda_FormaLargaxlm writes it from the client's
+    /// records and Valida_FormaLargaxlm checks it against RTN.IITPRM.xsd.
+    /// </summary>
+    public class FormaLargaXmlTests
+    {
+        static readonly XNamespace ns = "http://suri.hacienda.pr.gov.IITPRM2021.schema";
+
+        public FormaLargaXmlTests()
+        {
+            // Classxlvalidator loads the schema from the working folder, where the build copies it.
+            Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory;
+        }
+
+        static string[] Encabezado()
+        {
+            string[] h = Enumerable.Repeat("", 153).ToArray();
+            h[24] = "JUAN"; h[22] = "DEL PUEBLO"; h[28] = "123-45-6789";
+            h[4] = "CALLE 1"; h[76] = "SAN JUAN"; h[74] = "PR"; h[6] = "00901"; h[83] = "1234"; h[14] = "2021";
+            return h;
+        }
+
+        /// <summary>Saves the long form (encrypted, as the return screen does) with status "3".</summary>
+        static void GuardaPlanilla(Registros r)
+        {
+            string[] larga = new string[500];
+            larga[6] = "52,000"; larga[84] = "JUAN DEL PUEBLO"; larga[99] = "1";
+            r.c.encripta = true;
+            r.Guarda("c1FLargaN", larga);
+            r.c.encripta = false;
+        }
+
+        static ClassXLMLARGA Escritor(Registros r)
+        {
+            return new ClassXLMLARGA { Servidor = r.Servidor };
+        }
+
+        [Fact]
+        public void WritesTheReturnFromTheRecordsAndItValidates()
+        {
+            using (var r = new Registros())
+            {
+                GuardaPlanilla(r);
+                string[] h = new string[171];
+                h[0] = "separador"; h[77] = "1"; h[65] = "1"; h[153] = "1"; h[150] = "ACME RETIRO"; h[12] = "66-0123456";
+                h[103] = "15"; h[102] = "06"; h[101] = "98"; h[105] = "12,500";
+                r.Guarda("c1AnejoHdatos", h);
+                r.Guarda("c11AnejoJ", "separador", "SUMINISTROS", "1,500", "200", "1", "1");
+                string xml = Path.Combine(r.Servidor, "xlm123456789.xml");
+                ClassXLMLARGA x = Escritor(r);
+
+                Assert.True(x.Guarda_FormaLargaxlm(xml, "c1", Encabezado()));
+                Assert.True(x.Valida_FormaLargaxlm(xml), x.listaqerrores);
+                Assert.Equal("", x.listaqerrores);
+
+                XElement d = XDocument.Load(xml).Root;
+                Assert.Equal(ns + "Return", d.Name);
+                XElement cab = d.Element(ns + "ReturnHeader");
+                Assert.Equal("3", (string)cab.Element(ns + "FilingStatus"));
+                Assert.Equal("123456789", (string)cab.Element(ns + "Taxpayer").Element(ns + "SSN"));
+                Assert.Equal("00901-1234", (string)cab.Element(ns + "Address").Element(ns + "ZipCode"));
+                XElement forma = d.Element(ns + "LongForm");
+                Assert.Equal("52000", (string)forma.Element(ns + "Line6"));
+                Assert.Equal("JUAN DEL PUEBLO", (string)forma.Element(ns + "Line84"));
+                XElement anejoH = d.Element(ns + "Schedules").Element(ns + "ScheduleH");
+                Assert.Equal("ACME RETIRO", (string)anejoH.Element(ns + "H_PensionerPayerName"));
+                Assert.Equal("Annuity", (string)anejoH.Element(ns + "H_TypeOfIncome"));
+                Assert.Equal("1998-06-15", (string)anejoH.Element(ns + "H_DateStartedPension"));
+                Assert.Equal("12500", (string)anejoH.Element(ns + "Part1").Element(ns + "H_Item1"));
+                XElement st26 = d.Element(ns + "Schedules").Element(ns + "Statement26");
+                Assert.Equal("SUMINISTROS", (string)st26.Element(ns + "Detail").Element(ns + "Stm26_Description"));
+                Assert.Equal("1500", (string)st26.Element(ns + "Stm26_Reg_Total"));
+            }
+        }
+
+        [Fact]
+        public void MissingHeaderElementIsRejectedWithItsLine()
+        {
+            using (var r = new Registros())
+            {
+                GuardaPlanilla(r);
+                string xml = Path.Combine(r.Servidor, "xlm123456789.xml");
+                ClassXLMLARGA x = Escritor(r);
+                Assert.True(x.Guarda_FormaLargaxlm(xml, "c1", Encabezado()));
+                var lineas = File.ReadAllLines(xml).Where(l => !l.Contains("<TaxYear>")).ToList();
+                File.WriteAllLines(xml, lineas);
+                int linea = lineas.FindIndex(l => l.Contains("<FilingStatus>")) + 1;
+
+                Assert.False(x.Valida_FormaLargaxlm(xml));
+                Assert.Contains("ERROR: ", x.listaqerrores);
+                Assert.Contains(" " + linea + "\n", x.listaqerrores);
+            }
+        }
+
+        [Fact]
+        public void ShortPropertyTypeClosesItsStatement17Detail()
+        {
+            using (var r = new Registros())
+            {
+                GuardaPlanilla(r);
+                string[] e = new string[14];
+                e[0] = "separador"; e[1] = "AB"; e[3] = "01-01-20"; e[4] = "1000"; e[6] = "100"; e[7] = "5"; e[8] = "200";
+                e[11] = "1"; e[12] = "1"; e[13] = "k";
+                r.Guarda("c11AnejoE", e);
+                string xml = Path.Combine(r.Servidor, "xlm123456789.xml");
+                ClassXLMLARGA x = Escritor(r);
+
+                Assert.True(x.Guarda_FormaLargaxlm(xml, "c1", Encabezado()));
+                Assert.True(x.Valida_FormaLargaxlm(xml), x.listaqerrores);
+                XElement st17 = XDocument.Load(xml).Root.Element(ns + "Schedules").Element(ns + "Statement17");
+                Assert.Equal(new[] { "Detail", "Column4", "Column6" }, st17.Elements().Select(el => el.Name.LocalName));
+                Assert.Equal(new[] { "Stm17_Item1", "Stm17_TypeOfProperty" }, st17.Element(ns + "Detail").Elements().Select(el => el.Name.LocalName));
+            }
+        }
+
+        [Fact]
+        public void WithoutLongFormRecordNothingIsWritten()
+        {
+            using (var r = new Registros())
+            {
+                string xml = Path.Combine(r.Servidor, "xlm123456789.xml");
+                ClassXLMLARGA x = Escritor(r);
+                Assert.False(x.Guarda_FormaLargaxlm(xml, "c1", Encabezado()));
+                Assert.Contains("PLANILLA", x.listaqerrores);
+                Assert.False(File.Exists(xml));
+            }
+        }
+    }
+}
