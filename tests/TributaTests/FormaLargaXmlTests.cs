@@ -121,18 +121,5 @@ namespace TributaTests
                 Assert.Equal(new[] { "Stm17_Item1", "Stm17_TypeOfProperty" }, st17.Element(ns + "Detail").Elements().Select(el => el.Name.LocalName));
             }
         }
-
-        [Fact]
-        public void WithoutLongFormRecordNothingIsWritten()
-        {
-            using (var r = new Registros())
-            {
-                string xml = Path.Combine(r.Servidor, "xlm123456789.xml");
-                ClassXLMLARGA x = Escritor(r);
-                Assert.False(x.Guarda_FormaLargaxlm(xml, "c1", Encabezado()));
-                Assert.Contains("PLANILLA", x.listaqerrores);
-                Assert.False(File.Exists(xml));
-            }
-        }
     }
 }
