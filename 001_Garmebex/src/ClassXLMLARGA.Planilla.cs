@@ -36,12 +36,13 @@ namespace Garmebex
                 c.encripta = true;
                 string[] larga = c.BinRecordLectorI(clienteid + FLargaN, Servidor);
                 c.encripta = false;
-                // The personal-status boxes are kept in slots 97, 98 and 99; the first one ticked
-                // gives the status "1", "2" or "3".
+                // The personal-status boxes, as FormLargaNueva's estadopersonal reads them: 97
+                // (joint) or 111 (CO) give "1", 9 (slot 99, married filing separately) "2", 98
+                // (individual) "3".
                 string estado = "";
-                if (dato(larga, 99) == "1") { estado = "3"; }
-                if (dato(larga, 98) == "1") { estado = "2"; }
-                if (dato(larga, 97) == "1") { estado = "1"; }
+                if (dato(larga, 98) == "1") { estado = "3"; }
+                if (dato(larga, 99) == "1") { estado = "2"; }
+                if (dato(larga, 97) == "1" || dato(larga, 111) == "1") { estado = "1"; }
                 if (estado == "") { porque = "RECUERDE SELECCIONAR EL ESTADO PERSONAL EN LA PLANILLA"; }
                 if (larga == null) { porque = "NO HAY PLANILLA GUARDADA PARA ESTE CLIENTE"; }
                 if (heding == null || heding.Length < 85) { porque = "FALTAN LOS DATOS GENERALES DEL CONTRIBUYENTE"; }

@@ -524,7 +524,7 @@ Public Class Efile4
         Try
             outxml = "xlm" & heading(28).Replace("-", "") & ".xml"
             xL.Servidor = Servidor
-            If Not CObj(xL).Guarda_FormaLargaxlm(outxml, clienteauasarse, heading) Then
+            If Not xL.Guarda_FormaLargaxlm(outxml, clienteauasarse, heading) Then
                 mensage1 = "NO SE PUDO GENERAR EL XML DE LA PLANILLA"
                 mensage2 = xL.listaqerrores
                 mensage3 = ""

@@ -33,7 +33,7 @@ namespace TributaTests
         static void GuardaPlanilla(Registros r)
         {
             string[] larga = new string[500];
-            larga[6] = "52,000"; larga[84] = "JUAN DEL PUEBLO"; larga[99] = "1";
+            larga[6] = "52,000"; larga[84] = "JUAN DEL PUEBLO"; larga[98] = "1";
             r.c.encripta = true;
             r.Guarda("c1FLargaN", larga);
             r.c.encripta = false;

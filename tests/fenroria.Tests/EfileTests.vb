@@ -76,8 +76,7 @@ Public Class EfileTests
         Assert.Equal(servidor(1) & "/" & servidor(0) & "/" & servidor(2), efs.EFFechaHoradeRadicacion)
         Dim pdf As String = Path.Combine(en.Carpeta, "c1ConfirmacionEfile.pdf")
         Assert.True(File.Exists(pdf))
-        Espera(Function() File.Exists(en.LogAcrobat))
-        Assert.Contains("imprimir " & pdf, File.ReadAllText(en.LogAcrobat))
+        Espera(Function() File.Exists(en.LogAcrobat) AndAlso File.ReadAllText(en.LogAcrobat).Contains("imprimir " & pdf))
         Dim recibo As String = efs.Eileconfirmacionnum
         f.Close()
 
@@ -109,6 +108,39 @@ Public Class EfileTests
         Espera(Function() Control(Of TextBox)(b, "TextBox1").Text <> "")
         Assert.StartsWith("Error -2100", Control(Of TextBox)(b, "TextBox1").Text)
         b.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub ElBotonAmarilloEscribeValidaYEnviaLaPlanilla()
+        versionpruevaHacienda = False
+        en.Cliente("c5", "ANA", "LOPEZ", "111-22-3333")
+        Dim u As New pr.gobierno.hacienda.hws.Users With {.Name = "ANA", .LastName = "LOPEZ", .SocialSecurity = "111223333", .UserName = "analopez1", .Password = "clave12345", .Email = "ana@correo.example", .SecurityQuestion = "COLOR", .SecurityQuestionAnswer = "AZUL", .SoftwareVendorId = TSoftwareVendorId, .SoftwareVendorPassword = TSoftwareVendorPassword, .SoftwareCertificate = TSoftwareCertificate}
+        Assert.Equal("0", WSProcessTransaction.CitizenRegistration(u).ResponseCode)
+        ' The return as FormLargaNueva saves it: encrypted, status box 98 (individual) ticked.
+        Dim larga(499) As String
+        larga(16) = "52,000" : larga(98) = "1"
+        cc.encripta = True
+        cc.GuardadatabinI(larga, "c5" & dt.FLargaN, Servidor)
+        cc.encripta = False
+        heading(14) = "2021"
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "RTN.IITPRM.xsd"), Path.Combine(en.Carpeta, "RTN.IITPRM.xsd"), True)
+
+        Dim f As New Efile4
+        Clic(f, "Button7_Click")
+        Assert.Equal("FAVOR HACER LOGIN CONTRIBUYENTE PRIMERO", Control(Of TextBox)(f, "textBox3").Text)
+        Control(Of TextBox)(f, "textBox1").Text = "analopez1"
+        Control(Of TextBox)(f, "textBox2").Text = "clave12345"
+        Clic(f, "button3_Click")
+        Espera(Function() Not f.Backgloginn.IsBusy AndAlso Control(Of TextBox)(f, "textBox3").Text <> "Favor Esperar Procesando")
+        Clic(f, "Button7_Click")
+        Espera(Function() Not f.BackgroundLarga.IsBusy AndAlso Control(Of TextBox)(f, "textBox3").Text <> "Favor Esperar Procesando")
+        Assert.Equal("Enviada Correctamente OK", Control(Of TextBox)(f, "textBox3").Text)
+        Assert.Contains("<Line16>52000</Line16>", File.ReadAllText(Path.Combine(en.Carpeta, "xlm111223333.xml")))
+        Assert.Equal(2, efs.EfileConfirmado)
+        Assert.Equal("# CONFIRMACION: " & efs.Eileconfirmacionnum, Control(Of Label)(f, "label5").Text)
+        Dim pdf As String = Path.Combine(en.Carpeta, "c5ConfirmacionEfile.pdf")
+        Espera(Function() File.Exists(en.LogAcrobat) AndAlso File.ReadAllText(en.LogAcrobat).Contains("imprimir " & pdf))
+        f.Dispose()
     End Sub
 
     <Fact>
