@@ -43,13 +43,7 @@ namespace TributaTipo1
             try
             {
                 string[] registro = c.BinRecordLectorI(Clientid + Registro, Servidor);
-                if (registro != null)
-                {
-                    for (int i = 0; i < lineas.Length && i < registro.Length; i++)
-                    {
-                        lineas[i].Text = registro[i];
-                    }
-                }
+                if (registro != null) Anejoscomun.pon(lineas, registro);
                 // Only status "1" carries spouse amounts.
                 bool conyuge = EstadoPersonalfinalAno == "1";
                 textBox4.Enabled = conyuge;
@@ -86,11 +80,7 @@ namespace TributaTipo1
         {
             try
             {
-                string[] registro = new string[lineas.Length];
-                for (int i = 0; i < lineas.Length; i++)
-                {
-                    registro[i] = lineas[i].Text;
-                }
+                string[] registro = Anejoscomun.toma(lineas);
                 c.GuardadatabinI(registro, Clientid + Registro, Servidor);
             }
             catch (Exception ex)

@@ -73,10 +73,7 @@ namespace TributaTipo1
                 string[] registro = c.BinRecordLectorI(Clientid + Registro, Servidor);
                 if (registro != null)
                 {
-                    for (int i = 0; i < lineas.Length && i < registro.Length; i++)
-                    {
-                        lineas[i].Text = registro[i];
-                    }
+                    Anejoscomun.pon(lineas, registro);
                     checkBox1.Checked = registro.Length > 15 && registro[15] == "1";
                     checkBox2.Checked = registro.Length > 16 && registro[16] == "1";
                 }
@@ -94,10 +91,7 @@ namespace TributaTipo1
                     textBox15.Text = c.FormatNumeroComayCent(ingresobrutoajustM, 8);
                 }
                 textBox6.Text = c.FormatNumeroComayCent(creditoextrangero, 8);
-                if (Heading != null && Heading.Length > 29)
-                {
-                    label2.Text = (Heading[24] + " " + Heading[23] + " " + Heading[22] + " " + Heading[29]).Trim();
-                }
+                label2.Text = Anejoscomun.nombre(Heading);
                 if (EfileConfirmado != 0)
                 {
                     label3.Text = "PLANILLA RADICADA: LOS CAMBIOS NO SE GUARDAN";
@@ -187,10 +181,7 @@ namespace TributaTipo1
             try
             {
                 string[] registro = new string[lineas.Length + 2];
-                for (int i = 0; i < lineas.Length; i++)
-                {
-                    registro[i] = lineas[i].Text;
-                }
+                Anejoscomun.toma(lineas).CopyTo(registro, 0);
                 registro[15] = checkBox1.Checked ? "1" : "0";
                 registro[16] = checkBox2.Checked ? "1" : "0";
                 c.GuardadatabinI(registro, Clientid + Registro, Servidor);

@@ -43,17 +43,8 @@ namespace TributaTipo1
             try
             {
                 string[] registro = c.BinRecordLectorI(Clientid + Registro, Servidor);
-                if (registro != null)
-                {
-                    for (int i = 0; i < lineas.Length && i < registro.Length; i++)
-                    {
-                        lineas[i].Text = registro[i];
-                    }
-                }
-                if (Heading != null && Heading.Length > 29)
-                {
-                    label2.Text = (Heading[24] + " " + Heading[23] + " " + Heading[22] + " " + Heading[29]).Trim();
-                }
+                if (registro != null) Anejoscomun.pon(lineas, registro);
+                label2.Text = Anejoscomun.nombre(Heading);
                 // Only status "1" carries spouse amounts.
                 bool conyuge = estadopersonalfinalano == "1";
                 textBox4.Enabled = conyuge;
@@ -70,11 +61,7 @@ namespace TributaTipo1
         {
             try
             {
-                string[] registro = new string[lineas.Length];
-                for (int i = 0; i < lineas.Length; i++)
-                {
-                    registro[i] = lineas[i].Text;
-                }
+                string[] registro = Anejoscomun.toma(lineas);
                 c.GuardadatabinI(registro, Clientid + Registro, Servidor);
             }
             catch (Exception ex)

@@ -60,7 +60,7 @@ namespace TributaTipo1
                 if (!UsarCO)
                 {
                     if (checkBox20.Checked)
-                    { textBox44.Text = formato((long)Math.Round(contribucionnormal(neto) * tasa, MidpointRounding.AwayFromZero)); }
+                    { textBox44.Text = formato((long)Math.Round(Anejoscomun.contribucionregular(neto) * tasa, MidpointRounding.AwayFromZero)); }
                     if (checkBox8.Checked) { textBox44.Text = "0"; }
                 }
                 textBox46.Text = formato(sumacajas(textBox44, textBox45));
@@ -92,17 +92,6 @@ namespace TributaTipo1
             }
             catch (Exception ex)
             { c.trampa(1, ex.Message + " suma"); }
-        }
-
-        /// <summary>The regular tax on net taxable income (the rate table of Sec. 1021.01).</summary>
-        private long contribucionnormal(long neto)
-        {
-            double contrib = 0;
-            if (neto > 61500) contrib = 8430 + (neto - 61500) * 0.33;
-            else if (neto > 41500) contrib = 3430 + (neto - 41500) * 0.25;
-            else if (neto > 25000) contrib = 1120 + (neto - 25000) * 0.14;
-            else if (neto > 9000) contrib = (neto - 9000) * 0.07;
-            return (long)Math.Round(contrib, MidpointRounding.AwayFromZero);
         }
 
         /// <summary>
@@ -264,7 +253,7 @@ namespace TributaTipo1
                     suma();
                     long neto = cantidad(textBox43);
                     ingresonetodelA2 = neto.ToString();
-                    textBox44.Text = formato(contribucionnormal(neto));
+                    textBox44.Text = formato(Anejoscomun.contribucionregular(neto));
                     if (anejomuestrarvariableTrue) { label146.Text = "ANEJO A2: INGRESO NETO " + formato(neto) + " CONTRIBUCION " + textBox44.Text; }
                 }
                 suma();

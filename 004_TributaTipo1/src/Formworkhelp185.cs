@@ -41,13 +41,7 @@ namespace TributaTipo1
             try
             {
                 string[] registro = c.BinRecordLectorI(Clientid + Registro, Servidor);
-                if (registro != null)
-                {
-                    for (int i = 0; i < lineas.Length && i < registro.Length; i++)
-                    {
-                        lineas[i].Text = registro[i];
-                    }
-                }
+                if (registro != null) Anejoscomun.pon(lineas, registro);
                 if (EfileConfirmado != 0)
                 {
                     label2.Text = "PLANILLA RADICADA: LOS CAMBIOS NO SE GUARDAN";
@@ -86,11 +80,7 @@ namespace TributaTipo1
             if (EfileConfirmado != 0) return;
             try
             {
-                string[] registro = new string[lineas.Length];
-                for (int i = 0; i < lineas.Length; i++)
-                {
-                    registro[i] = lineas[i].Text;
-                }
+                string[] registro = Anejoscomun.toma(lineas);
                 c.GuardadatabinI(registro, Clientid + Registro, Servidor);
             }
             catch (Exception ex)
