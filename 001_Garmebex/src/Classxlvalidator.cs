@@ -75,9 +75,8 @@ namespace Garmebex
                 settings.ValidationType = ValidationType.Schema;
                 settings.ValidationEventHandler += new ValidationEventHandler(booksSettingsValidationEventHandler);
 
-                // The reader is not disposed here, so the file stays open until it is collected.
-                XmlReader reader = XmlReader.Create(strXMLDoc, settings);
-                while (reader.Read()) ;
+                using (XmlReader reader = XmlReader.Create(strXMLDoc, settings))
+                    while (reader.Read()) ;
                
 
                 // Any collected error fails validation; an empty list means the file passed.

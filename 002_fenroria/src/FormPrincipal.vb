@@ -32,10 +32,14 @@ Public Class FormPrincipal
     End Sub
 
     Private Sub RegistracionMenuItem_Click(sender As Object, e As EventArgs) Handles RegistracionMenuItem.Click
+        ' The return saves into the client's e-filing record through its own copy, so each e-filing
+        ' screen starts from the record as saved, not from the copy loaded at the start.
+        efs = New automlib.Efiledataextra(Servidor, clienteauasarse)
         abre(New efile25)
     End Sub
 
     Private Sub EfileMenuItem_Click(sender As Object, e As EventArgs) Handles EfileMenuItem.Click
+        efs = New automlib.Efiledataextra(Servidor, clienteauasarse)
         abre(New Efile4)
     End Sub
 
@@ -43,6 +47,7 @@ Public Class FormPrincipal
         ' 9: look up and print the confirmation of a return already sent (see
         ' Formrecuperarconfirm2a's Load and mandaaimprimir).
         Queacerdespues = 9
+        efs = New automlib.Efiledataextra(Servidor, clienteauasarse)
         abre(New Formrecuperarconfirm2a)
     End Sub
 

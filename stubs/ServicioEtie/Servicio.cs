@@ -279,8 +279,9 @@ namespace ServicioEtie
                 Ano = Ano,
                 Nombre = u.Nombre,
                 Apellido = u.Apellido,
-                Reintegro = Cantidad(planilla, "refund|reintegro"),
-                Deuda = Cantidad(planilla, "balancedue|deuda|balance"),
+                // The program's long-form return: Line73 is the net refund, Line74 the tax due.
+                Reintegro = Cantidad(planilla, "^Line73$"),
+                Deuda = Cantidad(planilla, "^Line74$"),
             };
             radicadas[u.Seguro] = r;
             return new[] { "0", r.Fecha, r.Recibo };

@@ -79,6 +79,10 @@ namespace TributaTests
                 XElement st26 = d.Element(ns + "Schedules").Element(ns + "Statement26");
                 Assert.Equal("SUMINISTROS", (string)st26.Element(ns + "Detail").Element(ns + "Stm26_Description"));
                 Assert.Equal("1500", (string)st26.Element(ns + "Stm26_Reg_Total"));
+
+                // Written and checked again in the same process, as a second send does.
+                Assert.True(x.Guarda_FormaLargaxlm(xml, "c1", Encabezado()), x.listaqerrores);
+                Assert.True(x.Valida_FormaLargaxlm(xml), x.listaqerrores);
             }
         }
 

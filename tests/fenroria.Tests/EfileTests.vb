@@ -29,6 +29,20 @@ Public Class EfileTests
         Return f
     End Function
 
+    ''' <summary>
+    ''' The client's return as FormLargaNueva saves it: encrypted, status box 98 (individual)
+    ''' ticked, one line filled; and the schema beside it for the check.
+    ''' </summary>
+    Private Sub GuardaPlanilla(ByVal cliente As String, ByVal linea As Integer, ByVal valor As String)
+        Dim larga(499) As String
+        larga(linea) = valor : larga(98) = "1"
+        cc.encripta = True
+        cc.GuardadatabinI(larga, cliente & dt.FLargaN, Servidor)
+        cc.encripta = False
+        heading(14) = "2021"
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "RTN.IITPRM.xsd"), Path.Combine(en.Carpeta, "RTN.IITPRM.xsd"), True)
+    End Sub
+
     ''' <summary>Efile4: logs in with LOGIN CONTRIBUYENTE and waits for the completion.</summary>
     Private Function Entra(ByVal usuario As String, ByVal clave As String) As Efile4
         Dim f As New Efile4
@@ -65,9 +79,11 @@ Public Class EfileTests
         Assert.True(Control(Of Button)(f, "Button7").Visible)
         Assert.False(String.IsNullOrEmpty(WSProcessTransactionT.AuthHeaderValue.SessionKey))
 
-        ' Send directly (Button1): the stand-in's receipt and date land in the e-filing record and
-        ' the confirmation PDF goes to the reader to print.
-        File.WriteAllText(Path.Combine(en.Carpeta, "xlm123456789.xml"), "<Planilla><Reintegro>350</Reintegro><BalanceDue>0</BalanceDue></Planilla>")
+        ' The program's long-form writer writes the return as saved, net refund 350 on line 73;
+        ' sending it directly (Button1) puts the stand-in's receipt and date in the e-filing record
+        ' and the confirmation PDF goes to the reader to print.
+        GuardaPlanilla("c1", 73, "350")
+        Assert.True(xL.Guarda_FormaLargaxlm("xlm123456789.xml", "c1", heading))
         Clic(f, "Button1_Click")
         Assert.Equal("Enviada Correctamente OK", Control(Of TextBox)(f, "textBox3").Text)
         Assert.Matches("^2021[0-9]{9}$", efs.Eileconfirmacionnum)
@@ -116,14 +132,7 @@ Public Class EfileTests
         en.Cliente("c5", "ANA", "LOPEZ", "111-22-3333")
         Dim u As New pr.gobierno.hacienda.hws.Users With {.Name = "ANA", .LastName = "LOPEZ", .SocialSecurity = "111223333", .UserName = "analopez1", .Password = "clave12345", .Email = "ana@correo.example", .SecurityQuestion = "COLOR", .SecurityQuestionAnswer = "AZUL", .SoftwareVendorId = TSoftwareVendorId, .SoftwareVendorPassword = TSoftwareVendorPassword, .SoftwareCertificate = TSoftwareCertificate}
         Assert.Equal("0", WSProcessTransaction.CitizenRegistration(u).ResponseCode)
-        ' The return as FormLargaNueva saves it: encrypted, status box 98 (individual) ticked.
-        Dim larga(499) As String
-        larga(16) = "52,000" : larga(98) = "1"
-        cc.encripta = True
-        cc.GuardadatabinI(larga, "c5" & dt.FLargaN, Servidor)
-        cc.encripta = False
-        heading(14) = "2021"
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "RTN.IITPRM.xsd"), Path.Combine(en.Carpeta, "RTN.IITPRM.xsd"), True)
+        GuardaPlanilla("c5", 16, "52,000")
 
         Dim f As New Efile4
         Clic(f, "Button7_Click")
