@@ -32,10 +32,10 @@ Public Class Formrecuperarconfirm2a
             ' Hyphens are stripped so the number is sent as digits only, e.g. "123-45-6789"
             ' becomes "123456789".
             pasossperso = txtSSN.Text.Replace("-", "")
-            ' Val reads only the leading number and returns 0 for blank or non-numeric text, so
-            ' "1,250" is sent as 1. Assigning to Integer rounds any cents.
-            pasosrefond = Val(txtRefund.Text)
-            pasosdeuda = Val(txtBalDue.Text)
+            ' The amounts come from the return with thousands commas ("1,250"), which Val would
+            ' stop at; blank or non-numeric text gives 0. Assigning to Integer rounds any cents.
+            pasosrefond = Val(txtRefund.Text.Replace(",", ""))
+            pasosdeuda = Val(txtBalDue.Text.Replace(",", ""))
             pasosnombre = txtPayerName.Text
 
             progress.Visible = True

@@ -79,10 +79,10 @@ Public Class EfileTests
         Assert.True(Control(Of Button)(f, "Button7").Visible)
         Assert.False(String.IsNullOrEmpty(WSProcessTransactionT.AuthHeaderValue.SessionKey))
 
-        ' The program's long-form writer writes the return as saved, net refund 350 on line 73;
+        ' The program's long-form writer writes the return as saved, net refund 1,350 on line 73;
         ' sending it directly (Button1) puts the stand-in's receipt and date in the e-filing record
         ' and the confirmation PDF goes to the reader to print.
-        GuardaPlanilla("c1", 73, "350")
+        GuardaPlanilla("c1", 73, "1,350")
         Assert.True(xL.Guarda_FormaLargaxlm("xlm123456789.xml", "c1", heading))
         Clic(f, "Button1_Click")
         Assert.Equal("Enviada Correctamente OK", Control(Of TextBox)(f, "textBox3").Text)
@@ -110,7 +110,8 @@ Public Class EfileTests
         Control(Of TextBox)(b, "txtYear").Text = "2021"
         Control(Of TextBox)(b, "txtSSN").Text = "123-45-6789"
         Control(Of TextBox)(b, "txtPayerName").Text = "JUAN A DEL PUEBLO RIVERA"
-        Control(Of TextBox)(b, "txtRefund").Text = "350"
+        ' The refund as the return shows it, with its thousands comma.
+        Control(Of TextBox)(b, "txtRefund").Text = "1,350"
         Control(Of TextBox)(b, "txtBalDue").Text = "0"
         Clic(b, "Button1_Click")
         Espera(Function() Control(Of TextBox)(b, "TextBox1").Text <> "")
@@ -119,7 +120,7 @@ Public Class EfileTests
         Assert.Equal(1, efs.EfileConfirmado)
 
         ' A value that does not match what was filed: -2100 in the boxes.
-        Control(Of TextBox)(b, "txtRefund").Text = "351"
+        Control(Of TextBox)(b, "txtRefund").Text = "1,351"
         Clic(b, "Button1_Click")
         Espera(Function() Control(Of TextBox)(b, "TextBox1").Text <> "")
         Assert.StartsWith("Error -2100", Control(Of TextBox)(b, "TextBox1").Text)
