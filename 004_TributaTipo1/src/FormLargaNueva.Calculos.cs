@@ -304,6 +304,9 @@ namespace TributaTipo1
                 if (!silentetrue)
                 {
                     anejoJ anejo = new anejoJ();
+                    anejo.Clientid = Clientid;
+                    anejo.Servidor = Servidor;
+                    anejo.EfileConfirmado = EfileConfirmado;
                     anejo.ShowDialog(this);
                 }
                 deducionesanejo(dt.AnejoJ, out DeducionesJ, out DeducionesJT);

@@ -1,8 +1,8 @@
 namespace TributaTipo1
 {
     /// <summary>
-    /// Schedule J's screen: eight amount boxes (41, 43 and 47 add up a sum typed into them) and a
-    /// yes/no pair. FormLargaNueva opens it from its schedule J link.
+    /// Schedule J's screen: eight boxes (41, 43 and 47 add up a sum typed into them), a yes/no
+    /// pair and CERRAR. FormLargaNueva opens it from its schedule J link.
     /// </summary>
     partial class anejoJ
     {
@@ -51,6 +51,7 @@ namespace TributaTipo1
             this.textBox49 = new System.Windows.Forms.TextBox();
             this.checkBox1 = new System.Windows.Forms.CheckBox();
             this.checkBox2 = new System.Windows.Forms.CheckBox();
+            this.button1 = new System.Windows.Forms.Button();
             this.SuspendLayout();
             this.label1.AutoSize = true;
             this.label1.Font = new System.Drawing.Font("Microsoft Sans Serif", 9F, System.Drawing.FontStyle.Bold);
@@ -131,6 +132,13 @@ namespace TributaTipo1
             this.checkBox2.Size = new System.Drawing.Size(100, 20);
             this.checkBox2.TabIndex = 9;
             this.checkBox2.Text = "2 No";
+            this.button1.Location = new System.Drawing.Point(120, 278);
+            this.button1.Name = "button1";
+            this.button1.Size = new System.Drawing.Size(100, 25);
+            this.button1.TabIndex = 10;
+            this.button1.Text = "CERRAR";
+            this.button1.UseVisualStyleBackColor = true;
+            this.button1.Click += new System.EventHandler(this.button1_Click);
             this.textBox41.Validated += new System.EventHandler(this.textBox41_Validated);
             this.textBox42.Validated += new System.EventHandler(this.textBox42_Validated);
             this.textBox43.Validated += new System.EventHandler(this.textBox43_Validated);
@@ -143,7 +151,7 @@ namespace TributaTipo1
             this.checkBox2.CheckedChanged += new System.EventHandler(this.checkBox2_CheckedChanged);
             this.AutoScaleDimensions = new System.Drawing.SizeF(6F, 13F);
             this.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font;
-            this.ClientSize = new System.Drawing.Size(240, 284);
+            this.ClientSize = new System.Drawing.Size(240, 315);
             this.Controls.Add(this.label1);
             this.Controls.Add(this.label2);
             this.Controls.Add(this.textBox41);
@@ -163,8 +171,11 @@ namespace TributaTipo1
             this.Controls.Add(this.textBox49);
             this.Controls.Add(this.checkBox1);
             this.Controls.Add(this.checkBox2);
+            this.Controls.Add(this.button1);
             this.Name = "anejoJ";
             this.Text = "ANEJO J";
+            this.Load += new System.EventHandler(this.anejoJ_Load);
+            this.FormClosing += new System.Windows.Forms.FormClosingEventHandler(this.anejoJ_FormClosing);
             this.ResumeLayout(false);
             this.PerformLayout();
 
@@ -191,5 +202,6 @@ namespace TributaTipo1
         private System.Windows.Forms.TextBox textBox49;
         private System.Windows.Forms.CheckBox checkBox1;
         private System.Windows.Forms.CheckBox checkBox2;
+        private System.Windows.Forms.Button button1;
     }
 }

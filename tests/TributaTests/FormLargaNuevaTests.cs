@@ -263,5 +263,67 @@ namespace TributaTests
                 }
             }
         }
+
+        /// <summary>
+        /// Runs anejojjjj(false), as the schedule J link does; while its dialog is shown a timer
+        /// does what the user would with it, then closes it.
+        /// </summary>
+        static void ConElAnejoJ(FormLargaNueva f, Action<anejoJ> accion)
+        {
+            using (var reloj = new Timer { Interval = 50 })
+            {
+                reloj.Tick += (s, e) =>
+                {
+                    foreach (Form abierta in Application.OpenForms)
+                    {
+                        if (!(abierta is anejoJ)) continue;
+                        reloj.Stop();
+                        accion((anejoJ)abierta);
+                        abierta.Close();
+                        return;
+                    }
+                };
+                reloj.Start();
+                Llamar(f, "anejojjjj", false);
+            }
+        }
+
+        static TextBox CajaJ(anejoJ j, int n)
+        {
+            return (TextBox)typeof(anejoJ).GetField("textBox" + n, Todo).GetValue(j);
+        }
+
+        [Fact]
+        public void ElAnejoJGuardaSusCantidadesYLlegaALaPlanillaYAlXml()
+        {
+            using (var r = new Registros())
+            using (var f = Abrir(r))
+            {
+                ConElAnejoJ(f, j => { CajaJ(j, 41).Text = "100+200"; CajaJ(j, 43).Text = "50"; });
+                Assert.Equal("350", Campo<string>(f, "DeducionesJ"));
+                Assert.Equal("350", Campo<string>(f, "DeducionesJT"));
+
+                string d41 = null, d43 = null;
+                ConElAnejoJ(f, j => { d41 = CajaJ(j, 41).Text; d43 = CajaJ(j, 43).Text; });
+                Assert.Equal("300", d41);
+                Assert.Equal("50", d43);
+
+                Casilla(f, 98).Checked = true;
+                typeof(FormLargaNueva).GetField("rononeceO", Todo).SetValue(f, true);
+                Llamar(f, "FormLargaNueva_FormClosing", f, new FormClosingEventArgs(CloseReason.UserClosing, false));
+                Assert.Equal("350", r.c.BinRecordLectorI("c1FLargaN", r.Servidor)[238]);
+
+                string[] h = Encabezado();
+                h[4] = "CALLE 1"; h[76] = "SAN JUAN"; h[74] = "PR"; h[6] = "00901";
+                Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory;
+                string xml = System.IO.Path.Combine(r.Servidor, "xlm123456789.xml");
+                var x = new Garmebex.ClassXLMLARGA { Servidor = r.Servidor };
+                Assert.True(x.Guarda_FormaLargaxlm(xml, "c1", h), x.listaqerrores);
+                Assert.True(x.Valida_FormaLargaxlm(xml), x.listaqerrores);
+                string texto = System.IO.File.ReadAllText(xml);
+                Assert.Contains("<Stm26_Reg_Total>350</Stm26_Reg_Total>", texto);
+                Assert.Contains("<Stm26_ABT_Total>350</Stm26_ABT_Total>", texto);
+            }
+        }
     }
 }
