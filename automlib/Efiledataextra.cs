@@ -67,7 +67,6 @@ namespace automlib
         public string TSoftwareIdm { get { return Valor("TSoftwareIdm"); } set { valores["TSoftwareIdm"] = value ?? ""; } }
         public string CantidadaReintNeto { get { return Valor("CantidadaReintNeto"); } set { valores["CantidadaReintNeto"] = value ?? ""; } }
         public string CantidadaReintBruto { get { return Valor("CantidadaReintBruto"); } set { valores["CantidadaReintBruto"] = value ?? ""; } }
-        public string BalancependdePago { get { return Valor("BalancependdePago"); } set { valores["BalancependdePago"] = value ?? ""; } }
         public string ContribucionDeterminada { get { return Valor("ContribucionDeterminada"); } set { valores["ContribucionDeterminada"] = value ?? ""; } }
         public string DeudaContributiva { get { return Valor("DeudaContributiva"); } set { valores["DeudaContributiva"] = value ?? ""; } }
         public string pagoaefectuarElectr { get { return Valor("pagoaefectuarElectr"); } set { valores["pagoaefectuarElectr"] = value ?? ""; } }
@@ -91,6 +90,7 @@ namespace automlib
         public string Nombreusuario { get { return USUARIO; } set { USUARIO = value; } }
         public string Contrasena { get { return PALABRA_CLAVE; } set { PALABRA_CLAVE = value; } }
         public string C65antidadaReintBruto { get { return CantidadaReintBruto; } set { CantidadaReintBruto = value; } }
+        public string BalancependdePago { get { return DeudaContributiva; } set { DeudaContributiva = value; } }
 
         /// <summary>Saves the record; touches no control, so it may run on a worker thread.</summary>
         public void guarda()

@@ -79,10 +79,10 @@ Public Class EfileTests
         Assert.True(Control(Of Button)(f, "Button7").Visible)
         Assert.False(String.IsNullOrEmpty(WSProcessTransactionT.AuthHeaderValue.SessionKey))
 
-        ' The program's long-form writer writes the return as saved, net refund 1,350 on line 73;
+        ' The program's long-form writer writes the return as saved, balance due 5,571 on line 74;
         ' sending it directly (Button1) puts the stand-in's receipt and date in the e-filing record
         ' and the confirmation PDF goes to the reader to print.
-        GuardaPlanilla("c1", 73, "1,350")
+        GuardaPlanilla("c1", 74, "5,571")
         Assert.True(xL.Guarda_FormaLargaxlm("xlm123456789.xml", "c1", heading))
         Clic(f, "Button1_Click")
         Assert.Equal("Enviada Correctamente OK", Control(Of TextBox)(f, "textBox3").Text)
@@ -103,16 +103,17 @@ Public Class EfileTests
         codigoerr1(MyResponseT.ResponseCode)
         Assert.Contains("ya existe una planilla radicada", mensage2)
 
-        ' Look the confirmation up (provider login + GetTaxFormConfirmationNumber).
+        ' Look the confirmation up (provider login + GetTaxFormConfirmationNumber). The return
+        ' saved its balance due in the client's e-filing record; the lookup, as it opens, fills
+        ' DEUDA from it, thousands comma and all, and searches with what it filled.
+        efs.DeudaContributiva = "5,571"
+        efs.guarda()
+        efs = New automlib.Efiledataextra(ModuleEF.Servidor, "c1")
         versionpruevaHacienda = False
         Queacerdespues = 9
         Dim b As New Formrecuperarconfirm2a
-        Control(Of TextBox)(b, "txtYear").Text = "2021"
-        Control(Of TextBox)(b, "txtSSN").Text = "123-45-6789"
-        Control(Of TextBox)(b, "txtPayerName").Text = "JUAN A DEL PUEBLO RIVERA"
-        ' The refund as the return shows it, with its thousands comma.
-        Control(Of TextBox)(b, "txtRefund").Text = "1,350"
-        Control(Of TextBox)(b, "txtBalDue").Text = "0"
+        b.Show()
+        Assert.Equal("5,571", Control(Of TextBox)(b, "txtBalDue").Text)
         Clic(b, "Button1_Click")
         Espera(Function() Control(Of TextBox)(b, "TextBox1").Text <> "")
         Assert.Equal(recibo, Control(Of TextBox)(b, "TextBox1").Text)
@@ -120,7 +121,7 @@ Public Class EfileTests
         Assert.Equal(1, efs.EfileConfirmado)
 
         ' A value that does not match what was filed: -2100 in the boxes.
-        Control(Of TextBox)(b, "txtRefund").Text = "1,351"
+        Control(Of TextBox)(b, "txtBalDue").Text = "5,572"
         Clic(b, "Button1_Click")
         Espera(Function() Control(Of TextBox)(b, "TextBox1").Text <> "")
         Assert.StartsWith("Error -2100", Control(Of TextBox)(b, "TextBox1").Text)
