@@ -268,7 +268,7 @@ namespace tormetra
             // Result flag. Every data check that fails sets it to false, and nothing sets it back
             // to true.
             bool data1040irsdsp = true;
-            
+            System.Xml.XmlWriter writer = null;
 
             try
             {
@@ -346,18 +346,18 @@ namespace tormetra
                     estadopersonalfinalano = "3";
                 }
 
-                // The schedules read into data1040schedulAdatos, data1040schedulBdatos and
-                // data1040schedulCdatos have no null fallback. Their indexing would throw if a
-                // record is missing.
-                data1040schedulAdatos = c.BinRecordLectorI(clienteid + Forma10402, Servidor);
-                data1040schedulEdatos = c.BinRecordLectorI(clienteid + Forma10402C, Servidor);
                 // Missing schedule records fall back to the shared empty array, so their amounts
                 // read as "" and their groups are skipped.
+                data1040schedulAdatos = c.BinRecordLectorI(clienteid + Forma10402, Servidor);
+                if (data1040schedulAdatos == null) data1040schedulAdatos = nulstring;
+                data1040schedulEdatos = c.BinRecordLectorI(clienteid + Forma10402C, Servidor);
                 if (data1040schedulEdatos == null) data1040schedulEdatos = nulstring;
                 data1040schedulBdatos = c.BinRecordLectorI(clienteid + Forma10403, Servidor);
+                if (data1040schedulBdatos == null) data1040schedulBdatos = nulstring;
                 data1040schedulEdatosCony =c.BinRecordLectorI(clienteid + Forma10403C, Servidor);
                 if (data1040schedulEdatosCony == null) data1040schedulEdatosCony = nulstring;
                 data1040schedulCdatos = c.BinRecordLectorI(clienteid + Forma10404, Servidor);
+                if (data1040schedulCdatos == null) data1040schedulCdatos = nulstring;
                 data1040schedulDdatos = c.BinRecordLectorI(clienteid + Forma10404C, Servidor);
                 if (data1040schedulDdatos == null) data1040schedulDdatos = nulstring;
                 // The converted value is not kept.
@@ -386,7 +386,7 @@ namespace tormetra
                 // Line breaks inside values are written as-is, not normalized or entitized.
                 settings.NewLineHandling = NewLineHandling.None;
 
-                System.Xml.XmlWriter writer = System.Xml.XmlWriter.Create(achivoaguardar,settings );
+                writer = System.Xml.XmlWriter.Create(achivoaguardar,settings );
 
 
                 // The efile namespace is both the default namespace and the "efile" prefix. Every
@@ -724,6 +724,7 @@ namespace tormetra
                 }
                 else
                 {
+                    clave = heding[1]+heding[25];
                     if (clave.Trim() != "")
                     writer.WriteElementString("ForeignPhoneNum", clave);
                 }
@@ -857,8 +858,7 @@ namespace tormetra
 
                     if (Chekepago)
                     {
-                        if (clave != "")
-                            writer.WriteElementString("CheckCd", "Check");
+                        writer.WriteElementString("CheckCd", "Check");
                     }
                     else
                     {
@@ -900,6 +900,7 @@ namespace tormetra
                     }
                     else
                     {
+                        clave = heding[2] + heding[26];
                         if (clave != "")
                         writer.WriteElementString("ForeignCellPhoneNum", clave);
                     }
@@ -1402,17 +1403,18 @@ namespace tormetra
 
                 string Datagenerales5 = "";
                 string[] Datagenerales4 = c.BinRecordLectorI(clienteid + base.Forma8867, Servidor);
-                // The 8867 id is set only when its record exists. The IRS8867 block itself does
-                // not check for null.
+                // The 8867 id is set only when its record exists. Without the record the IRS8867
+                // block reads the empty array, so its questions count as unanswered.
                 if (Datagenerales4 != null)
                 {
                     Datagenerales5 = "datasForma8867IDnombre";
                 }
 
                 writer.WriteStartElement("ReturnData");
-                // documentCnt counts the W2 documents plus one for the main form. The 8867
-                // document is not included.
+                // documentCnt counts the W2 documents plus one for the main form, and one for
+                // the 8867 document written for preparer type "2".
                 con3 = con3 + 1;
+                if (TipopreparadorEsp1ind2 == "2") con3 = con3 + 1;
                 writer.WriteAttributeString("documentCnt", c.Formatint2(con3.ToString()));
 
                 writer.WriteStartElement("IRS1040SSPR");
@@ -3323,7 +3325,7 @@ namespace tormetra
                 {
                     writer.WriteStartElement("ProfitLossFromBusiness");
 
-                    if (ert31xx)
+                    if (!ert31xx)
                     {
                         clave = heding[43] + " " + heding[59] + " " + heding[44] + " " + heding[45];
                     }
@@ -3344,7 +3346,7 @@ namespace tormetra
                         writer.WriteElementString("ProprietorNm", clave);
                     }
 
-                    if (ert31xx)
+                    if (!ert31xx)
                     {
                         clave = heding[46];
                     }
@@ -3955,7 +3957,7 @@ namespace tormetra
 
                 writer.WriteStartElement("SelfEmploymentTaxGrp");
 
-                if (ert31xx)
+                if (!ert31xx)
                 {
                     clave = heding[43] + " " + heding[59] + " " + heding[44] + " " + heding[45];
                 }
@@ -3977,7 +3979,7 @@ namespace tormetra
 
                 clave = "";
 
-                if (ert31xx)
+                if (!ert31xx)
                 {
                     clave = heding[46];
                 }
@@ -4241,8 +4243,9 @@ namespace tormetra
                             nui = nui + 1;
 
                             // Slot 151 picks the primary's name control and slot 152 the spouse's,
-                            // with 152 winning when both are set. With neither set, clave keeps
-                            // whatever it last held.
+                            // with 152 winning when both are set. With neither set, the W2 is the
+                            // primary's.
+                            clave = IRSNumerodeControlNombre;
                             if (data94Lista[nui2 + 151] == "1")
                             {
                                 clave = IRSNumerodeControlNombre;
@@ -4542,12 +4545,11 @@ namespace tormetra
                     }
                 }
 
-                // The due-diligence form IRS8867 is written only for preparer type "2". It indexes
-                // the 8867 record without a null check.
+                // The due-diligence form IRS8867 is written only for preparer type "2".
                 if (TipopreparadorEsp1ind2 == "2")
                 {
                     int digit22 = 0;
-                    string[] data1040h8867 = Datagenerales4;
+                    string[] data1040h8867 = Datagenerales4 ?? nulstring;
                     writer.WriteStartElement("IRS8867");
                     writer.WriteAttributeString("documentName", "IRS8867");
                     writer.WriteAttributeString("documentId", Datagenerales5);
@@ -5015,6 +5017,7 @@ namespace tormetra
             }
             catch (Exception e)
             {
+                if (writer != null) writer.Close();
                 data1040irsdsp = false;
 
                 listadeerrores.Add("ERROR");

@@ -154,6 +154,53 @@ namespace TributaTests
         }
 
         [Fact]
+        public void Guarda1040JointReturnWithOnlySpouseSchedulesCheckPaymentAnd8867()
+        {
+            using (var r = new Registros())
+            {
+                string[] setup = Vacio(40);
+                setup[1] = "JOSE"; setup[6] = "PEREZ"; setup[18] = "P01234567";
+                string[] cb = Vacio(40);
+                cb[2] = "1"; cb[5] = "1";
+                string[] negocio = Vacio(70), pago = Vacio(60), f8867 = Vacio(110);
+                negocio[60] = "5,000"; negocio[15] = "8,000"; pago[51] = "1";
+                foreach (int i in new[] { 1, 3, 5, 7, 9 }) f8867[i] = "1";
+                r.Guarda(Cliente + "Forma1040", Vacio(70));
+                r.Guarda(Cliente + "Forma1040cb", cb);
+                r.Guarda(Cliente + "Forma10403C", negocio);
+                r.Guarda(Cliente + "Forma10404C", Vacio(70));
+                r.Guarda(Cliente + "Forma1040v", pago);
+                r.Guarda(Cliente + "Forma8867", f8867);
+                string[] w2 = Vacio(160);
+                w2[0] = "separador"; w2[1] = "581-11-2222"; w2[42] = "ACME";
+                r.c.encripta = true;
+                r.Guarda(Cliente + "W2data", w2);
+                r.c.encripta = false;
+
+                var x = new ClassXLM
+                {
+                    Servidor = r.Servidor, TipopreparadorEsp1ind2 = "2", Planillaconpago = true,
+                    IRSNumerodeControlNombre = "RUIZ", IRSNumerodeControlNombreConyu = "LUGO"
+                };
+                string salida = Path.Combine(r.Servidor, "1040.xml");
+                bool bien;
+                using (new Setup(setup))
+                    bien = x.Guarda_1040(salida, Heading(), Cliente, 0, "SUB1", "123456", "2021");
+
+                // The primary has no farm, business or SE record; the blank phone leaves the check code in.
+                Assert.True(bien, string.Join("\n", x.listadeerrores.Cast<string>()));
+                XDocument d = XDocument.Load(salida);
+                Assert.Equal("Check", V(d, "CheckCd"));
+                XElement negocioXml = d.Descendants(Irs + "ProfitLossFromBusiness").Single();
+                Assert.Equal(new[] { "LUIS LUGO", "581334444" }, new[] { V(negocioXml, "ProprietorNm"), V(negocioXml, "SSN") });
+                Assert.Equal(new[] { "581112222", "581334444" }, d.Descendants(Irs + "SelfEmploymentTaxGrp").Select(g => V(g, "SSN")));
+                Assert.Equal("RUI", V(d, "EmployeeNameControlTxt"));
+                Assert.Single(d.Descendants(Irs + "IRS8867"));
+                Assert.Equal("3", d.Descendants(Irs + "ReturnData").First().Attribute("documentCnt").Value);
+            }
+        }
+
+        [Fact]
         public void SumitionmanifestTakesPeriodAndTinFromHeading()
         {
             using (var r = new Registros())
