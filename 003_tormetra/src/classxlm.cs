@@ -5110,6 +5110,8 @@ namespace tormetra
         /// </summary>
         public bool Guarda_94xlm(string achivoaguardar, string[] data, string[] CompanyData, int planilla,string[] data2)
        {
+           System.IO.StreamWriter writerr = null;
+           System.Xml.XmlWriter writer2 = null;
            try
            {
             System.Xml.XmlWriterSettings settings = new System.Xml.XmlWriterSettings();
@@ -5166,7 +5168,9 @@ namespace tormetra
 
                 // The content location ties the origin manifest to the MIME part that carries the
                 // return data.
-                writer.WriteElementString("ItemReference", "contentLocation", locasionn);
+                writer.WriteStartElement("ItemReference");
+                writer.WriteAttributeString("contentLocation", locasionn);
+                writer.WriteEndElement();
 
 
 
@@ -5200,8 +5204,8 @@ namespace tormetra
             doc.XmlResolver = null;
             doc.Load(achivoaguardar);
             // Opened before the return data is written. It is filled in two steps and closed at
-            // the end.
-            System.IO.StreamWriter writerr = new System.IO.StreamWriter("3"+achivoaguardar + ".TXT");
+            // the end, or in the catch on a failure.
+            writerr = new System.IO.StreamWriter("3"+achivoaguardar + ".TXT");
             writerr.WriteLine("MIME-Version: 1.0");
             writerr.WriteLine("Content-Type: Multipart/Related; boundary=MIME94xBoundary; type=text/xml;");
             writerr.WriteLine("X-eFileRoutingCode: 94x");
@@ -5218,10 +5222,11 @@ namespace tormetra
             writerr.WriteLine("Content-Type: text/xml; charset=UTF-8");
             writerr.WriteLine("Content-Transfer-Encoding: 8bit");
             writerr.WriteLine("Content-Location: " + locasionn);
-            System.Xml.XmlWriter writer2 =System.Xml.XmlWriter.Create("1"+achivoaguardar, settings);
+            writer2 =System.Xml.XmlWriter.Create("1"+achivoaguardar, settings);
           
             writer2.WriteStartElement("ReturnData", "http://www.irs.gov/efile");
             writer2.WriteAttributeString("documentCount", "1");
+            writer2.WriteAttributeString("xmlns", "xsi", null, "http://www.w3.org/2001/XMLSchema-instance");
 
             // planilla 1 selects the 940-PR schema and form, and 2 selects the 941-PR.
             if (planilla == 1)
@@ -5234,9 +5239,6 @@ namespace tormetra
                 writer2.WriteAttributeString("xsi", "schemaLocation", null, "http://www.irs.gov/efile ReturnData941PR.xsd");
 
             }
-
-
-            writer2.WriteAttributeString("xmlns", "xsi", null, "http://www.w3.org/2001/XMLSchema-instance");
 
 
             writer2.WriteElementString("ContentLocation", locasionn);
@@ -5263,7 +5265,7 @@ namespace tormetra
             writer2.WriteEndElement();
 
             writer2.WriteElementString("SoftwareId", "00000000");
-            writer2.WriteElementString("ReturnType", "941PR");
+            writer2.WriteElementString("ReturnType", planilla == 1 ? "940PR" : "941PR");
 
             writer2.WriteStartElement("Business");
             writer2.WriteElementString("EIN", CompanyData[12]);
@@ -5985,6 +5987,8 @@ namespace tormetra
 
         catch (Exception e)
         {
+           if (writer2 != null) writer2.Close();
+           if (writerr != null) writerr.Close();
            c.trampa( e.Message);
             return false;
         }

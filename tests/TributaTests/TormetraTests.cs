@@ -371,8 +371,13 @@ namespace TributaTests
                 Assert.Contains("<NumberOfEmployees>12</NumberOfEmployees>", mime);
                 Assert.EndsWith("--MIME94xBoundary--", mime.TrimEnd());
 
+                XNamespace xsi = "http://www.w3.org/2001/XMLSchema-instance";
+                Assert.Equal("http://www.irs.gov/efile ReturnData941PR.xsd", (string)rd.Root.Attribute(xsi + "schemaLocation"));
+
                 x.Guarda_94xlm(nombre, data, empresa, 1, null);
-                XElement f940 = XDocument.Load(archivos[1]).Descendants(Irs + "IRS940PR").Single();
+                rd = XDocument.Load(archivos[1]);
+                Assert.Equal("http://www.irs.gov/efile ReturnData940PR.xsd", (string)rd.Root.Attribute(xsi + "schemaLocation"));
+                XElement f940 = rd.Descendants(Irs + "IRS940PR").Single();
                 Assert.Equal("12", V(f940, "SingleStateCode"));
                 Assert.Equal("33", V(f940, "BalanceDue"));
             }
