@@ -83,9 +83,9 @@ namespace tormetra
             }
             catch (Exception ex)
             {
-             // Any failure, from login, archive building or sending, ends up here with only its
-             // message shown. respuesta keeps whatever value it was last set to before the
-             // failure.
+             // Any failure, from login, archive building or sending, ends up here. respuesta
+             // takes its message, so no earlier status is left there.
+             respuesta = ex.Message;
              MessageBox.Show(ex.Message);
             }
         }

@@ -6523,6 +6523,7 @@ namespace tormetra
                 settings.ValidationEventHandler += new System.Xml.Schema.ValidationEventHandler(booksSettingsValidationEventHandler);
                 System.Xml.XmlReader reader = System.Xml.XmlReader.Create(strXMLDoc, settings);
                 while (reader.Read()) ;
+                reader.Close();
                 if (listaqerrores != "")
                 {
                     string ereror31 = listaqerrores;
