@@ -1028,8 +1028,7 @@ namespace TributaTipo1
 					textBox85.Text = "";
 				}
 				// Each contribution amount must be confirmed by the user. Declining clears the
-				// amount. Only the UPR fund triggers a recalculation with suma, so totals that
-				// depend on textBox71 or textBox70 are not recomputed here.
+				// amount and recalculates with suma, so the refund and balance saved follow.
 				if (c.tranformacadealong(textBox72.Text) > 0L && MessageBox.Show(this, "ESTA DE ACUERDO CON LA CANTIDAD APORTADA AL FONDO ESPECIAL PARA LA UPR", "TRIBUTA", MessageBoxButtons.YesNo) != DialogResult.Yes)
 				{
 					textBox72.Text = "";
@@ -1038,10 +1037,12 @@ namespace TributaTipo1
 				if (c.tranformacadealong(textBox71.Text) > 0L && MessageBox.Show(this, "ESTA DE ACUERDO CON LA CANTIDAD APORTADA AL FONDO ESPECIAL PARA EL ESTUARIO", "TRIBUTA", MessageBoxButtons.YesNo) != DialogResult.Yes)
 				{
 					textBox71.Text = "";
+					suma();
 				}
 				if (c.tranformacadealong(textBox70.Text) > 0L && MessageBox.Show(this, "ESTA DE ACUERDO CON LA CANTIDAD APORTADA A LA ESTIMADA", "TRIBUTA", MessageBoxButtons.YesNo) != DialogResult.Yes)
 				{
 					textBox70.Text = "";
+					suma();
 				}
 				// With Estadopersonalfinalano "2", if neither checkBox10 nor checkBox26 is
 				// checked, textBox11 and textBox2 are cleared.

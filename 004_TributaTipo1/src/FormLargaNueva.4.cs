@@ -81,9 +81,6 @@ namespace TributaTipo1
                     Otrosingresos += herramientas.tranformacadealong(textBox38.Text); // A27
                     Otrosingresos += herramientas.tranformacadealong(textBox31.Text);// ganacia por venta de negocio
                     Otrosingresos += herramientas.tranformacadealong(textBox283.Text); // 26-2020
-                    // textBox6 is part of this sum only in the dialog path; the silent path below
-                    // leaves it out, so the two paths can give schedule O different other-income
-                    // totals.
                     Otrosingresos += herramientas.tranformacadealong(textBox6.Text); // valor contable de las exenciones propiedades aqui ya esta restado el valor de dispuesto
                     Otrosingresos += herramientas.tranformacadealong(textBox293.Text); // line 29 otros income 
                     Otrosingresos += herramientas.tranformacadealong(textBox307.Text);// di videndo exenta  2020
@@ -198,6 +195,7 @@ namespace TributaTipo1
                         Otrosingresos += herramientas.tranformacadealong(textBox38.Text); // A27
                         Otrosingresos += herramientas.tranformacadealong(textBox31.Text);// ganacia por venta de negocio
                         Otrosingresos += herramientas.tranformacadealong(textBox283.Text); // 26-2020
+                        Otrosingresos += herramientas.tranformacadealong(textBox6.Text); // valor contable de las exenciones propiedades aqui ya esta restado el valor de dispuesto
                         Otrosingresos += herramientas.tranformacadealong(textBox293.Text); // line 29 otros income 
                         Otrosingresos += herramientas.tranformacadealong(textBox307.Text);// di videndo exenta  2020
                         if (herramientas.tranformacadealong(textBox16.Text) == herramientas.tranformacadealong(textBox36.Text))
@@ -383,10 +381,13 @@ namespace TributaTipo1
                             {
                                 marquitos.Medicoa142017Cont = true;
                             }
-                            // Unlike the dialog path, the spouse flag here ignores checkBox280 and
-                            // comes from Medicoa142017Yuge alone.
                             tarackytotal = 0;
                             if (Medicoa142017Yuge == true)
+                            {
+                                tarackytotal += 1;
+
+                            }
+                            if (checkBox280.Checked)
                             {
                                 tarackytotal += 1;
 
@@ -637,7 +638,7 @@ namespace TributaTipo1
 
                 if (calcularybloquesn != 0)
                 {
-                    anejoHHHH(false);
+                    anejoHHHH(true);
                     suma();
                     anejoaautomatico(true);
                     anejoieautomatico(true);
@@ -747,15 +748,14 @@ namespace TributaTipo1
                 }
 
                 Int64 salidaexpor = pasarelaH.ParaCoAnejoHIndividuoParteIIlínea12Contrib;
-                // Slot 22 of the credit arrays holds the line 12 amounts from schedule H. The
-                // arrays must have at least 23 elements, or the catch will report an exception
+                // Slot 22 of the credit arrays holds the line 12 amounts from schedule H: the
+                // taxpayer's in singresoscontryparaTrabajo, the spouse's in singresosconyuParacredit.
+                // The arrays must have at least 23 elements, or the catch will report an exception
                 // here.
-                singresosconyuParacredit[22] = pasarelaH.ParaCoAnejoHIndividuoParteIIlínea12Contrib.ToString();
+                singresoscontryparaTrabajo[22] = pasarelaH.ParaCoAnejoHIndividuoParteIIlínea12Contrib.ToString();
 
                 salidaexpor = pasarelaH.ParaCoAnejoHIndividuoParteIIlínea12Conyuge;
-                // The spouse amount goes into singresoscontryparaTrabajo, a different array from
-                // the one used for the taxpayer's amount.
-                singresoscontryparaTrabajo[22] = pasarelaH.ParaCoAnejoHIndividuoParteIIlínea12Conyuge.ToString();
+                singresosconyuParacredit[22] = pasarelaH.ParaCoAnejoHIndividuoParteIIlínea12Conyuge.ToString();
 
             }
             catch (Exception funtex)
@@ -944,21 +944,17 @@ namespace TributaTipo1
                         textBox14.Text = herramientas.FormatNumeroComayCent(anejofr.irasaportA.ToString(), 8);
                         textBox13.Text = herramientas.FormatNumeroComayCent(anejofr.totplanesgubA.ToString(), 8);
 
-                        // For status "1" in silent mode, miscellaneous income is the sum of three
-                        // columns (base, C and A), and qualified plan distributions are base plus
-                        // C.
+                        // For status "1" in silent mode, miscellaneous income and qualified plan
+                        // distributions are base plus C, the "both" column the dialog path reads.
                         sumaotrosprueba = anejofr.ingresomisel;
                         sumaotrosprueba += anejofr.ingresomiselC;
-                        sumaotrosprueba += anejofr.ingresomiselA;
                         sumaordenada = sumaotrosprueba;
 
                         sumaotrosprueba = anejofr.DistPlanCompedifyoRetiroCuali;
                         sumaotrosprueba += anejofr.DistPlanCompedifyoRetiroCualiC;
 
                         textBox55.Text = herramientas.FormatNumeroComayCent(sumaotrosprueba.ToString(), 8);
-                        // textBox283 gets the same amount as textBox55 here, while the other
-                        // branches fill it from the hurricane income.
-                        textBox283.Text = herramientas.FormatNumeroComayCent(sumaotrosprueba.ToString(), 8);
+                        textBox283.Text = herramientas.FormatNumeroComayCent(anejofr.anejofingresoHuracanA.ToString(), 8);
 
                     }
                     else

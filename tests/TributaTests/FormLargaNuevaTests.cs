@@ -264,6 +264,70 @@ namespace TributaTests
             }
         }
 
+        [Fact]
+        public void LosAnejosSilenciososLlevanLasLineasDeSusDialogos()
+        {
+            using (var r = new Registros())
+            {
+                // Schedule H: the contributor's entry (74 "1") and the spouse's (74 "2"), line 12 at 117.
+                string[] h = new string[342];
+                for (int i = 0; i < h.Length; i++) h[i] = "";
+                h[0] = h[171] = "separador"; h[77] = h[248] = "1";
+                h[150] = "RETIRO"; h[74] = "1"; h[117] = "5,000";
+                h[321] = "FEDERAL"; h[245] = "2"; h[288] = "2,000";
+                r.Guarda("c1AnejoHdatos", h);
+                // Schedule F: contributor, spouse, both by line; line 3 qualified plans, 4 hurricane, 5-7 miscellaneous.
+                r.Guarda("c1Anejo_F", "", "", "", "", "", "", "3,000", "700", "", "400", "100", "", "5,000", "1,000", "", "800", "0", "");
+                using (var f = Abrir(r))
+                {
+                    f.carga();
+                    Casilla(f, 97).Checked = true;
+                    Entrar(f, 16, "20,000");
+                    Entrar(f, 6, "40,000");
+                    // The exempt property value is schedule O's other income: 1% of 40,000.
+                    Llamar(f, "anejjOO", false);
+                    Assert.Equal("400", Caja(f, 49).Text);
+
+                    Llamar(f, "anejoHHHH", true);
+                    Assert.Equal("5000", Campo<string[]>(f, "singresoscontryparaTrabajo")[22]);
+                    Assert.Equal("2000", Campo<string[]>(f, "singresosconyuParacredit")[22]);
+
+                    Llamar(f, "anejoFautomatico", true);
+                    Assert.Equal("3,700", Caja(f, 55).Text);
+                    Assert.Equal("500", Caja(f, 283).Text);
+                    Assert.Equal("5,200", Caja(f, 21).Text);
+                }
+            }
+        }
+
+        [Fact]
+        public void AlCerrarSinLasAportacionesNoAceptadasElReintegroSeRecalcula()
+        {
+            using (var r = new Registros())
+            using (var f = Abrir(r))
+            using (var reloj = new Timer { Interval = 50 })
+            {
+                Casilla(f, 98).Checked = true;
+                Casilla(f, 20).Checked = true;
+                Entrar(f, 16, "30000");
+                Entrar(f, 54, "3,000");
+                Entrar(f, 70, "100");
+                Caja(f, 71).Text = "50";
+                // Each confirmation box is answered No.
+                reloj.Tick += (s, e) =>
+                {
+                    foreach (Form abierta in Application.OpenForms)
+                        if (abierta != f) { abierta.DialogResult = DialogResult.No; return; }
+                };
+                reloj.Start();
+                typeof(FormLargaNueva).GetField("rononeceO", Todo).SetValue(f, true);
+                Llamar(f, "FormLargaNueva_FormClosing", f, new FormClosingEventArgs(CloseReason.UserClosing, false));
+                string[] guardado = r.c.BinRecordLectorI("c1FLargaN", r.Servidor);
+                Assert.Equal("", guardado[70] + guardado[71]);
+                Assert.Equal("1,326", guardado[73]);
+            }
+        }
+
         /// <summary>
         /// Runs anejojjjj(false), as the schedule J link does; while its dialog is shown a timer
         /// does what the user would with it, then closes it.
