@@ -1090,6 +1090,7 @@ namespace TributaTipo1
 					pausar = true
 				};
 				formFavorEsperer.ShowDialog(this);
+				formFavorEsperer.Dispose();
 			}
 			// When Flagdecreditotrabajo is set, the close is cancelled and the work-credit screen
 			// is opened. The rest of this handler still runs, so the data is validated and saved

@@ -51,6 +51,7 @@ namespace TributaTipo1
                     this.AportacionesSistemasgubernamentalesPensionesORretiro7C = f487c.AportacionesSistemasgubernamentalesPensionesORretiro7C;
                     this.nesesitaDDDD = f487c.NecesitaanejoDDDD;
                     this.nesesitaf = f487c.nesesitaf;
+                    f487c.Dispose();
                 }
                 else
                 {
@@ -982,6 +983,7 @@ namespace TributaTipo1
                 {
                     anjf.Close();
                 }
+                anjf.Dispose();
             }
             catch (Exception ex)
             {
@@ -1111,6 +1113,7 @@ namespace TributaTipo1
                         {
                             anej9.Close();
                         }
+                        anej9.Dispose();
                         suma();
                     }
                     else
@@ -1162,6 +1165,7 @@ namespace TributaTipo1
                     {
                         anej9.Close();
                     }
+                    anej9.Dispose();
                     suma();
                 }
 

@@ -115,6 +115,7 @@ namespace TributaTipo1
 				long num = anejoQ.salidaparlarga1;
 				textBox27.Text = c.FormatNumeroComayCent(num.ToString(), 8);
 				textBox28.Text = c.FormatNumeroComayCent(anejoQ.textBox65.Text, 8);
+				anejoQ.Dispose();
 			}
 			catch (Exception)
 			{
@@ -564,8 +565,8 @@ namespace TributaTipo1
 		}
 
 		/// <summary>
-		/// The "no" box clears both flags and stops. Otherwise each flag is only ever set to true
-		/// here, never cleared, so an earlier true stays even after its box or text is emptied.
+		/// The "no" box clears both flags and stops. With the "yes" box, each flag follows its
+		/// own box and text, so it is cleared again when either is emptied.
 		/// </summary>
 		private void setealey142017()
 		{
@@ -581,9 +582,17 @@ namespace TributaTipo1
 				{
 					Medicoa142017Cont = true;
 				}
+				else
+				{
+					Medicoa142017Cont = false;
+				}
 				if (checkBox280.Checked && textBox282.Text.Length > 0)
 				{
 					Medicoa142017Yuge = true;
+				}
+				else
+				{
+					Medicoa142017Yuge = false;
 				}
 			}
 		}
@@ -715,6 +724,7 @@ namespace TributaTipo1
 				{
 					num2 += anejoX.salida2cy;
 				}
+				anejoX.Dispose();
 				// A zero total ticks the "no" box and turns the option off, and any positive total
 				// turns it on; a negative total changes neither.
 				if (num2 == 0L)
@@ -936,6 +946,7 @@ namespace TributaTipo1
 				{
 					aNEJO_CT.ShowDialog(this);
 					text = aNEJO_CT.Salidacreditotrab;
+					aNEJO_CT.Dispose();
 				}
 				// This box is only ever made visible here, never hidden again, so once shown it
 				// stays for the life of the form.
