@@ -37,8 +37,8 @@ namespace Garmebex
         /// <summary>
         /// Writes Statement4 from the record set clienteid + AnejDETA4 for contributor code
         /// contrybuyocony and anejo 1 or 3. Nothing is written when the read returns null or when
-        /// the first pass sums to zero or less. Any exception ends the method quietly, and there is
-        /// no return value to tell the caller.
+        /// the first pass sums to zero or less. Any exception is logged and thrown on to the
+        /// caller.
         /// </summary>
         protected internal void statement4(XmlWriter wlm, string numrecord, string clienteid, int anejo, string Anoa, string contrybuyocony)
         {
@@ -104,13 +104,12 @@ namespace Garmebex
                         // DSP marks the first entry of each record, and the fields follow at fixed
                         // offsets: 1 is the description, 2 the amount and 3 the key. Each DSP
                         // needs at least three entries after it, or the index throws and the catch
-                        // ends the method.
+                        // passes the error on.
                         if (DSP == vFormula[i])
                         {
                             if (CP == vFormula[i + 3])
                             {
                                 vConTotal = vConTotal + c.tranformacadealong(vFormula[i + 2]);
-                                vConTotal = vConTotal + c.tranformacadealong(vFormula[i + 3]);
                             }
                         }
 
@@ -129,12 +128,12 @@ namespace Garmebex
                         // Item on Form
                         wlm.WriteStartElement("Statement4");
 
-                        // This pass writes a Detail for every DSP record; it does not apply the CP
-                        // check that the gate used.
+                        // This pass writes a Detail for every DSP record with the same CP key the
+                        // gate used.
                         for (int i = 0; i < vFormula.Length; i++)
                         {
 
-                            if (DSP == vFormula[i])
+                            if (DSP == vFormula[i] && CP == vFormula[i + 3])
                             {
 
 
@@ -253,9 +252,9 @@ namespace Garmebex
                 }
 
             }
-            catch
+            catch (Exception ex)
             {
-
+                c.trampa(1, ex.Message); throw;
             }
 
         }
@@ -264,7 +263,7 @@ namespace Garmebex
         /// Writes ScheduleE1 from three record sets, clienteid + "1", "2" and "3" + AnejoE1, which
         /// become items A, B and C. A record counts only when its contributor (offset 12), record
         /// number (offset 11) and anejo (offset 13) all equal the arguments. Returns true only when
-        /// ScheduleE1 was written; false covers both no positive item and any exception.
+        /// ScheduleE1 was written; any exception is logged and thrown on to the caller.
         /// </summary>
         protected internal bool e1e1e1(XmlWriter wlm, string contribullente, string numeroderecordenjklm, string anejoqueletocajklm, string clienteid)
         {
@@ -406,9 +405,9 @@ namespace Garmebex
                 return vConBen;
 
             }
-            catch(Exception)
+            catch(Exception ex)
             {
-                return false;
+                c.trampa(1, ex.Message); throw;
             }
         }
 
@@ -416,7 +415,7 @@ namespace Garmebex
         /// Writes ScheduleE from six record sets, clienteid + "1" through "6" + AnejoE. Sets 1 to 5
         /// share one layout: the keys are at offsets 11 (record number), 12 (contributor) and 13
         /// (anejo), offset 6 goes to Column4 and offset 8 goes to Column6. Returns true only when
-        /// ScheduleE was written; false covers both no positive total and any exception.
+        /// ScheduleE was written; any exception is logged and thrown on to the caller.
         /// </summary>
         protected internal bool eee(XmlWriter wlm, string contribullente, string numeroderecordenjklm, string anejoqueletocajklm, string clienteid, string secuensia)
         {
@@ -655,9 +654,9 @@ namespace Garmebex
                 return vConBen;
 
             }
-            catch
+            catch (Exception ex)
             {
-                return false;
+                c.trampa(1, ex.Message); throw;
             }
         }
 
@@ -667,7 +666,8 @@ namespace Garmebex
         /// decides whether any offset-8 sum is positive, and the second writes the Details and
         /// rebuilds the totals. For the same arguments, its column totals equal the E_Col4 and
         /// E_Col6 items A to E that eee writes, because both read offsets 6 and 8 from the same
-        /// records.
+        /// records, less the assets whose type is two characters or fewer (their Detail has no
+        /// amounts).
         /// </summary>
         protected internal void statement17(XmlWriter wlm, string contribullente, string numeroderecordenjklm, string anejoqueletocajklm, string clienteid, string Anoa)
         {
@@ -860,10 +860,12 @@ namespace Garmebex
                                     // later read of this entry sees it trimmed.
                                     vFormula[i1 + 1] = vFormula[i1 + 1].Trim();
                                     wlm.WriteElementString("Stm17_TypeOfProperty", vFormula[i1 + 1]);
+                                    // A type of two characters or fewer closes its Detail with no
+                                    // amounts, and the next asset follows.
                                     if(vFormula[i1 + 1].Length <= 2)
                                     {
                                         wlm.WriteEndElement();
-                                        break;
+                                        continue;
                                     }
                                     
                                     string vFormula1 = "";
@@ -923,7 +925,7 @@ namespace Garmebex
                                     if (vFormula4[i1 + 1].Length <= 2)
                                     {
                                         wlm.WriteEndElement();
-                                        break;
+                                        continue;
                                     }
 
                                     string vFormula41 = "";
@@ -979,7 +981,7 @@ namespace Garmebex
                                     if (vFormula6[i1 + 1].Length <= 2)
                                     {
                                         wlm.WriteEndElement();
-                                        break;
+                                        continue;
                                     }
                                     string vFormula61 = "";
                                     vFormula61 = vFormula6[i1 + 3];
@@ -1035,7 +1037,7 @@ namespace Garmebex
                                     if (vFormula8[i1 + 1].Length <= 2)
                                     {
                                         wlm.WriteEndElement();
-                                        break;
+                                        continue;
                                     }
                                     string vFormula81 = "";
                                     vFormula81 = vFormula8[i1 + 3];
@@ -1090,7 +1092,7 @@ namespace Garmebex
                                     if (vFormula10[i1 + 1].Length <= 2)
                                     {
                                         wlm.WriteEndElement();
-                                        break;
+                                        continue;
                                     }
 
                                     string vFormula101 = "";
@@ -1155,7 +1157,7 @@ namespace Garmebex
                 }
 
             }
-            catch { }
+            catch (Exception ex) { c.trampa(1, ex.Message); throw; }
         }
     
     }

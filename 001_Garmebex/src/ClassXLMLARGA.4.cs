@@ -151,7 +151,7 @@ public partial class ClassXLMLARGA :Clasedata
 				wlm.WriteEndElement();
 				wlm.WriteEndElement();
 
-			}catch {}
+			}catch (System.Exception ex) { c.trampa(1, ex.Message); throw; }
 		}
 		// staement 25
 		protected internal void statement25(XmlWriter wlm,string clien,string Servidor,string anejoquellama,string numeroderecord,string aquienletoca,string singlestnicssdsd,string singlepercent)
@@ -214,7 +214,7 @@ public partial class ClassXLMLARGA :Clasedata
 					wlm.WriteEndElement();
 					wlm.WriteEndElement();
 				}
-			}catch {}
+			}catch (System.Exception ex) { c.trampa(1, ex.Message); throw; }
 		}
 		// staement 26
 		protected internal void statement26(XmlWriter wlm,string clien,string Servidor,string anejoquellama,string numeroderecord,string aquienletoca)
@@ -290,7 +290,7 @@ public partial class ClassXLMLARGA :Clasedata
 
 				}
 
-			}catch {}
+			}catch (System.Exception ex) { c.trampa(1, ex.Message); throw; }
 		}
 		// staement 27
 		protected internal void statement27(XmlWriter wlm,string clien,string Servidor,string anejoquellama,string numeroderecord,string aquienletoca)
@@ -372,7 +372,7 @@ public partial class ClassXLMLARGA :Clasedata
 
 				}
 
-			}catch {}
+			}catch (System.Exception ex) { c.trampa(1, ex.Message); throw; }
 		}
 
 		// staement 29
@@ -722,7 +722,7 @@ public partial class ClassXLMLARGA :Clasedata
 
 				}
 
-			}catch {}
+			}catch (System.Exception ex) { c.trampa(1, ex.Message); throw; }
 		}
 		public bool Valida_FormaLargaxlm(string achivoaguardar)
 		{

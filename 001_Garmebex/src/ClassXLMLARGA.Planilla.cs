@@ -24,7 +24,8 @@ namespace Garmebex
         /// <summary>
         /// Writes the return of clienteid to achivoaguardar. Returns false, and says why through
         /// c.trampa and listaqerrores, when the heading or the long-form record is missing, when no
-        /// personal status is ticked, or when the file cannot be written.
+        /// personal status is ticked, or when the file or one of its sections cannot be written (the
+        /// caller, Efile4's worker, shows listaqerrores; c.trampa only logs that error).
         /// </summary>
         public bool Guarda_FormaLargaxlm(string achivoaguardar, string clienteid, string[] heding)
         {
@@ -113,7 +114,7 @@ namespace Garmebex
             {
                 c.encripta = false;
                 listaqerrores = "NO SE PUDO GENERAR " + achivoaguardar + ": " + ex.Message;
-                c.trampa(listaqerrores);
+                c.trampa(1, listaqerrores);
                 return false;
             }
         }

@@ -5,8 +5,8 @@ namespace Garmebex
     public partial class ClassXLMLARGA : automlib.Clasedata
     {
         /// <summary>
-        /// Any exception ends the whole scan without a report, and elements already started stay
-        /// open on the writer, so one short record stops every record after it.
+        /// Any exception, such as a record shorter than the fixed offsets, is logged and thrown on
+        /// to Guarda_FormaLargaxlm, which returns false with the message in listaqerrores.
         /// </summary>
         protected internal void AnejoH(System.Xml.XmlWriter wlm, string[] datadeanejoh, string clienteid, string qeee,string[] heding)  
         {
@@ -584,7 +584,7 @@ namespace Garmebex
             }
 
 
-            catch { }
+            catch (Exception ex) { c.trampa(1, ex.Message); throw; }
         }
 
 

@@ -29,11 +29,15 @@ namespace TributaTests
             return h;
         }
 
-        /// <summary>Saves the long form (encrypted, as the return screen does) with status "3".</summary>
-        static void GuardaPlanilla(Registros r)
+        /// <summary>
+        /// Saves the long form (encrypted, as the return screen does) with status "3", or with the
+        /// given boxes ticked instead (97 joint, 111 CO).
+        /// </summary>
+        static void GuardaPlanilla(Registros r, params int[] casillas)
         {
             string[] larga = new string[500];
-            larga[6] = "52,000"; larga[84] = "JUAN DEL PUEBLO"; larga[98] = "1";
+            larga[6] = "52,000"; larga[84] = "JUAN DEL PUEBLO"; larga[98] = casillas.Length == 0 ? "1" : "";
+            foreach (int n in casillas) larga[n] = "1";
             r.c.encripta = true;
             r.Guarda("c1FLargaN", larga);
             r.c.encripta = false;
@@ -111,9 +115,11 @@ namespace TributaTests
             using (var r = new Registros())
             {
                 GuardaPlanilla(r);
-                string[] e = new string[14];
+                string[] e = new string[28];
                 e[0] = "separador"; e[1] = "AB"; e[3] = "01-01-20"; e[4] = "1000"; e[6] = "100"; e[7] = "5"; e[8] = "200";
                 e[11] = "1"; e[12] = "1"; e[13] = "k";
+                Array.Copy(e, 0, e, 14, 14);
+                e[15] = "EQUIPO";
                 r.Guarda("c11AnejoE", e);
                 string xml = Path.Combine(r.Servidor, "xlm123456789.xml");
                 ClassXLMLARGA x = Escritor(r);
@@ -121,8 +127,51 @@ namespace TributaTests
                 Assert.True(x.Guarda_FormaLargaxlm(xml, "c1", Encabezado()));
                 Assert.True(x.Valida_FormaLargaxlm(xml), x.listaqerrores);
                 XElement st17 = XDocument.Load(xml).Root.Element(ns + "Schedules").Element(ns + "Statement17");
-                Assert.Equal(new[] { "Detail", "Column4", "Column6" }, st17.Elements().Select(el => el.Name.LocalName));
+                Assert.Equal(new[] { "Detail", "Detail", "Column4", "Column6" }, st17.Elements().Select(el => el.Name.LocalName));
                 Assert.Equal(new[] { "Stm17_Item1", "Stm17_TypeOfProperty" }, st17.Element(ns + "Detail").Elements().Select(el => el.Name.LocalName));
+                // The asset after the short one is written too.
+                XElement equipo = st17.Elements(ns + "Detail").Last();
+                Assert.Equal("EQUIPO", (string)equipo.Element(ns + "Stm17_TypeOfProperty"));
+                Assert.Equal("2020-01-01", (string)equipo.Element(ns + "Stm17_DateAcquired"));
+                Assert.Equal("200", (string)st17.Element(ns + "Column6").Element(ns + "Stm17_Col6_Total1"));
+            }
+        }
+
+        [Fact]
+        public void EachStatement4TakesOnlyTheEntriesOfItsKey()
+        {
+            using (var r = new Registros())
+            {
+                GuardaPlanilla(r);
+                // Schedule 1, record 1: "100" for the taxpayer (key 113x1), "200" for the spouse (213x1).
+                r.Guarda("c1AnejDETA4", "separador", "INTERESES", "100", "113x1", "separador", "DIVIDENDOS", "200", "213x1");
+                string xml = Path.Combine(r.Servidor, "xlm123456789.xml");
+                ClassXLMLARGA x = Escritor(r);
+
+                Assert.True(x.Guarda_FormaLargaxlm(xml, "c1", Encabezado()));
+                XElement[] st4 = XDocument.Load(xml).Root.Element(ns + "Schedules").Elements(ns + "Statement4").ToArray();
+                Assert.Equal(new[] { "INTERESES", "DIVIDENDOS" }, st4.Select(s => (string)s.Element(ns + "Detail").Element(ns + "Stm4_Description")));
+                Assert.Equal(new[] { 1, 1 }, st4.Select(s => s.Elements(ns + "Detail").Count()));
+                Assert.Equal("100", (string)st4[0].Element(ns + "TaxpayerTotals").Element(ns + "Stm4_Txp_Total11"));
+                Assert.Equal("200", (string)st4[1].Element(ns + "SpouseTotals").Element(ns + "Stm4_Sps_Total11"));
+            }
+        }
+
+        [Fact]
+        public void ARecordShorterThanItsFieldsMakesTheWriterFail()
+        {
+            using (var r = new Registros())
+            {
+                GuardaPlanilla(r);
+                // A schedule H entry marked for the return (+77) that ends at +99, short of its fields.
+                string[] h = new string[100];
+                h[0] = "separador"; h[77] = "1";
+                r.Guarda("c1AnejoHdatos", h);
+                string xml = Path.Combine(r.Servidor, "xlm123456789.xml");
+                ClassXLMLARGA x = Escritor(r);
+
+                Assert.False(x.Guarda_FormaLargaxlm(xml, "c1", Encabezado()));
+                Assert.StartsWith("NO SE PUDO GENERAR ", x.listaqerrores);
             }
         }
     }
