@@ -21,13 +21,12 @@ namespace Garmebex
         protected internal void anejoR1(XmlWriter wlm, string clienteid, string Anoa, string estpes, bool TipoAnejCO,
             string[] datasr1, string contribuyentequeletoca, string[] heding, bool cotrue, string estadpers)
         {
-            // Any exception inside the block is swallowed after c.trampa shows the message. This
-            // includes an entry whose offsets reach past the end of datasr1. Elements already
-            // written stay in the writer, and any open elements are left unclosed.
+            // Any exception inside the block, such as an entry whose offsets reach past the end of
+            // datasr1, is thrown on to the caller after c.trampa shows the message.
             try//variables principales
             {
-                // "3" is handled in this branch as well. In Part 1 it takes entries of every
-                // owner, while Part 3 still requires an exact owner match.
+                // "3" is handled in this branch as well. In Parts 1 and 3 it takes entries of
+                // every owner.
                 if (contribuyentequeletoca != "2")
                 {
                     // ta[0] and ta[1] hold the Part 2 totals and ta[2] and ta[3] hold the Part 4
@@ -44,10 +43,8 @@ namespace Garmebex
                     #region schedule r
 
 
-                    // RT is declared outside the loop, so it is not reset for each entry. An entry
-                    // that matches none of the three markers keeps the type of the last matched
-                    // entry, or 0 if none has matched yet. RT is also not reset before the Part 3
-                    // loop starts.
+                    // RT is reset to 0 for each entry in both passes, so an entry that matches none
+                    // of the three markers is read as a K1 entry, never with the last entry's type.
                     int RT = 0;
                     // The scan runs over every index, including indexes that are themselves field
                     // values. A field that happens to equal DSP is therefore also treated as the
@@ -58,6 +55,7 @@ namespace Garmebex
                         // u + 239 for the kind and u + 280 for the K1 flag.
                         if (DSP == datasr1[u])
                         {
+                            RT = 0;
                             // The three checks run in order and a later match overwrites an
                             // earlier one. "480f" beats the flag at +280, which beats "CONDUCTO".
                             // For example, kind "CONDUCTO" together with flag "1" ends up as RT =
@@ -67,11 +65,10 @@ namespace Garmebex
                             if (datasr1[239 + u] == "480f") { RT = 3; }
 
                             // The owner code is read from +130 for conduit entries and from +100
-                            // for the others. With RT = 0 the value left from the previous entry
-                            // is compared instead.
+                            // for the others.
                             if (RT == 1) { Formato1 = datasr1[u + 130]; }
-                            if (RT == 2) { Formato1 = datasr1[u + 100]; }
-                            if (RT == 3) { Formato1 = datasr1[u + 122]; }
+                            if (RT == 2 || RT == 0) { Formato1 = datasr1[u + 100]; }
+                            if (RT == 3) { Formato1 = datasr1[u + 100]; }
 
                             // The owner must equal the requested owner, except that "3" accepts
                             // entries of every owner.
@@ -93,10 +90,9 @@ namespace Garmebex
                                 {
                                     wlm.WriteStartElement("PartnershipDetail");
 
-                                    // When RT is 0, A keeps its previous value, which is the
-                                    // "Taxpayer" or "Both" written above.
+                                    // An entry with no marker (RT 0) is a K1 entry.
                                     if (RT == 1) { A = "EC"; }
-                                    if (RT == 2) { A = "K1"; }
+                                    if (RT == 2 || RT == 0) { A = "K1"; }
                                     if (RT == 3) { A = "F"; }
                                     wlm.WriteElementString("R1_P1_FormType", A);//tipo de formato
 
@@ -282,15 +278,15 @@ namespace Garmebex
                     {
                         if (DSP == datasr1[uf])
                         {
+                            RT = 0;
                             if (datasr1[239 + uf] == "CONDUCTO") { RT = 1; }
                             if (datasr1[uf + 280] == "1") { RT = 2; }
                             if (datasr1[239 + uf] == "480f") { RT = 3; }
 
-                            // Unlike Part 1, only exact owner matches are taken here, so "3"
-                            // selects no entries unless an owner field actually contains "3". The
-                            // else branch also covers RT = 0.
+                            // As in Part 1, "3" takes entries of every owner. The else branch
+                            // also covers RT = 0.
                             if (RT == 1) { Formato1 = datasr1[uf + 130]; } else { Formato1 = datasr1[uf + 100]; }
-                            if (Formato1 == contribuyentequeletoca)
+                            if (Formato1 == contribuyentequeletoca || contribuyentequeletoca == "3")
                             {
                                 if (RT == 1)
                                 { Formato1 = datasr1[uf + 336]; }
@@ -303,7 +299,7 @@ namespace Garmebex
                                     wlm.WriteStartElement("CorpOfIndDetail");
                                     A = "Calendar";
                                     //PARTE 3
-                                    if (RT == 1) { Formato1 = datasr1[uf + 378]; } else { Formato1 = datasr1[uf + 279]; }
+                                    if (RT == 1) { Formato1 = datasr1[uf + 378]; } else { Formato1 = datasr1[uf + 278]; }
                                     if (Formato1 == "1") { A = "Fiscal"; }
                                     wlm.WriteElementString("R1_P3_YearType", A);//Type of taxable year end#// Report the income on a fiscal or calendar year basis.
 
@@ -476,7 +472,7 @@ namespace Garmebex
                         if (DSP == datasr1[uf])
                         {
                             // RT is declared inside the loop here, so it starts at 0 for every
-                            // entry, unlike in the taxpayer branch.
+                            // entry.
                             int RT = 0;
                             if (datasr1[239 + uf] == "CONDUCTO") { RT = 1; }
                             if (datasr1[uf + 280] == "1") { RT = 2; }
@@ -494,17 +490,14 @@ namespace Garmebex
                                 {
 
                                     wlm.WriteStartElement("PartnershipDetail");
-                                    // The form type is derived from the year-type field at
-                                    // +276/+376, not from the kind marker. It is "EC" for conduit
-                                    // entries and "K1" whenever that field is "1". Otherwise it
-                                    // keeps "Spouse" or the value left from the previous entry.
+                                    // The form type comes from the kind, as in the taxpayer
+                                    // branch: "EC" for conduit, "F" for 480f, "K1" otherwise.
                                     if (RT == 1)
                                     { Formato1 = datasr1[uf + 376]; } else { Formato1 = datasr1[uf + 276]; }
 
-                                    // A value of "1" at +376/+276 makes the form "K1" even for a
-                                    // conduit entry, because this check runs second.
                                     if (RT == 1) { A = "EC"; }
-                                    if (Formato1 == "1") { A = "K1"; }
+                                    if (RT == 2 || RT == 0) { A = "K1"; }
+                                    if (RT == 3) { A = "F"; }
                                     wlm.WriteElementString("R1Sps_P1_FormType", A);//tipo de formato
                                     A = "Calendar";
                                     //PARTE 1
@@ -538,9 +531,9 @@ namespace Garmebex
 
                                     if (RT == 1)
                                     { Formato1 = datasr1[uf + 303]; } else { Formato1 = datasr1[uf + 203]; }
-                                    // In this branch only, the control number goes through
-                                    // c.Formatint. The taxpayer branch writes it as a raw string.
-                                    wlm.WriteElementString("R1Sps_P1_ControlNo", c.Formatint(Formato1));//numero de control
+                                    // The control number is written as a raw string, as in the
+                                    // taxpayer branch.
+                                    wlm.WriteElementString("R1Sps_P1_ControlNo", Formato1);//numero de control
 
 
 
@@ -786,7 +779,7 @@ namespace Garmebex
                                     A = "Calendar";
                                     //PARTE 3
                                     if (RT == 1)
-                                    { Formato1 = datasr1[uf + 378]; } else { Formato1 = datasr1[uf + 279]; }
+                                    { Formato1 = datasr1[uf + 378]; } else { Formato1 = datasr1[uf + 278]; }
                                     if (Formato1 == "1") { A = "Fiscal"; }
                                     wlm.WriteElementString("R1Sps_P3_YearType", A);//tipo de ano
 
@@ -992,7 +985,7 @@ namespace Garmebex
                 }
 
             }
-            catch (Exception) { c.trampa("HUBO UN ERROR AL GENERAR EL DOCUMENTO DE RADICACION ELECTRONICA. \n\t FAVOR REVISITAR LAS DIFERENTES PAGINAS DE SU PLANILLA O BORRAR\n\t LA MISMA Y VOLVERLA A CREAR."); }
+            catch (Exception) { c.trampa("HUBO UN ERROR AL GENERAR EL DOCUMENTO DE RADICACION ELECTRONICA. \n\t FAVOR REVISITAR LAS DIFERENTES PAGINAS DE SU PLANILLA O BORRAR\n\t LA MISMA Y VOLVERLA A CREAR."); throw; }
         }
     }
 }

@@ -157,6 +157,70 @@ namespace TributaTests
             }
         }
 
+        /// <summary>A schedule R entry of 400 fields ("separador" first) with the given fields set.</summary>
+        static string[] EntradaR(params string[] campos)
+        {
+            string[] b = Enumerable.Repeat("", 400).ToArray();
+            b[0] = "separador";
+            for (int i = 0; i < campos.Length; i += 2) b[int.Parse(campos[i])] = campos[i + 1];
+            return b;
+        }
+
+        /// <summary>The Schedules element of the return written and checked with those boxes ticked.</summary>
+        static XElement Anejos(Registros r, params int[] casillas)
+        {
+            GuardaPlanilla(r, casillas);
+            string xml = Path.Combine(r.Servidor, "xlm123456789.xml");
+            ClassXLMLARGA x = Escritor(r);
+            Assert.True(x.Guarda_FormaLargaxlm(xml, "c1", Encabezado()), x.listaqerrores);
+            Assert.True(x.Valida_FormaLargaxlm(xml), x.listaqerrores);
+            return XDocument.Load(xml).Root.Element(ns + "Schedules");
+        }
+
+        static string Dato(XElement e, string nombre)
+        {
+            return (string)e.Element(ns + nombre);
+        }
+
+        [Fact]
+        public void ScheduleRReadsEachEntryByItsOwnKindAndOwner()
+        {
+            using (var r = new Registros())
+            {
+                // A conduit entry, then one with no kind marker (read as K1), both of the
+                // taxpayer; the second also has a part 3 corporation with a fiscal year (+278).
+                string[] conducto = EntradaR("239", "CONDUCTO", "130", "1", "301", "CONDUCTO UNO", "302", "66-1111111");
+                string[] sinmarca = EntradaR("100", "1", "201", "SIN MARCA", "202", "66-2222222",
+                    "235", "CORP DOS", "236", "66-2222222", "278", "1", "264", "700");
+                r.Guarda("c1AnejoR1datos", conducto.Concat(sinmarca).ToArray());
+
+                // A joint return without CO: one schedule for both spouses, parts 1 and 3 alike.
+                XElement r1 = Anejos(r, 97).Element(ns + "ScheduleR1");
+                XElement[] socios = r1.Elements(ns + "PartnershipDetail").ToArray();
+                Assert.Equal(new[] { "CONDUCTO UNO", "SIN MARCA" }, socios.Select(s => Dato(s, "R1_P1_Name")));
+                Assert.Equal(new[] { "EC", "K1" }, socios.Select(s => Dato(s, "R1_P1_FormType")));
+                XElement corp = r1.Element(ns + "CorpOfIndDetail");
+                Assert.Equal("CORP DOS", Dato(corp, "R1_P3_Name"));
+                Assert.Equal("Fiscal", Dato(corp, "R1_P3_YearType"));
+                Assert.Equal("700", Dato(r1.Element(ns + "Part4Totals"), "R1_P4_Item9"));
+
+                // 480.6F entries, owner at +100: the taxpayer's, then the spouse's without a control
+                // number; a joint return with CO writes a schedule for each.
+                string[] f1 = EntradaR("239", "480f", "100", "1", "201", "FONDO UNO", "202", "66-3333333");
+                string[] f2 = EntradaR("239", "480f", "100", "2", "201", "FONDO DOS", "202", "66-4444444", "276", "1");
+                r.Guarda("c1AnejoR1datos", f1.Concat(f2).ToArray());
+                XElement anejos = Anejos(r, 97, 111);
+                XElement f = anejos.Element(ns + "ScheduleR1").Element(ns + "PartnershipDetail");
+                Assert.Equal("FONDO UNO", Dato(f, "R1_P1_Name"));
+                Assert.Equal("F", Dato(f, "R1_P1_FormType"));
+                XElement fc = anejos.Element(ns + "ScheduleR1Spouse").Element(ns + "PartnershipDetail");
+                Assert.Equal("FONDO DOS", Dato(fc, "R1Sps_P1_Name"));
+                Assert.Equal("F", Dato(fc, "R1Sps_P1_FormType"));
+                Assert.Equal("Fiscal", Dato(fc, "R1Sps_P1_YearType"));
+                Assert.Equal("", Dato(fc, "R1Sps_P1_ControlNo"));
+            }
+        }
+
         [Fact]
         public void ARecordShorterThanItsFieldsMakesTheWriterFail()
         {
