@@ -168,17 +168,20 @@ Module ModuleEF
         Dim errgob As Integer
 
         Try
-            ' This reset runs before the Select, so every path except code 0 leaves mensage4
-            ' empty. That includes unknown codes and exceptions, so a "1" from an earlier call
-            ' cannot survive into this one.
+            ' These resets run before the Select, so every path except code 0 leaves mensage4
+            ' empty, and no text from an earlier call survives into this one: a code not listed
+            ' here, or one whose case sets only mensage1, shows the "Error # n" heading and
+            ' empty texts.
             mensage4 = ""
+            mensage1 = "Error # " + number
+            mensage2 = ""
+            mensage3 = ""
             ' Val skips blanks and stops at the first character it cannot read. For example, " -1
             ' 02" gives -102 and "-100x" gives -100. Text with no leading number gives 0, which
             ' takes the success branch. The Double that Val returns is rounded into an Integer,
             ' and a value outside the Integer range throws and ends in the Catch.
             errgob = Val(number)
-            ' There is no Case Else. A code not listed here leaves mensage1, mensage2 and mensage3
-            ' exactly as the previous call left them, and leaves mensage4 empty.
+            ' There is no Case Else: a code not listed here keeps the resets above.
             Select Case errgob
                 ' Code 0 is the only case that sets mensage4 to "1", and so it is the only success
                 ' signal this module produces.
@@ -191,9 +194,8 @@ Module ModuleEF
                     mensage1 = "OK prueba interna"
                     'no debe ser Exit sub   
                 Case 11
-                    ' Codes 10 and 11 set only mensage1. mensage2 and mensage3 keep whatever an
-                    ' earlier call wrote, and mensage4 stays empty, so callers cannot treat either
-                    ' code as success.
+                    ' Codes 10 and 11 set only mensage1. mensage2 and mensage3 stay empty, and
+                    ' mensage4 stays empty, so callers cannot treat either code as success.
                     mensage1 = "La coneccion esta fallando favor intente mas tarde"
 
                     'errors most important
@@ -666,9 +668,8 @@ Module ModuleEF
                     mensage3 = ""
                 Case -101
                     mensage1 = "Error # " + number
-                    ' This case does not assign mensage3, so the value from the previous call
-                    ' stays. -112601 and -112902 behave the same way.
                     mensage2 = "The user name or password is not valid."
+                    mensage3 = ""
                 Case -102
                     mensage1 = "Error # " + number
                     mensage2 = "Session has expired.."
@@ -695,18 +696,18 @@ Module ModuleEF
                     mensage3 = ""
                 Case -109
                     mensage1 = "Error # " + number
-                    mensage2 = "4200. / The 2014 taxable year refund information does not match the Treasury Department’s records. Verify the amount entered or you can contact the Department at (787) 622-0123. After selecting your language, press option 3, Individual Returns and then select option 9"
-                    mensage3 = "También, puede comunicarse con nuestro personal de apoyo técnico al (787) 725-4200."
+                    mensage2 = "The 2014 taxable year refund information does not match the Treasury Department’s records. Verify the amount entered or you can contact the Department at (787) 622-0123. After selecting your language, press option 3, Individual Returns and then select option 9. Also, you can contact our Help Desk at (787) 725-4200."
+                    mensage3 = ""
                 Case -110
                     mensage1 = "Error # " + number
-                    mensage2 = "Contribución determinada del año contributivo 2014 no coincide con los récords del Departamento de Hacienda. Verifique la cantidad que entró o puede comunicarse con el Departamento al (787) 622-0123. Luego de seleccionar su lenguaje, oprima la opción 3, Planillas de Individuos y después seleccione la opción 9. También puede comunicarse con "
+                    mensage2 = "The 2014 taxable year tax determined does not match the Treasury Department’s records. Verify the amount entered or you can contact the Department at (787) 622-0123. After selecting your language, press option 3, Individual Returns and then select option 9. Also, you can contact our Help Desk at (787) 725-4200."
                     mensage3 = ""
                 Case -111
                     mensage1 = "Error # " + number
                     mensage2 = "Taxpayer SSN or name does not match the Treasury Department’s records. Verify the information entered or you can contact the Department at (787) 622-0123. After selecting your language, press option 3, Individual Returns and then select option 9. Also, you can contact our Help Desk at (787) 725-4200. "
                     mensage3 = ""
-                ' Spanish callers get no message for -113 or -117, because codigoerr1 has no case
-                ' for them.
+                ' Spanish callers get only the code heading for -113 or -117, because codigoerr1
+                ' has no case for them.
                 Case -113
                     mensage1 = "Error # " + number
                     mensage2 = "According to the Treasury Department() 's records, a tax return has already been electronically filed for the taxpayer. To validate this information, you may contact our Help Desk at (787) 725-4200."
@@ -800,8 +801,8 @@ Module ModuleEF
                     mensage1 = "Error # " + number
                     mensage2 = "The information required to create the Virtual Collections Office user was sent incorrectly. Please contact your program provider"
                     mensage3 = ""
-                ' Only this table handles -2100 to -2102. In codigoerr1 these codes fall through
-                ' without changing any message.
+                ' Only this table handles -2100 to -2102. In codigoerr1 these codes show only the
+                ' code heading.
                 Case -2100
                     mensage1 = "Error # " + number
                     mensage2 = "The return was received by the Department of Treasury, but the Confirmation Number cannot be provided. To obtain a copy of your return, access the Virtual Collections Office: https://colecturia.hacienda.gobierno.pr/Portal and use the registered (created) user name and password. Then select Services and Copy of Returns Filed Electronically. If you have any problems you can contact the Department at (787) 622-0123. After selecting your language, press option 3, Individual Returns and then select option 9. "
@@ -889,6 +890,7 @@ Module ModuleEF
                 Case -112601
                     mensage1 = "Error # " + number
                     mensage2 = "We are experiencing technical problems.Please, try again. If this error message continues, please notify it by e-mail at techsupport@hacienda.gobierno.pr. Include the error code number, the day and the time you receive it."
+                    mensage3 = ""
                 Case -112602
                     mensage1 = "Error # " + number
                     mensage2 = "We are experiencing technical problems.Please, try again. If this error message continues, please notify it by e-mail at techsupport@hacienda.gobierno.pr. Include the error code number, the day and the time you receive it."
@@ -908,6 +910,7 @@ Module ModuleEF
                 Case -112902
                     mensage1 = "Error # " + number
                     mensage2 = "We are experiencing technical problems.Please, try again. If this error message continues, please notify it by e-mail at techsupport@hacienda.gobierno.pr. Include the error code number, the day and the time you receive it."
+                    mensage3 = ""
 
                 Case -112903
                     mensage1 = "Error # " + number

@@ -182,9 +182,9 @@ Public Class EfileTests
         codigoerr1("-903")
         Assert.Contains("ya existe en Colecturía Virtual", mensage2)
         Assert.Equal("", mensage4)
-        ' -2100 is only in the English table: the Spanish one leaves the messages as they were.
+        ' -2100 is only in the English table: the Spanish one shows only the code heading.
         codigoerr1("-2100")
-        Assert.Equal("Error # -903", mensage1)
+        Assert.Equal("Error # -2100", mensage1)
         codigoerrEN("-2100")
         Assert.Equal("Error # -2100", mensage1)
         Assert.Equal("XLM submitted not equal to original filed", mensage3)
