@@ -151,7 +151,7 @@ Partial Public Class efile25
 
                     res = i5.Launch()
                 Else
-                    MsgBox("Error = Es posible que el acrobat reader\n tenga el anejo " & pfile.pdf_generado & " abierto, \n verificar y intentar de nuevo.??")
+                    MsgBox("Error = Es posible que el acrobat reader" & vbCrLf & " tenga el anejo " & pfile.pdf_generado & " abierto, " & vbCrLf & " verificar y intentar de nuevo.??")
 
                 End If
 
@@ -228,7 +228,7 @@ Partial Public Class efile25
                 TextBox4.Text = ""
             Else
                 ' This button is hidden in the designer. It saves the typed values first, then
-                ' marks the next run as a PIN registration only when both password boxes match.
+                ' sends a PIN registration only when both password boxes match.
                 If textBox2.Text = textBox3.Text Then
                     Application.DoEvents()
                     ConPinuno = 1
@@ -237,6 +237,8 @@ Partial Public Class efile25
                     progress.Visible = True
                     progress.Maximum = 100
                     progress.Value = 0
+                    Timer.Start()
+                    worker.RunWorkerAsync()
                 Else
                     MsgBox("Clave Escrita incorrectamente.")
                 End If
@@ -326,6 +328,7 @@ Partial Public Class efile25
             worker1.ReportProgress(10)
             respo = New pr.gobierno.hacienda.hws.Response
             respoT = New WebReferenceTest.Response
+            forerrorlog = False
             ' versionpruevaHacienda picks the proxy. True uses WSProcessTransactionT with the
             ' T-suffixed request objects and WebReferenceTest.Response; False uses
             ' WSProcessTransaction with hws.Response. A field changed in one branch needs the same
@@ -474,6 +477,8 @@ Partial Public Class efile25
                 Case False
 
                     If ConPinuno = 1 Then
+                        userpininfo.SecurityQuestion = TextBox10.Text
+                        userpininfo.SecurityQuestionAnswer = TextBox11.Text
                         userpininfo.Name = heading(24).Trim
                         userpininfo.LastName = heading(22)
                         userpininfo.SecondLastName = heading(29)
@@ -598,11 +603,13 @@ Partial Public Class efile25
 
             End Select
         Catch ex As Exception
-            ' Exceptions from the call end here. RunWorkerCompleted still runs and shows whatever
-            ' mensage1 to mensage3 hold.
+            ' Exceptions from the call end here: they are logged and recorded as code 11, so
+            ' RunWorkerCompleted shows a failed connection.
             Timer.Stop()
             i1 = 0
             i2 = 0
+            codigoerr(11)
+            cc.trampa(1, ex.Message)
         End Try
     End Sub
     Private Sub worker_ProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles worker.ProgressChanged

@@ -15,8 +15,8 @@ Public Class EfileTests
     End Sub
 
     ''' <summary>efile25: fills the screen, presses ENVIAR REGISTRACION and waits for the answer.</summary>
-    Private Function Registra(ByVal usuario As String) As efile25
-        Dim f As New efile25
+    Private Function Registra(ByVal usuario As String, Optional ByVal f As efile25 = Nothing) As efile25
+        If f Is Nothing Then f = New efile25
         Control(Of TextBox)(f, "textBox1").Text = usuario
         Control(Of TextBox)(f, "textBox2").Text = "clave12345"
         Control(Of TextBox)(f, "TextBox8").Text = "1200"
@@ -66,11 +66,24 @@ Public Class EfileTests
         Assert.Equal(Control(Of TextBox)(r, "TextBox6").Text, efs.ConfirmaElUsUario)
         r.Dispose()
 
+        ' No answer from the service: the screen shows the failure, not the earlier success.
+        Dim url As String = WSProcessTransactionT.Url
+        WSProcessTransactionT.Url = "http://127.0.0.1:1/"
+        Dim r3 As efile25 = Registra("juanpueblo2")
+        WSProcessTransactionT.Url = url
+        Assert.Equal("La coneccion esta fallando favor intente mas tarde", Control(Of TextBox)(r3, "TextBox4").Text)
+        Assert.Equal("", Control(Of TextBox)(r3, "TextBox5").Text)
+        r3.Dispose()
+
         ' The same user name again: -1001, shown in the boxes, the record keeps the code.
         Dim r2 As efile25 = Registra("juanpueblo")
         Assert.Equal("Error # -1001", Control(Of TextBox)(r2, "TextBox4").Text)
         Assert.Contains("Nombre de Usuario", Control(Of TextBox)(r2, "TextBox5").Text)
         Assert.Equal("-1001", efs.DATAD6)
+        ' Another name on the same screen: registered, and IMPRIMIR makes the PDF again.
+        Registra("juanpueblo3", r2)
+        Assert.Equal("EL USUARIO HA SIDO REGISTRADO EXITOSAMENTE", Control(Of TextBox)(r2, "TextBox4").Text)
+        Assert.False(Control(Of Boolean)(r2, "forerrorlog"))
         r2.Dispose()
 
         ' Log in: the yellow button shows, the test proxy carries the session.
