@@ -227,7 +227,7 @@ Public Class Efile4
                     Dim Launcher As New automlib.lasador_de_programas(XJ1, direcwin, True, "")
                     abri = Launcher.Launch
                 Else
-                    MsgBox("Error = Es posible que el acrobat reader" & vbCrLf & " tenga el anejo " & nueva.pdf_generado & " abierto, \n verificar y intentar de nuevo.??", MsgBoxStyle.OkOnly)
+                    MsgBox("Error = Es posible que el acrobat reader" & vbCrLf & " tenga el anejo " & nueva.pdf_generado & " abierto, " & vbCrLf & " verificar y intentar de nuevo.??", MsgBoxStyle.OkOnly)
                 End If
             End If
         Catch ex As Exception
@@ -329,6 +329,7 @@ Public Class Efile4
             ' saves the failure and shows the summary box; the login counts as failed.
             flaglogeado = False
             logeartruefalseno = False
+            werror = True
             codigoerr("11")
             cc.trampa(1, ex.Message)
             Exit Sub

@@ -20,6 +20,8 @@ Public Class Formrecuperarconfirm2a
 
 
         Try
+            ' A click while a lookup is still running is ignored, so that lookup keeps its inputs.
+            If BackgroundWorker1.IsBusy Then Exit Sub
 
             ' Inputs are copied into fields here on the UI thread because DoWork runs on a worker
             ' thread and reads only these fields, not the controls.
@@ -122,7 +124,7 @@ Public Class Formrecuperarconfirm2a
                 Else
                     MyResponseT = New WebReferenceTest.Response With {.ResponseCode = CStr(ServiceTiketT.ResponseCode)}
                 End If
-                If Val(MyResponseT.ResponseCode) = 0 Then
+                If MyResponseT.ResponseCode IsNot Nothing AndAlso Val(MyResponseT.ResponseCode) = 0 Then
                     texto1 = MyResponseT.ReceiptNumber
                     efs.Eileconfirmacionnum = MyResponseT.ReceiptNumber
                     efs.EFFechaHoradeRadicacion = MyResponseT.ResponseMessage.ToString
@@ -241,7 +243,7 @@ Public Class Formrecuperarconfirm2a
                 Else
                     MyResponse = New Response With {.ResponseCode = CStr(ServiceTiket.ResponseCode)}
                 End If
-                If Val(MyResponse.ResponseCode) = 0 Then
+                If MyResponse.ResponseCode IsNot Nothing AndAlso Val(MyResponse.ResponseCode) = 0 Then
                     texto1 = MyResponse.ReceiptNumber
                     efs.Eileconfirmacionnum = MyResponse.ReceiptNumber
                     efs.EFFechaHoradeRadicacion = MyResponse.ResponseMessage.ToString
@@ -381,7 +383,7 @@ Public Class Formrecuperarconfirm2a
                         Dim programaIniciador As New lasador_de_programas(nombredeprograma, argumentos, True, "")
                         pdf_imp = programaIniciador.Launch
                     Else
-                        MsgBox("Error = Es posible que el acrobat reader\n tenga el anejo " & estadopdf.pdf_generado & " abierto, \n verificar y intentar de nuevo.??")
+                        MsgBox("Error = Es posible que el acrobat reader" & vbCrLf & " tenga el anejo " & estadopdf.pdf_generado & " abierto, " & vbCrLf & " verificar y intentar de nuevo.??")
                     End If
                 End If
             End If
