@@ -1,5 +1,4 @@
 Imports fenroria.ModuleEF
-Imports Garmebex.HTTPpost
 Partial Public Class efile25
     ''' <summary>
     ''' Registration form. It collects credentials and prior-year figures, sends them on a
