@@ -23,20 +23,20 @@ Public Class Efile4
             ' i1 counts ticks. When it reaches 60 the seconds roll over to "00" and i2 goes up by
             ' one. For example, tick 60 gives tSecond "00" and tMinute "01". Until the first
             ' rollover tMinute stays "", so the label reads "Tiempo =.05".
-            If i1 < "10" Then
-                tSecond = CStr("0" & CStr(i1))
+            If i1 < 10 Then
+                tSecond = "0" & CStr(i1)
             Else
-                tSecond = CStr(CStr(i1))
+                tSecond = CStr(i1)
             End If
 
             If tSecond = "60" Then
                 i1 = 0
                 tSecond = "00"
                 i2 = i2 + 1
-                If i2 < "10" Then
-                    tMinute = CStr("0" & CStr(i2))
+                If i2 < 10 Then
+                    tMinute = "0" & CStr(i2)
                 Else
-                    tMinute = CStr(CStr(i2))
+                    tMinute = CStr(i2)
                 End If
             End If
             Label12.Text = "Tiempo =" & tMinute & "." & tSecond
@@ -406,7 +406,7 @@ Public Class Efile4
             ' text unchanged.
             Dim arrstr() As String = strp.Split("/")
             If arrstr.Length > 2 Then
-                efs.EFFechaHoradeRadicacion = CStr(arrstr(1) & "/") & arrstr(0) & "/" & arrstr(2)
+                efs.EFFechaHoradeRadicacion = arrstr(1) & "/" & arrstr(0) & "/" & arrstr(2)
             End If
 
             mensage1 = "Enviada Correctamente OK"

@@ -268,7 +268,7 @@ Partial Public Class efile25
             i1 += 1
             ' Counts elapsed seconds, one tick per second, and pads them to two digits, so 7 shows
             ' as "07".
-            If i1 < "10" Then
+            If i1 < 10 Then
                 tSecond = "0" & i1.ToString
             Else
                 tSecond = i1.ToString
@@ -280,7 +280,7 @@ Partial Public Class efile25
                 i1 = 0
                 tSecond = "00"
                 i2 += 1
-                If i2 < "10" Then
+                If i2 < 10 Then
                     tMinute = "0" & i2
                 Else
                     tMinute = i2.ToString
