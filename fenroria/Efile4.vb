@@ -6,8 +6,8 @@ Public Class Efile4
     Private i1 As Integer = 0
     Private i2 As Integer = 0
     Private flaglogeado As Boolean = False
-    Private WithEvents usr11 As String
-    Private WithEvents psaa11 As String
+    Private WithEvents usuariologin As String
+    Private WithEvents clavelogin As String
     Private numeroerrorparaing As String = ""
     Private werror As Boolean = False
     Private entr As Integer = 2
@@ -92,8 +92,8 @@ Public Class Efile4
             TextBox4.ForeColor = Color.Black
             ' The username and password are trimmed and copied to fields here, on the UI thread,
             ' so DoWork reads fields and not the text boxes.
-            usr11 = textBox1.Text.Trim
-            psaa11 = textBox2.Text.Trim
+            usuariologin = textBox1.Text.Trim
+            clavelogin = textBox2.Text.Trim
             i1 = 0
             i2 = 0
             Timer.Start()
@@ -210,7 +210,7 @@ Public Class Efile4
                 Dim direcwin As String = ""
                 abri = nueva.Eflieconfirmado(heading, indicadormuni)
                 If abri = True Then
-                    Dim XJ1 As String = "AcroRd32.exe"
+                    Dim nombredeprograma As String = "AcroRd32.exe"
                     If werror = True Then
                         direcwin = nueva.pdf_generado
                     Else
@@ -224,7 +224,7 @@ Public Class Efile4
                         End If
                     End If
 
-                    Dim Launcher As New automlib.lasador_de_programas(XJ1, direcwin, True, "")
+                    Dim Launcher As New automlib.lasador_de_programas(nombredeprograma, direcwin, True, "")
                     abri = Launcher.Launch
                 Else
                     MsgBox("Error = Es posible que el acrobat reader" & vbCrLf & " tenga el anejo " & nueva.pdf_generado & " abierto, " & vbCrLf & " verificar y intentar de nuevo.??", MsgBoxStyle.OkOnly)
@@ -266,8 +266,8 @@ Public Class Efile4
                     .SoftwareCertificate = TSoftwareCertificate
                     .SoftwareVersion = TSoftwareVersion
                     .FormVersion = ""
-                    .UserId = usr11.ToString
-                    .UserPassword = psaa11.ToString
+                    .UserId = usuariologin.ToString
+                    .UserPassword = clavelogin.ToString
                 End With
 
                 ' Test-service login. A ResponseCode of 0 means success. The session key, role,
@@ -299,8 +299,8 @@ Public Class Efile4
                     .SoftwareCertificate = TSoftwareCertificate
                     .SoftwareVersion = TSoftwareVersion
                     .FormVersion = TFormVersion
-                    .UserId = usr11.ToString
-                    .UserPassword = psaa11.ToString
+                    .UserId = usuariologin.ToString
+                    .UserPassword = clavelogin.ToString
                 End With
 
 
