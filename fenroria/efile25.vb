@@ -10,7 +10,7 @@ Partial Public Class efile25
     Private ConPinuno As Integer = 0
     Private EventHandlerList As New ArrayList
     Private forerrorlog As Boolean = False
-    Dim mmmmmm1 As String
+    Dim mensageadicional As String
     Dim tSecond As String = ""
     Dim tMinute As String = ""
     Dim i1 As Integer = 0
@@ -36,11 +36,11 @@ Partial Public Class efile25
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
 
-        Dim Frm57 As New firmaelectronica
+        Dim Frmfirma As New firmaelectronica
         ' Opens the next form under the same MDI parent before this one closes.
-        Frm57.MdiParent = Me.MdiParent
+        Frmfirma.MdiParent = Me.MdiParent
 
-        Frm57.Show()
+        Frmfirma.Show()
         Me.Close()
     End Sub
 
@@ -124,7 +124,7 @@ Partial Public Class efile25
                 pfile.versionprueva = versionpruevaHacienda
                 pfile.Mensage = mensage1
                 pfile.Mensage2 = mensage2
-                pfile.Mensage3 = mensage3 & mmmmmm1
+                pfile.Mensage3 = mensage3 & mensageadicional
                 pfile.Pregunta = TextBox10.Text
                 pfile.Contesta = TextBox11.Text
                 Dim res As Boolean = False
@@ -146,9 +146,9 @@ Partial Public Class efile25
                     End If
 
 
-                    Dim i5 As New automlib.lasador_de_programas(aplica, par, True, "")
+                    Dim programaIniciador As New automlib.lasador_de_programas(aplica, par, True, "")
 
-                    res = i5.Launch()
+                    res = programaIniciador.Launch()
                 Else
                     MsgBox("Error = Es posible que el acrobat reader" & vbCrLf & " tenga el anejo " & pfile.pdf_generado & " abierto, " & vbCrLf & " verificar y intentar de nuevo.??")
 
