@@ -86,7 +86,7 @@ Public Class Formrecuperarconfirm2a
 
         Try
 
-            Dim ringi As Boolean = False
+            Dim consultahecha As Boolean = False
 
             Dim resultadofecha() As String
             Dim resconfirma() As String
@@ -120,7 +120,7 @@ Public Class Formrecuperarconfirm2a
                         MsgBox(pasoano & "-----" & pasossperso & "-----" & pasosrefond & "-----" & pasosdeuda & "-----" & pasosnombre & "-----" & TSoftwareIdm & "-----" & tipoformaParaRecuperaT)
                     End If
                     MyResponseT = WSProcessTransactionT.GetTaxFormConfirmationNumber(pasoano, pasossperso, pasosrefond, pasosdeuda, pasosnombre, TSoftwareIdm, tipoformaParaRecuperaT)
-                    ringi = True
+                    consultahecha = True
                 Else
                     MyResponseT = New WebReferenceTest.Response With {.ResponseCode = CStr(ServiceTiketT.ResponseCode)}
                 End If
@@ -228,7 +228,7 @@ Public Class Formrecuperarconfirm2a
                     .UserId = ""
                     .UserPassword = ""
                 End With
-                ringi = False
+                consultahecha = False
                 ServiceTiket = WSProcessTransaction.LoginSofwareProvider(Security)
 
                 If ServiceTiket.ResponseCode = 0 Then
@@ -239,7 +239,7 @@ Public Class Formrecuperarconfirm2a
                     WSProcessTransaction.AuthHeaderValue = ObjAutHeader
 
                     MyResponse = WSProcessTransaction.GetTaxFormConfirmationNumber(pasoano, pasossperso, pasosrefond, pasosdeuda, pasosnombre, TSoftwareIdm, tipoformaParaRecupera)
-                    ringi = True
+                    consultahecha = True
                 Else
                     MyResponse = New Response With {.ResponseCode = CStr(ServiceTiket.ResponseCode)}
                 End If
