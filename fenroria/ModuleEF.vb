@@ -93,7 +93,7 @@ Module ModuleEF
     Public f1 As New automlib.Classfechas1
     Public cc As New automlib.Cautom
     Public dt As New automlib.Clasedata
-    Public yuomemxf As New automlib.Class1enviadordataaaaaa
+    Public enviadordata As New automlib.Class1enviadordataaaaaa
     Public dd As New automlib.Classdatahandler
     Public pueblos As New automlib.Classpueblos_crimypat
     ''' <summary>
