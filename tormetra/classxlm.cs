@@ -17,30 +17,30 @@ namespace tormetra
        /// Backing field for DeviceIdIrs. It is written unchanged as DeviceId in both
        /// FilingSecurityInformation groups.
        /// </summary>
-       string demk1944mlas = "";
+       string deviceid = "";
 
        public string DeviceIdIrs
        {
-           get { return demk1944mlas; }
-           set { demk1944mlas = value; }
+           get { return deviceid; }
+           set { deviceid = value; }
        }
        /// <summary>
        /// Backing field for Ipadresrecorded. It is written unchanged as IPv4AddressTxt in both
        /// FilingSecurityInformation groups.
        /// </summary>
-       string demk1944mla = "";
+       string ipadres = "";
 
         public string Ipadresrecorded
         {
-            get { return demk1944mla; }
-            set { demk1944mla = value; }
+            get { return ipadres; }
+            set { ipadres = value; }
         }
 
         int tipoplanilla;
-        bool mmm;
-        bool lla18pru;
-        bool cz75ck22;
-        bool cz75ck22g;
+        bool extranjero;
+        bool prueva;
+        bool conpago;
+        bool chekepago;
         
         /// <summary>
         /// These flags gate optional header groups. Only FilingSecurityInformation is assigned in
@@ -82,8 +82,8 @@ namespace tormetra
 
         public bool ExtranjeroSi
         {
-            get {return mmm;}
-            set {mmm=value;}
+            get {return extranjero;}
+            set {extranjero=value;}
         }
 
        automlib.Classfechas1 fc= new automlib.Classfechas1();
@@ -93,46 +93,46 @@ namespace tormetra
        /// <summary>
        /// Defaults to true. Nothing in this file reads it.
        /// </summary>
-       bool lla1 = true;
+       bool tipoanejoa = true;
        public bool TipoAnejA
        {
-           get { return lla1; }
-           set { lla1 = value; }
+           get { return tipoanejoa; }
+           set { tipoanejoa = value; }
        }
         public bool Prueva
         {
-            get { return lla18pru; }
-            set { lla18pru = value; }
+            get { return prueva; }
+            set { prueva = value; }
         }
 
         /// <summary>
         /// Written as the FreeTaxForm attribute on the long-form and W2 root elements. Defaults to
         /// "Yes".
         /// </summary>
-        string mmm1 = "Yes";
+        string verciongratis = "Yes";
         public string Verciongratis
         {
-            get { return mmm1; }
-            set { mmm1 = value; }
+            get { return verciongratis; }
+            set { verciongratis = value; }
         }
 
-        string marbcolp = "";
-        string macolp = "";
-        string tmacolp = "";
-        string tmacolpXX = "";
-        string dexix44com = "";
-        string demxix44com = "";
-        string macolpx = "";
+        string softwareid = "";
+        string formversion = "";
+        string tipopreparador = "";
+        string iba = "";
+        string controlnombre = "";
+        string controlnombreconyu = "";
+        string softwareversion = "";
 
         public string TSoftwareIdm
         {
-            get { return marbcolp; }
-            set { marbcolp = value; }
+            get { return softwareid; }
+            set { softwareid = value; }
         }
         public string TFormVersion
         {
-            get { return macolp; }
-            set { macolp = value; }
+            get { return formversion; }
+            set { formversion = value; }
         }
         /// <summary>
         /// Preparer type. "1" turns on the practitioner PIN codes and the paid preparer group, and
@@ -140,13 +140,13 @@ namespace tormetra
         /// </summary>
         public string TipopreparadorEsp1ind2
         {
-            get { return tmacolp; }
-            set { tmacolp = value; }
+            get { return tipopreparador; }
+            set { tipopreparador = value; }
         }
         public string IBA
         {
-            get { return tmacolpXX; }
-            set { tmacolpXX = value; }
+            get { return iba; }
+            set { iba = value; }
         }
 
         /// <summary>
@@ -155,27 +155,27 @@ namespace tormetra
         /// </summary>
         public string IRSNumerodeControlNombre
         {
-            get { return dexix44com; }
-            set { dexix44com = value; }
+            get { return controlnombre; }
+            set { controlnombre = value; }
         }
         /// <summary>
         /// Spouse name control. SpouseNameControlTxt is written only when this is not empty.
         /// </summary>
         public string IRSNumerodeControlNombreConyu
         {
-            get { return demxix44com; }
-            set { demxix44com = value; }
+            get { return controlnombreconyu; }
+            set { controlnombreconyu = value; }
         }
         public string TSoftwareVersion
         {
-            get { return macolpx; }
-            set { macolpx = value; }
+            get { return softwareversion; }
+            set { softwareversion = value; }
         }
-        string macol9222 = "";
+        string transmissionid = "";
         public string TransmissionId
         {
-            get { return macol9222; }
-            set { macol9222 = value; }
+            get { return transmissionid; }
+            set { transmissionid = value; }
         }
 
         /// <summary>
@@ -183,8 +183,8 @@ namespace tormetra
         /// </summary>
         public bool Planillaconpago
         {
-            get { return cz75ck22; }
-            set { cz75ck22 = value; }
+            get { return conpago; }
+            set { conpago = value; }
         }
 
         /// <summary>
@@ -193,18 +193,18 @@ namespace tormetra
         /// </summary>
         public bool Chekepago
         {
-            get { return cz75ck22g; }
-            set { cz75ck22g = value; }
+            get { return chekepago; }
+            set { chekepago = value; }
         }
 
         /// <summary>
         /// Defaults to true. It gates AtSubmissionCreationGrp inside AdditionalFilerInformation.
         /// </summary>
-        bool cz75ck22g34=true;
+        bool dataadicionalopago=true;
         public bool DataadicionalopagoCreado
         {
-            get { return cz75ck22g34; }
-            set { cz75ck22g34 = value; }
+            get { return dataadicionalopago; }
+            set { dataadicionalopago = value; }
         }
 
         /// <summary>
@@ -212,14 +212,14 @@ namespace tormetra
         /// it as IndividualReturnFilingStatusCd.
         /// </summary>
         string estadopersonalfinalano = "";
-        string ppkq5m900 = "";
+        string queplanilla = "";
 
         public string Queplanillaes
         {
-            get { return ppkq5m900; }
-            set { ppkq5m900 = value; }
+            get { return queplanilla; }
+            set { queplanilla = value; }
         }
-        string g34ppkq5m900 = "";
+        string archibocreado = "";
 
         /// <summary>
         /// Holds the path of the last file written successfully by Guarda_1040 or
@@ -227,16 +227,16 @@ namespace tormetra
         /// </summary>
         public string archiboCreado
         {
-            get { return g34ppkq5m900; }
-            set { g34ppkq5m900 = value; }
+            get { return archibocreado; }
+            set { archibocreado = value; }
         }
 
-        string g34ppkq5m900x = "";
+        string pinpreparer = "";
 
         public string PINPREPARER
         {
-            get { return g34ppkq5m900x; }
-            set { g34ppkq5m900x = value; }
+            get { return pinpreparer; }
+            set { pinpreparer = value; }
         }
         /// <summary>
         /// Validation messages from the last Guarda_1040 call. Each problem is added as a header
