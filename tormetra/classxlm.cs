@@ -267,7 +267,7 @@ namespace tormetra
             listadeerrores.Clear();
             // Result flag. Every data check that fails sets it to false, and nothing sets it back
             // to true.
-            bool data1040irsdsp = true;
+            bool correcto = true;
             System.Xml.XmlWriter writer = null;
 
             try
@@ -276,8 +276,8 @@ namespace tormetra
                 // never matches in this method.
                 Queplanillaes = "1040PR";
                 // Supplies the prior-year AGI and self-select PIN values used in SelfSelectPINGrp.
-                automlib.Efiledataextra ixc334 = new automlib.Efiledataextra();
-                ixc334 = new automlib.Efiledataextra(Servidor, clienteid);
+                automlib.Efiledataextra dataextra = new automlib.Efiledataextra();
+                dataextra = new automlib.Efiledataextra(Servidor, clienteid);
 
                 string clave = "";
                 // 200 empty strings used as the fallback for missing records, so later indexing
@@ -303,8 +303,8 @@ namespace tormetra
 
                 // These two client records have no null fallback. If either is missing, the
                 // indexing below throws and the method returns false from the catch.
-                string[] clienteid1 = c.BinRecordLectorI(clienteid + Forma1040, Servidor);
-                string[] clienteid11 = c.BinRecordLectorI(clienteid + Forma1040cb, Servidor);
+                string[] data1040 = c.BinRecordLectorI(clienteid + Forma1040, Servidor);
+                string[] data1040cb = c.BinRecordLectorI(clienteid + Forma1040cb, Servidor);
             
                 // Placeholders only. Each of these is replaced by a record read below.
                 string[] data1040schedulAdatos = nulstring;
@@ -315,33 +315,33 @@ namespace tormetra
                 string[] data1040schedulEdatosCony = nulstring;
                 // Null slots become "" so the later != "" tests, Replace calls and Length checks
                 // do not throw.
-                for (int elar = 0; elar < clienteid1.Length; elar++)
+                for (int elar = 0; elar < data1040.Length; elar++)
                 {
-                    if (clienteid1[elar] == null)
+                    if (data1040[elar] == null)
                     {
-                        clienteid1[elar] = "";
+                        data1040[elar] = "";
                     }
                 }
 
                 // Filing status is decided by overwriting, so the order of these checks matters. A
                 // "1" in slot 3 beats slot 2, which beats slot 1.
-                if (clienteid11[1] == "1")
+                if (data1040cb[1] == "1")
                 {
                     estadopersonalfinalano = "1";
                 }
-                if (clienteid11[2] == "1")
+                if (data1040cb[2] == "1")
                 {
                     estadopersonalfinalano = "2";
                 }
                 // Evaluated before the slot-3 check. The spouse schedules follow this flag even
                 // when the status later becomes "3".
-                bool jwj6000 = false;
-                if (clienteid11[5] == "1" && estadopersonalfinalano=="2")
+                bool incluyeconyuge = false;
+                if (data1040cb[5] == "1" && estadopersonalfinalano=="2")
                 {
-                    jwj6000 = true;
+                    incluyeconyuge = true;
                 }
 
-                if (clienteid11[3] == "1")
+                if (data1040cb[3] == "1")
                 {
                     estadopersonalfinalano = "3";
                 }
@@ -361,19 +361,19 @@ namespace tormetra
                 data1040schedulDdatos = c.BinRecordLectorI(clienteid + Forma10404C, Servidor);
                 if (data1040schedulDdatos == null) data1040schedulDdatos = nulstring;
                 // The converted value is not kept.
-                c.tranformacadeainte(clienteid1[29]);
-                bool ert31xx = false;
+                c.tranformacadeainte(data1040[29]);
+                bool intercambiaconyuge = false;
                 // When slot 12 is "1", the spouse's name and SSN (heding 43–46, 59) are used as
                 // the primary's, and the primary's become the spouse's.
-                if (clienteid11[12] == "1")
+                if (data1040cb[12] == "1")
                 {
-                    ert31xx = true;
+                    intercambiaconyuge = true;
                 }
 
                 // The payment record. Slot 51 selects a check, and slots 1 and 2 hold the account
                 // and routing numbers for OnlineFilerInformation.
-                string[] nulldata = c.BinRecordLectorI(clienteid + dt.Forma1040v, Servidor);
-                if (nulldata == null) nulldata = nulstring;
+                string[] data1040v = c.BinRecordLectorI(clienteid + dt.Forma1040v, Servidor);
+                if (data1040v == null) data1040v = nulstring;
 
                 System.Xml.XmlWriterSettings settings = new System.Xml.XmlWriterSettings();
                 // UTF-8 without a byte-order mark.
@@ -458,7 +458,7 @@ namespace tormetra
                 if (fechax!="")
                 writer.WriteElementString("SpouseBirthDt", fechax);
 
-                clave = ixc334.IRSIbajustadoPreviosyIRS;
+                clave = dataextra.IRSIbajustadoPreviosyIRS;
                 // For a type-"1" preparer without setup flag 16, the prior-year AGI is blanked
                 // before formatting.
                 if (TipopreparadorEsp1ind2 == "1" && DataSetup[16] != "1")
@@ -467,7 +467,7 @@ namespace tormetra
                 }               
                 writer.WriteElementString("PrimaryPriorYearAGIAmt", c.Formatint2(clave));
 
-                clave = ixc334.IRSIbajustadoPreviosyConyIRS;
+                clave = dataextra.IRSIbajustadoPreviosyConyIRS;
                 if (TipopreparadorEsp1ind2 == "1" && DataSetup[16] != "1")
                 {
                     clave = "";
@@ -475,13 +475,13 @@ namespace tormetra
                 writer.WriteElementString("SpousePriorYearAGIAmt", c.Formatint2(clave));
 
 
-                clave = ixc334.IRSpinselfselectIRS;
+                clave = dataextra.IRSpinselfselectIRS;
                 // A prior-year PIN is written only when one is on file.
-                if (ixc334.IRSpinselfselectIRS!="")
+                if (dataextra.IRSpinselfselectIRS!="")
                     writer.WriteElementString("PrimaryPriorYearPIN", clave);
 
-                clave = ixc334.IRSpinselfselectconyIRS;
-                if (ixc334.IRSpinselfselectconyIRS!="")
+                clave = dataextra.IRSpinselfselectconyIRS;
+                if (dataextra.IRSpinselfselectconyIRS!="")
                     writer.WriteElementString("SpousePriorYearPIN", clave);
 
                 writer.WriteEndElement();
@@ -568,7 +568,7 @@ namespace tormetra
 
                 // The primary signature PIN comes from status-record slot 32, and the spouse PIN
                 // from slot 30.
-                clave = clienteid11[32];
+                clave = data1040cb[32];
                 if (clave != "")
                 {
                     writer.WriteElementString("PrimarySignaturePIN", clave);
@@ -576,7 +576,7 @@ namespace tormetra
 
                 clave = "";
                 clave = "";
-                clave = clienteid11[30];
+                clave = data1040cb[30];
                 if (estadopersonalfinalano != "2")
                 {
                     clave = "";
@@ -610,9 +610,9 @@ namespace tormetra
                 writer.WriteElementString("ReturnTypeCd",clave);
 
                 writer.WriteStartElement("Filer");
-                // ert31xx swaps which heding SSN is written as the primary and which as the
+                // intercambiaconyuge swaps which heding SSN is written as the primary and which as the
                 // spouse.
-                if (ert31xx)
+                if (intercambiaconyuge)
                 {
                     clave =heding[46];
                 }
@@ -622,7 +622,7 @@ namespace tormetra
                 }
                 // Dashes are removed from SSNs throughout.
                 writer.WriteElementString("PrimarySSN", clave.Replace("-",""));
-                if (ert31xx)
+                if (intercambiaconyuge)
                 {
                     clave =heding[28];
                 }
@@ -851,7 +851,7 @@ namespace tormetra
                     writer.WriteStartElement("OnlineFilerInformation");
                    
                     // Payment record slot 51 set to "1" means payment by check, not by bank draft.
-                    if (nulldata[51] == "1")
+                    if (data1040v[51] == "1")
                     {
                         Chekepago = true;
                     }
@@ -862,13 +862,13 @@ namespace tormetra
                     }
                     else
                     {
-                        clave = nulldata[2];
+                        clave = data1040v[2];
                         if (clave != "")
                             writer.WriteElementString("RoutingTransitNum", clave);
 
                     }
 
-                    clave = nulldata[1];
+                    clave = data1040v[1];
                     if (clave != "")
                         writer.WriteElementString("DepositorAccountNum", clave);
                     writer.WriteEndElement();
@@ -882,11 +882,11 @@ namespace tormetra
 
                     // Routing and account come from client-record slots 30 and 31. The capture
                     // time is written only when an account number is present.
-                    clave = clienteid1[30];
+                    clave = data1040[30];
                     if (clave != "")
                         writer.WriteElementString("RoutingTransitNum", clave);
 
-                    clave = clienteid1[31];
+                    clave = data1040[31];
                     if (clave != "")
                         writer.WriteElementString("DepositorAccountNum", clave);
                     if (clave != "")
@@ -941,7 +941,7 @@ namespace tormetra
                 writer.WriteStartElement("AtSubmissionFilingGrp");
                 // Slot 26 holds the refund amount. A positive refund adds RefundProductElectionInd
                 // "0".
-                long ffr31 = c.tranformacadealong(clienteid1[26]);
+                long ffr31 = c.tranformacadealong(data1040[26]);
                 if (ffr31 > 0)
                 {
                     clave = "0";
@@ -951,7 +951,7 @@ namespace tormetra
                 writer.WriteStartElement("RefundDisbursementGrp");
                 clave = "0";
                 clave = "0";
-                ffr31 = c.tranformacadealong(clienteid1[28]);
+                ffr31 = c.tranformacadealong(data1040[28]);
                 if (ffr31 > 0)
                 {
                     clave = "0";
@@ -960,24 +960,24 @@ namespace tormetra
                 // Disbursement code: "2" when there is a refund and both routing (slot 30) and
                 // account (slot 31) convert to non-zero, "3" when either converts to 0, and "0"
                 // with no refund. Example: refund 500, routing "021000021", account "" gives "3".
-                ffr31 = c.tranformacadealong(clienteid1[26]);
+                ffr31 = c.tranformacadealong(data1040[26]);
                 if (ffr31 > 0)
                 {
                     clave = "2";
-                    ffr31 = c.tranformacadealong(clienteid1[30]);
+                    ffr31 = c.tranformacadealong(data1040[30]);
                     if (ffr31 == 0) clave = "3";
-                    ffr31 = c.tranformacadealong(clienteid1[31]);
+                    ffr31 = c.tranformacadealong(data1040[31]);
                     if (ffr31 == 0) clave = "3";
                     
                 }
 
                 writer.WriteElementString("RefundDisbursementCd", clave);
-                clave = clienteid1[30];
+                clave = data1040[30];
                 if (clave != "")
                 {
                     writer.WriteElementString("RoutingTransitNum", clave);
                 }
-                clave = clienteid1[31];
+                clave = data1040[31];
                 if (clave != "")
                 {
                     writer.WriteElementString("DepositorAccountNum", clave);
@@ -1349,8 +1349,8 @@ namespace tormetra
 
                 
                 writer.WriteEndElement();
-                string[] Datagenerales3 = new string[10];
-                string Datagenerales2 = "";
+                string[] idsw2 = new string[10];
+                string listaidsw2 = "";
                 // The W2 record is the only one read with decryption. The flag is switched off
                 // again right after the read.
                 c.encripta = true;
@@ -1369,7 +1369,7 @@ namespace tormetra
                             con3 = con3 + 1;
                         }
                     }
-                    Datagenerales3 = new string[con3];
+                    idsw2 = new string[con3];
                     con3 = 0;
                     for (int i = 0; i < data94Lista.Length; i++)
                     {
@@ -1379,35 +1379,35 @@ namespace tormetra
                             // W2 document id: "w2", SSN characters 6–9, the current hour, minute
                             // and second, and the record index. heding[28] must hold at least 10
                             // characters, or Substring throws and the method ends in the catch.
-                            Datagenerales3[con3] = "w2" + heding[28].Substring(6, 4).Trim() + fc.horahuy().Trim() + fc.minutoshuy().Trim() + fc.Segundo() + i.ToString();
-                            Datagenerales3[con3] = Datagenerales3[con3].Replace(" ", "").Trim();
+                            idsw2[con3] = "w2" + heding[28].Substring(6, 4).Trim() + fc.horahuy().Trim() + fc.minutoshuy().Trim() + fc.Segundo() + i.ToString();
+                            idsw2[con3] = idsw2[con3].Replace(" ", "").Trim();
                             // Ids over 30 characters are cut to 29.
-                            if (Datagenerales3[con3].Length > 30)
+                            if (idsw2[con3].Length > 30)
                             {
-                                Datagenerales3[con3] = Datagenerales3[con3].Substring(0, 29).Trim();
+                                idsw2[con3] = idsw2[con3].Substring(0, 29).Trim();
                             };
                             // The ids are joined with single spaces into one value for the
                             // referenceDocumentId lists.
                             if (con3 > 0)
                             {
-                                Datagenerales2 = Datagenerales2 + " " + Datagenerales3[con3];
+                                listaidsw2 = listaidsw2 + " " + idsw2[con3];
                             }
                             else
                             {
-                                Datagenerales2 = Datagenerales2 + Datagenerales3[con3];
+                                listaidsw2 = listaidsw2 + idsw2[con3];
                             }
                             con3 = con3 + 1;
                         }
                     }
                 }
 
-                string Datagenerales5 = "";
-                string[] Datagenerales4 = c.BinRecordLectorI(clienteid + base.Forma8867, Servidor);
+                string id8867 = "";
+                string[] data8867 = c.BinRecordLectorI(clienteid + base.Forma8867, Servidor);
                 // The 8867 id is set only when its record exists. Without the record the IRS8867
                 // block reads the empty array, so its questions count as unanswered.
-                if (Datagenerales4 != null)
+                if (data8867 != null)
                 {
-                    Datagenerales5 = "datasForma8867IDnombre";
+                    id8867 = "datasForma8867IDnombre";
                 }
 
                 writer.WriteStartElement("ReturnData");
@@ -1429,7 +1429,7 @@ namespace tormetra
                 // The main form references the W2 ids only when at least one W2 was found.
                 if (incluyew2)
                 {
-                    string clavex = Datagenerales2;
+                    string clavex = listaidsw2;
 
                     writer.WriteAttributeString("referenceDocumentId", clavex);
                 }
@@ -1479,7 +1479,7 @@ namespace tormetra
                 clave = "0";
                 // Virtual-currency indicator: "1" when status slot 35 is "1", otherwise "0". It is
                 // always written.
-                if (clienteid11[35] == "1")
+                if (data1040cb[35] == "1")
                 {
                     clave = "1";
                 }
@@ -1501,7 +1501,7 @@ namespace tormetra
 
                 clave = "";
 
-                int nuuuu = 0;
+                int dependientes = 0;
                 c.encripta = false;
                 string[] data1040dp = c.BinRecordLectorI(clienteid + dt.Forma1040DP, Servidor);
                 c.encripta = false;
@@ -1515,7 +1515,7 @@ namespace tormetra
                         if (data1040dp[i] == dt.DSP)
                         {
                             writer.WriteStartElement("QualifyingChildInfoSSPRGrp");
-                            nuuuu = nuuuu + 1;
+                            dependientes = dependientes + 1;
                             
                             
                             clave = "";
@@ -1552,113 +1552,113 @@ namespace tormetra
                             writer.WriteElementString("IdentityProtectionPIN", clave);
 
                             clave = "";
-                            bool dasolit7=false;
+                            bool parentescovalido=false;
                             clave = data1040dp[i + 7];
                             // The relationship is uppercased and must match one of the English or
                             // Spanish terms below exactly. Extra spaces or accents fail the match.
                             clave = clave.ToUpper();
                             if (clave == "SON")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "DAUGHTER")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "STEPCHILD")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "FOSTER CHILD")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "BROTHER")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "SISTER")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "STEPBROTHER")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "STEPSISTER")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "HALF BROTHER")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "HALF SISTER")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "GRANDCHILD")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "NEPHEW")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "NIECE")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
 
                             if (clave == "NINO")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "NINA")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "HIJA DE CRIANZA")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "HIJO DE CRIANZA")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "NIETA")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "NIETO")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "HERMANA")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "HERMANO")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "SOBRINA")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "SOBRINO")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "HIJA")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "HIJO")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
-                            if (dasolit7)
+                            if (parentescovalido)
                             {                                
                                 writer.WriteElementString("ChildRelationshipSSPRCd", clave);
                             }
@@ -1666,10 +1666,10 @@ namespace tormetra
                             // An unmatched relationship leaves out ChildRelationshipSSPRCd, fails
                             // the return and lists the accepted terms. The dependent group is
                             // still written.
-                            if (!dasolit7)
+                            if (!parentescovalido)
                             {
 
-                                data1040irsdsp = false;
+                                correcto = false;
                                 listadeerrores.Add("ERROR:");
                                 listadeerrores.Add("DEPENDIENTES SELECCIONADOS VALIDOS: SON, DAUGHTER, STEPCHILD, FOSTER CHILD, BROTHER");
                                 listadeerrores.Add(" SISTER, STEPBROTHER, STEPSISTER, HALF BROTHER, HALF SISTER, GRANDCHILD, NIECE,");
@@ -1688,7 +1688,7 @@ namespace tormetra
 
                 clave = "0";
                 // More than four dependents sets MoreDependentsInd.
-                if (nuuuu > 4)
+                if (dependientes > 4)
                 {
                     writer.WriteElementString("MoreDependentsInd", "X");
                 }
@@ -1703,7 +1703,7 @@ namespace tormetra
 
                 clave = "";
                 clave = "";
-                clave = clienteid1[18];
+                clave = data1040[18];
                 if (clave != "")
                 {
                     writer.WriteStartElement("HouseholdEmploymentTaxAmt");
@@ -1720,19 +1720,19 @@ namespace tormetra
 
                 clave = "";
                 clave = "";
-                clave = clienteid1[32];
+                clave = data1040[32];
                 // Written even when empty. Formatint2 then decides the output value.
                 writer.WriteElementString("TotalAMRRTTaxAmt", c.Formatint2(clave));
 
                 clave = "";
-                clave = clienteid1[61];
+                clave = data1040[61];
                 
                 writer.WriteElementString("AdvncCTCAdditionalTaxAmt", c.Formatint2(clave));
 
                 writer.WriteStartElement("TotalTaxAdditionsGrp");                
 
                 clave = "";
-                clave = clienteid1[19];
+                clave = data1040[19];
                 writer.WriteElementString("TotalTaxAmt", c.Formatint2(clave));
                 clave = "";
 
@@ -1740,18 +1740,18 @@ namespace tormetra
                 writer.WriteEndElement();
 
                 clave = "";
-                clave = clienteid1[20];
+                clave = data1040[20];
                 if (clave != "")
                 {
                     writer.WriteElementString("EstimatedTaxPaymentsAmt", c.Formatint2(clave));
                 }
 
                 clave = "";
-                clave = clienteid1[21];
+                clave = data1040[21];
                 if (clave != "")
                 {
                     writer.WriteStartElement("ExSocSecTaxWithheldAmt");
-                    writer.WriteAttributeString("referenceDocumentId", Datagenerales2);
+                    writer.WriteAttributeString("referenceDocumentId", listaidsw2);
                     writer.WriteAttributeString("referenceDocumentName", "IRS499W2PR");
                     writer.WriteString(clave);
                     writer.WriteEndElement();
@@ -1759,7 +1759,7 @@ namespace tormetra
                 }
 
                 clave = "";
-                clave = clienteid1[23];
+                clave = data1040[23];
                 if (clave != "")
                 {
                     writer.WriteStartElement("HealthCoverageTaxCreditAmt");                   
@@ -1769,7 +1769,7 @@ namespace tormetra
 
                 clave = "";
                 clave = "";
-                clave = clienteid1[62];
+                clave = data1040[62];
                 if (clave != "")
                 {
                     writer.WriteStartElement("RfdblCrQlfySLFMLWagesAmt");
@@ -1778,13 +1778,13 @@ namespace tormetra
                 }
 
                 clave = "";
-                clave = clienteid1[33];
+                clave = data1040[33];
                 if (clave != "")
                 {
                     writer.WriteStartElement("RfdblCrQlfySLFMLWagesAftrAmt");
                     // The element is gated by slot 33 but filled from slot 24, the same slot used
                     // for TotalPaymentsAmt.
-                    clave = clienteid1[24];
+                    clave = data1040[24];
                     writer.WriteString(c.Formatint2(clave));
                     writer.WriteEndElement();
                 }
@@ -1792,7 +1792,7 @@ namespace tormetra
                
                 clave = "";
                 clave = "";
-                clave = clienteid1[24];
+                clave = data1040[24];
                 if (clave != "")
                 {
                     writer.WriteStartElement("TotalPaymentsAmt");
@@ -1801,7 +1801,7 @@ namespace tormetra
                 }
 
                 clave = "";
-                clave = clienteid1[25];
+                clave = data1040[25];
                 if (clave != "")
                 {
                     writer.WriteElementString("OverpaidAmt", c.Formatint2(clave));
@@ -1809,14 +1809,14 @@ namespace tormetra
 
                 clave = "";
                 clave = "";
-                clave = clienteid1[26];
+                clave = data1040[26];
                 if (clave != "")
                 {
                     writer.WriteElementString("RefundAmt", c.Formatint2(clave));
                 }
 
                 clave = "";
-                clave = clienteid1[41];
+                clave = data1040[41];
                 if (clave == "1")
                 {
                     writer.WriteStartElement("Form8888Ind");
@@ -1829,7 +1829,7 @@ namespace tormetra
                 }
 
                 clave = "";
-                clave = clienteid1[30];
+                clave = data1040[30];
                 if (clave != "")
                 {
                     writer.WriteElementString("RoutingTransitNum", c.Formatint2(clave));
@@ -1838,11 +1838,11 @@ namespace tormetra
                 clave = "";
                 // Account type: slot 42 gives "1" and slot 43 gives "2". Slot 43 wins when both
                 // are set.
-                if (clienteid1[42] == "1")
+                if (data1040[42] == "1")
                 {
                     clave = "1";
                 }
-                if (clienteid1[43] == "1")
+                if (data1040[43] == "1")
                 {
                     clave = "2";
                 }
@@ -1852,21 +1852,21 @@ namespace tormetra
                 }
 
                 clave = "";
-                clave = clienteid1[31];
+                clave = data1040[31];
                 if (clave != "")
                 {
                     writer.WriteElementString("DepositorAccountNum", c.Formatint2(clave));
                 }
 
                 clave = "";
-                clave = clienteid1[27];
+                clave = data1040[27];
                 if (clave != "")
                 {
                     writer.WriteElementString("AppliedToEsTaxAmt", c.Formatint2(clave));
                 }
 
                 clave = "";
-                clave = clienteid1[28];
+                clave = data1040[28];
                 if (clave != "")
                 {
                     writer.WriteElementString("OwedAmt", c.Formatint2(clave));
@@ -1874,7 +1874,7 @@ namespace tormetra
 
 
                 clave = "0";
-                if (clienteid11[2] == "1")
+                if (data1040cb[2] == "1")
                 {
                     clave = "1";
                 }
@@ -1884,26 +1884,26 @@ namespace tormetra
                 }
 
                 clave = "";
-                clave = clienteid11[33];
+                clave = data1040cb[33];
                 if (clave != "")
                 {
                     writer.WriteElementString("ThirdPartyDesigneeNm", c.Formatint2(clave));
                 }
 
                 clave = "";
-                clave = clienteid11[34];
+                clave = data1040cb[34];
                 if (clave != "")
                 {
                     writer.WriteElementString("ThirdPartyDesigneePhoneNum", c.Formatint2(clave));
                 }
 
                 clave = "";
-                clave = clienteid11[31];
+                clave = data1040cb[31];
                 // A designee PIN over 5 characters fails the return, but the value is still
                 // written.
                 if (clave.Length > 5)
                 {
-                    data1040irsdsp = false;
+                    correcto = false;
                      listadeerrores.Add("ERROR");
                      listadeerrores.Add("EL \"THIRD PARTY DESIGNEE PIN\" DEBERA SER NUMERICO Y DE 5 CARACTERES ");
                      listadeerrores.Add("---------------------------------");
@@ -1931,7 +1931,7 @@ namespace tormetra
                 if (clave != "")
                 {
                     writer.WriteStartElement("TotalSocSecAndMedcrWithheldAmt");
-                    writer.WriteAttributeString("referenceDocumentId", Datagenerales2);
+                    writer.WriteAttributeString("referenceDocumentId", listaidsw2);
                     writer.WriteAttributeString("referenceDocumentName", "IRS499W2PR ");
                     writer.WriteString(c.Formatint2(clave));
                     writer.WriteEndElement();
@@ -1948,14 +1948,14 @@ namespace tormetra
 
 
 
-                bool dwg25 = false;
+                bool incluyeseccion = false;
                         // The primary's cash-method farm section is written only when its gross
                         // income (slot 17) converts to non-zero.
                         if (c.tranformacadealong(data1040schedulAdatos[17]) != 0)
                         {
-                            dwg25 = true;
+                            incluyeseccion = true;
                         }
-                if (dwg25)
+                if (incluyeseccion)
                 {
                     writer.WriteStartElement("FarmingProfitLoss");
 
@@ -2283,16 +2283,16 @@ namespace tormetra
                     
                 }
 
-                dwg25 = false;
+                incluyeseccion = false;
                         if (c.tranformacadealong(data1040schedulEdatos[17]) != 0)
                         {
-                            dwg25 = true;
+                            incluyeseccion = true;
                         }
-                if (dwg25)
+                if (incluyeseccion)
                 {
-                    // The spouse farm section also needs jwj6000, meaning filing status was "2"
+                    // The spouse farm section also needs incluyeconyuge, meaning filing status was "2"
                     // with status-record slot 5 set.
-                    if (jwj6000)
+                    if (incluyeconyuge)
                     {
 
                
@@ -2622,14 +2622,14 @@ namespace tormetra
                     }
 
 
-                dwg25 = false;
+                incluyeseccion = false;
                         // The accrual-method farm group is written only when its gross income
                         // (slot 14) converts to non-zero.
                         if (c.tranformacadealong(data1040schedulBdatos[14]) != 0)
                         {
-                            dwg25 = true;
+                            incluyeseccion = true;
                         }
-                if (dwg25)
+                if (incluyeseccion)
                 {
                     writer.WriteStartElement("FarmIncomeAccrualMethodGrp");
 
@@ -2770,14 +2770,14 @@ namespace tormetra
                     writer.WriteEndElement();
                 }
 
-                dwg25 = false;
+                incluyeseccion = false;
                         if (c.tranformacadealong(data1040schedulEdatosCony[14]) != 0)
                         {
-                            dwg25 = true;
+                            incluyeseccion = true;
                         }
-                if (dwg25)
+                if (incluyeseccion)
                 {
-                    if (jwj6000)
+                    if (incluyeconyuge)
                     {
                         writer.WriteStartElement("FarmIncomeAccrualMethodGrp");
 
@@ -2916,30 +2916,30 @@ namespace tormetra
                     }
                 }
 
-                dwg25 = false;
+                incluyeseccion = false;
                 
                         if (c.tranformacadealong(data1040schedulBdatos[60]) != 0)
                         {
-                            dwg25 = true;
+                            incluyeseccion = true;
                         }
                 
                 // The business section is written when net profit (slot 60) is non-zero or,
                 // failing that, gross income (slot 28) is non-zero.
-                if (dwg25==false)
+                if (incluyeseccion==false)
                 {
                     if (c.tranformacadealong(data1040schedulBdatos[28]) != 0)
                     {
-                        dwg25 = true;
+                        incluyeseccion = true;
                     }
                 }
 
-                if (dwg25)
+                if (incluyeseccion)
                 {
                     writer.WriteStartElement("ProfitLossFromBusiness");
                     
-                    if (ert31xx)
+                    if (intercambiaconyuge)
                     {
-                        // The proprietor is the primary, or the swapped spouse when ert31xx is
+                        // The proprietor is the primary, or the swapped spouse when intercambiaconyuge is
                         // set. The name is the heding parts joined by spaces with dashes removed.
                         clave = heding[43] +" "+ heding[59] +" "+ heding[44] +" "+ heding[45];
                     }
@@ -2960,7 +2960,7 @@ namespace tormetra
                         writer.WriteElementString("ProprietorNm", clave.Replace("-", ""));
                     }
 
-                    if (ert31xx)
+                    if (intercambiaconyuge)
                     {
                         clave = heding[46];
                     }
@@ -3295,37 +3295,37 @@ namespace tormetra
                     writer.WriteEndElement();
                 }
 
-                // The spouse's business section needs jwj6000 as well as a non-zero net profit or
+                // The spouse's business section needs incluyeconyuge as well as a non-zero net profit or
                 // gross income.
-                if (jwj6000) 
+                if (incluyeconyuge) 
                 {
 
-                dwg25 = false;
+                incluyeseccion = false;
 
                 if (data1040schedulEdatosCony!=null)
                 {
 
                     if (c.tranformacadealong(data1040schedulEdatosCony[60]) != 0)
                     {
-                        dwg25 = true;
+                        incluyeseccion = true;
                     }
                 }
                 if (data1040schedulEdatosCony!=null)
                 {
-                    if (dwg25 == false)
+                    if (incluyeseccion == false)
                     {
                         if (c.tranformacadealong(data1040schedulEdatosCony[28]) != 0)
                         {
-                            dwg25 = true;
+                            incluyeseccion = true;
                         }
                     }
                  }
 
-                if (dwg25)
+                if (incluyeseccion)
                 {
                     writer.WriteStartElement("ProfitLossFromBusiness");
 
-                    if (!ert31xx)
+                    if (!intercambiaconyuge)
                     {
                         clave = heding[43] + " " + heding[59] + " " + heding[44] + " " + heding[45];
                     }
@@ -3346,7 +3346,7 @@ namespace tormetra
                         writer.WriteElementString("ProprietorNm", clave);
                     }
 
-                    if (!ert31xx)
+                    if (!intercambiaconyuge)
                     {
                         clave = heding[46];
                     }
@@ -3684,7 +3684,7 @@ namespace tormetra
                 // schedule is empty.
                 writer.WriteStartElement("SelfEmploymentTaxGrp");
                     
-                if(ert31xx)
+                if(intercambiaconyuge)
                     {
                         clave = heding[43] +" "+ heding[59] +" "+ heding[44] +" "+ heding[45];
                     }
@@ -3706,7 +3706,7 @@ namespace tormetra
 
                     clave = "";
 
-                    if(ert31xx)
+                    if(intercambiaconyuge)
                     {
                         clave = heding[46];
                     }
@@ -3950,14 +3950,14 @@ namespace tormetra
 
                     writer.WriteEndElement();
 
-                // The spouse's SE tax group needs jwj6000. Unlike the primary group, its
+                // The spouse's SE tax group needs incluyeconyuge. Unlike the primary group, its
                 // attributes are written even when empty.
-                if (jwj6000 && data1040schedulDdatos != null)
+                if (incluyeconyuge && data1040schedulDdatos != null)
                 {
 
                 writer.WriteStartElement("SelfEmploymentTaxGrp");
 
-                if (!ert31xx)
+                if (!intercambiaconyuge)
                 {
                     clave = heding[43] + " " + heding[59] + " " + heding[44] + " " + heding[45];
                 }
@@ -3979,7 +3979,7 @@ namespace tormetra
 
                 clave = "";
 
-                if (!ert31xx)
+                if (!intercambiaconyuge)
                 {
                     clave = heding[46];
                 }
@@ -4238,7 +4238,7 @@ namespace tormetra
                         {
                             writer.WriteStartElement("IRS499W2PR");
                             writer.WriteAttributeString("documentName", "IRS499W2PR");
-                            writer.WriteAttributeString("documentId", Datagenerales3[nui]);
+                            writer.WriteAttributeString("documentId", idsw2[nui]);
 
                             nui = nui + 1;
 
@@ -4377,7 +4377,7 @@ namespace tormetra
 
                             if (clave == "")
                             {
-                                data1040irsdsp = false;
+                                correcto = false;
                                 listadeerrores.Add("ERROR");
                                 listadeerrores.Add("FALTA NUMERO CONTROL IRS - REQUERIDO EN LA W2");
                                 listadeerrores.Add("---------------------------------");
@@ -4548,11 +4548,11 @@ namespace tormetra
                 // The due-diligence form IRS8867 is written only for preparer type "2".
                 if (TipopreparadorEsp1ind2 == "2")
                 {
-                    int digit22 = 0;
-                    string[] data1040h8867 = Datagenerales4 ?? nulstring;
+                    int contestadas = 0;
+                    string[] data1040h8867 = data8867 ?? nulstring;
                     writer.WriteStartElement("IRS8867");
                     writer.WriteAttributeString("documentName", "IRS8867");
-                    writer.WriteAttributeString("documentId", Datagenerales5);
+                    writer.WriteAttributeString("documentId", id8867);
 
 
                     clave = DataSetup[1] + " " + DataSetup[2] + " " + DataSetup[6] + " " + DataSetup[7];
@@ -4565,7 +4565,7 @@ namespace tormetra
                     // written.
                     if (clave == "")
                     {
-                        data1040irsdsp = false;
+                        correcto = false;
                         listadeerrores.Add("ERROR:");
                         listadeerrores.Add("8867 FALTA DATA");
                         listadeerrores.Add("---------------------------------");
@@ -4577,18 +4577,18 @@ namespace tormetra
 
                     if (base.PTIN == "")
                     {
-                        data1040irsdsp = false;
+                        correcto = false;
 
                         listadeerrores.Add("ERROR:");
                         listadeerrores.Add("8867 Preparer PTIN ");
                         listadeerrores.Add("---------------------------------");
                     }
 
-                    // digit22 counts the questions answered. Credit and head-of-household
+                    // contestadas counts the questions answered. Credit and head-of-household
                     // indicators come from slots 48–50 and 14.
                     if (data1040h8867[48] == "1")
                     {
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                         clave = "X";
                         writer.WriteElementString("EICClaimedInd", clave);
                     }
@@ -4596,7 +4596,7 @@ namespace tormetra
                     if (data1040h8867[49] == "1")
                     {
                         clave = "X";
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                         writer.WriteElementString("CTCACTCODCClaimedInd", clave);
                     }
 
@@ -4604,14 +4604,14 @@ namespace tormetra
                     if (data1040h8867[50] == "1")
                     {
                         clave = "X";
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                         writer.WriteElementString("AOTCClaimedInd", clave);
                     }
 
                     if (data1040h8867[14] == "1")
                     {
                         clave = "X";
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                         writer.WriteElementString("HOHFilingStatusInd", clave);
                     }
 
@@ -4633,7 +4633,7 @@ namespace tormetra
 
                     if (clave != "")
                     {
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                         writer.WriteElementString("TxpyrProvidedOrObtainedInfoInd", clave);
                     }
 
@@ -4656,7 +4656,7 @@ namespace tormetra
 
                     if (clave != "")
                     {
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                         writer.WriteElementString("CompleteApplicableWorksheetCd", clave);
                     }
 
@@ -4672,7 +4672,7 @@ namespace tormetra
 
                     if (clave != "")
                     {
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                         writer.WriteElementString("SatisfyKnowledgeRequirementInd", clave);
                     }
 
@@ -4688,7 +4688,7 @@ namespace tormetra
 
                     if (clave != "")
                     {
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                         writer.WriteElementString("IncorIncmplInconInfoInd", clave);
                     }
 
@@ -4703,7 +4703,7 @@ namespace tormetra
                     }
                     if (clave != "")
                     {
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                         writer.WriteElementString("MakeInquiryInd", clave);
                     }
 
@@ -4720,7 +4720,7 @@ namespace tormetra
 
                     if (clave != "")
                     {
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                         writer.WriteElementString("DocumentInquiryInd", clave);
                     }
 
@@ -4736,12 +4736,12 @@ namespace tormetra
 
                     if (clave != "")
                     {
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                         writer.WriteElementString("SatisfyRecordRetentionRqrInd", clave);
                     }
 
 
-                    // Slot 100 holds a work-paper name and does not count toward digit22.
+                    // Slot 100 holds a work-paper name and does not count toward contestadas.
                     if (data1040h8867[100] != "")
                     {
                         writer.WriteElementString("WorkPaperDocumentNm", data1040h8867[100]);
@@ -4760,7 +4760,7 @@ namespace tormetra
                     }
                     if (clave != "")
                     {
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                         writer.WriteElementString("SubstantiateCrEligibilityInd", clave);
                     }
 
@@ -4780,7 +4780,7 @@ namespace tormetra
 
                     if (clave != "")
                     {
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                         writer.WriteElementString("PrevDisallowedOrReducedCrCd", clave);
                     }
 
@@ -4799,7 +4799,7 @@ namespace tormetra
                     }
                     if (clave != "")
                     {
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                         writer.WriteElementString("CompleteRequiredRecertFormCd", clave);
                     }
 
@@ -4819,7 +4819,7 @@ namespace tormetra
 
                     if (clave != "")
                     {
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                         writer.WriteElementString("QstnToCompleteCorrectSchCCd", clave);
                     }
 
@@ -4836,7 +4836,7 @@ namespace tormetra
                     if (clave != "")
                     {
                         writer.WriteElementString("EICEligibleClaimQlfyChildInd", clave);
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                     }
 
                     clave = "";
@@ -4851,7 +4851,7 @@ namespace tormetra
 
                     if (clave != "")
                     {
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                         writer.WriteElementString("ExplainLiveWithChldRqrClaimInd", clave);
                     }
 
@@ -4871,7 +4871,7 @@ namespace tormetra
 
                     if (clave != "")
                     {
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                         writer.WriteElementString("ExplainTiebreakerRulesCd", clave);
                     }
 
@@ -4886,7 +4886,7 @@ namespace tormetra
                     }
                     if (clave != "")
                     {
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                     }
 
                     if (clave != "")
@@ -4911,7 +4911,7 @@ namespace tormetra
 
                     if (clave != "")
                     {
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                         writer.WriteElementString("ExplainLiveWithChldRqrClaimCd", clave);
                     }
 
@@ -4931,7 +4931,7 @@ namespace tormetra
 
                     if (clave != "")
                     {
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                         writer.WriteElementString("ExplainRuleClmCrDivPrnts8332Cd", clave);
                     }
 
@@ -4947,7 +4947,7 @@ namespace tormetra
 
                     if (clave != "")
                     {
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                         writer.WriteElementString("SubstProvQlfyTuitionExpnssInd", clave);
                     }
 
@@ -4963,7 +4963,7 @@ namespace tormetra
                     }
                     if (clave != "")
                     {
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
 
                         writer.WriteElementString("EligibleClaimHOHInd", clave);
                     }
@@ -4979,15 +4979,15 @@ namespace tormetra
                     }
                     if (clave != "")
                     {
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
 
                         writer.WriteElementString("CrEligibilityCertificationInd", clave);
                     }
 
                     // Fewer than five answered questions fails the return.
-                    if (digit22 < 5)
+                    if (contestadas < 5)
                     {
-                        data1040irsdsp = false;
+                        correcto = false;
 
                         listadeerrores.Add("ERROR:");
                         listadeerrores.Add("8867 FALTA CONTESTAR PREGUNTAS");
@@ -5013,12 +5013,12 @@ namespace tormetra
                     new automlib.lasador_de_programas(achivoaguardar).Launch();
                 }
 
-                return data1040irsdsp;
+                return correcto;
             }
             catch (Exception e)
             {
                 if (writer != null) writer.Close();
-                data1040irsdsp = false;
+                correcto = false;
 
                 listadeerrores.Add("ERROR");
                 listadeerrores.Add("GENERAL XLM" + e.StackTrace);
@@ -5032,7 +5032,7 @@ namespace tormetra
 
         /// <summary>
         /// Writes the submission manifest for the same return. It uses the same date slots as the
-        /// return header and the primary SSN from heding[28] without the ert31xx swap.
+        /// return header and the primary SSN from heding[28] without the intercambiaconyuge swap.
         /// </summary>
         public bool Guarda_Sumitionmanifest(string achivoaguardar, string[] heding, string clienteid, string EFIN, string TSubmissionID,string taxyearr)
         {
