@@ -5007,9 +5007,9 @@ namespace tormetra
                 // Debug only: validates against a fixed local schema and opens the file.
                 if (derbugin)
                                 {
-                     string d12158f = "D:\\imp\\publico21\\irsnew\\IMF_Schema_2022v1.0\\efile1040x_schema_2022v1.0\\efile1040x_2022v1.0\\2022v1.0\\IndividualIncomeTax\\Ind1040SSPR\\Return1040SSPR.xsd";
-                                    d12158f = "D:\\imp\\publico21\\irsnew\\IMF_Schema_2021v5.1\\efile1040x_schema_2021v5.1\\efile1040x_2021v5.1\\2021v5.1\\IndividualIncomeTax\\Ind1040SSPR\\Return1040SSPR.xsd";
-                    validarXlm(achivoaguardar, d12158f, 1);
+                     string esquema = "D:\\imp\\publico21\\irsnew\\IMF_Schema_2022v1.0\\efile1040x_schema_2022v1.0\\efile1040x_2022v1.0\\2022v1.0\\IndividualIncomeTax\\Ind1040SSPR\\Return1040SSPR.xsd";
+                                    esquema = "D:\\imp\\publico21\\irsnew\\IMF_Schema_2021v5.1\\efile1040x_schema_2021v5.1\\efile1040x_2021v5.1\\2021v5.1\\IndividualIncomeTax\\Ind1040SSPR\\Return1040SSPR.xsd";
+                    validarXlm(achivoaguardar, esquema, 1);
                     new automlib.lasador_de_programas(achivoaguardar).Launch();
                 }
 
@@ -5086,9 +5086,9 @@ namespace tormetra
 
                 if (derbugin)
                 {
-                    string d12158f ="D:\\imp\\publico21\\irsnew\\IMF_Schema_2022v1.0\\efile1040x_schema_2022v1.0\\efile1040x_2022v1.0\\2022v1.0\\IndividualIncomeTax\\Ind1040SSPR\\Return1040SSPR.xsd";
-                    d12158f = "D:\\imp\\publico21\\irsnew\\IMF_Schema_2022v1.0\\efile1040x_schema_2022v1.0\\efile1040x_2022v1.0\\2022v1.0\\Common\\efileAttachments.xsd";
-                    validarXlm(achivoaguardar, d12158f,2);
+                    string esquema ="D:\\imp\\publico21\\irsnew\\IMF_Schema_2022v1.0\\efile1040x_schema_2022v1.0\\efile1040x_2022v1.0\\2022v1.0\\IndividualIncomeTax\\Ind1040SSPR\\Return1040SSPR.xsd";
+                    esquema = "D:\\imp\\publico21\\irsnew\\IMF_Schema_2022v1.0\\efile1040x_schema_2022v1.0\\efile1040x_2022v1.0\\2022v1.0\\Common\\efileAttachments.xsd";
+                    validarXlm(achivoaguardar, esquema,2);
                 }
                 return true;
 
@@ -5124,7 +5124,7 @@ namespace tormetra
 
             System.Xml.XmlWriter writer = System.Xml.XmlWriter.Create(achivoaguardar, settings);
 
-            string ovinoll1 = "12458ghjk";
+            string origenid = "12458ghjk";
             
             string locasionn = "locasionnn12458ghjk";
             writer.WriteStartElement("SOAP", "Envelope", "http://schemas.xmlsoap.org/soap/envelope/");
@@ -5147,7 +5147,7 @@ namespace tormetra
                         writer.WriteStartElement("OriginHeaderReference");
                         // The same origin id links the transmission manifest to the origin header
                         // below.
-                        writer.WriteAttributeString("originId", ovinoll1);
+                        writer.WriteAttributeString("originId", origenid);
                         writer.WriteEndElement();
                     writer.WriteEndElement();
 
@@ -5160,7 +5160,7 @@ namespace tormetra
 
             writer.WriteStartElement("efile", "OriginHeader", null);
             writer.WriteStartElement("ReturnOriginHeader");
-            writer.WriteElementString("OriginId", ovinoll1);
+            writer.WriteElementString("OriginId", origenid);
             writer.WriteElementString("Timestamp", "2001-12-17T09:30:47Z");
 
             writer.WriteStartElement("OriginManifest");
@@ -6492,7 +6492,7 @@ namespace tormetra
 
         /// <summary>
         /// Collects every validation message, warnings included, with a running count. validarXlm
-        /// uses booksSettingsValidationEventHandler instead.
+        /// uses ErroresValidationEventHandler instead.
         /// </summary>
         public void ValidationHandler(object sender, ValidationEventArgs args)
         {
@@ -6520,7 +6520,7 @@ namespace tormetra
                 // Warnings are reported to the handler, but only errors are collected.
                 settings.ValidationFlags = System.Xml.Schema.XmlSchemaValidationFlags.ReportValidationWarnings;
                 settings.ValidationType = System.Xml.ValidationType.Schema;
-                settings.ValidationEventHandler += new System.Xml.Schema.ValidationEventHandler(booksSettingsValidationEventHandler);
+                settings.ValidationEventHandler += new System.Xml.Schema.ValidationEventHandler(ErroresValidationEventHandler);
                 System.Xml.XmlReader reader = System.Xml.XmlReader.Create(strXMLDoc, settings);
                 while (reader.Read()) ;
                 reader.Close();
@@ -6569,7 +6569,7 @@ private static string listaqerrores = "";
         /// <summary>
         /// Adds only errors, not warnings, with the line number taken from the event's exception.
         /// </summary>
-        private static void booksSettingsValidationEventHandler(object sender, System.Xml.Schema.ValidationEventArgs e)
+        private static void ErroresValidationEventHandler(object sender, System.Xml.Schema.ValidationEventArgs e)
         {
             if (e.Severity == System.Xml.Schema.XmlSeverityType.Error)
             {
