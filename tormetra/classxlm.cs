@@ -1,7 +1,6 @@
 using System;
 using System.Text;
 using System.Xml;
-using System.Windows.Forms;
 using System.Xml.Schema;
 
 namespace tormetra
@@ -1429,9 +1428,7 @@ namespace tormetra
                 // The main form references the W2 ids only when at least one W2 was found.
                 if (incluyew2)
                 {
-                    string clavex = listaidsw2;
-
-                    writer.WriteAttributeString("referenceDocumentId", clavex);
+                    writer.WriteAttributeString("referenceDocumentId", listaidsw2);
                 }
                 clave = "";
                 clave = "";
@@ -6129,7 +6126,7 @@ namespace tormetra
 
                     // "separador" marks the start of each W2 record. Every field is read at a
                     // fixed offset after it.
-                    if (w2[gf] == "separador")
+                    if (w2[gf] == DSP)
                     {
                         writer.WriteStartElement("W2");
 
@@ -6526,8 +6523,7 @@ namespace tormetra
                 reader.Close();
                 if (listaqerrores != "")
                 {
-                    string ereror31 = listaqerrores;
-                    ErrorMessage = ereror31;
+                    ErrorMessage = listaqerrores;
                     correctoo = false;
                 }
 
