@@ -1353,26 +1353,26 @@ namespace tormetra
                 // The W2 record is the only one read with decryption. The flag is switched off
                 // again right after the read.
                 c.encripta = true;
-                string [] data94Lista = c.BinRecordLectorI(clienteid + W2data, Servidor);
+                string [] dataw2 = c.BinRecordLectorI(clienteid + W2data, Servidor);
                 c.encripta = false;
                 int con3 = 0;
 
-                if (data94Lista != null)
+                if (dataw2 != null)
                 {
                     // Two passes: the first counts the DSP markers to size the id array, and the
                     // second fills it.
-                    for (int i = 0; i < data94Lista.Length; i++)
+                    for (int i = 0; i < dataw2.Length; i++)
                     {
-                        if (data94Lista[i] == DSP)
+                        if (dataw2[i] == DSP)
                         {
                             con3 = con3 + 1;
                         }
                     }
                     idsw2 = new string[con3];
                     con3 = 0;
-                    for (int i = 0; i < data94Lista.Length; i++)
+                    for (int i = 0; i < dataw2.Length; i++)
                     {
-                        if (data94Lista[i] == DSP)
+                        if (dataw2[i] == DSP)
                         {
                             incluyew2 = true;
                             // W2 document id: "w2", SSN characters 6–9, the current hour, minute
@@ -4224,14 +4224,14 @@ namespace tormetra
 
                 int nui = 0;
                 int nui2 = 0;
-                if (data94Lista != null)
+                if (dataw2 != null)
                 {
                     // A second pass over the same DSP markers. nui advances in the same order as
                     // the first pass, so each W2 gets the id already listed in
                     // referenceDocumentId.
-                    for (; nui2 < data94Lista.Length; nui2++)
+                    for (; nui2 < dataw2.Length; nui2++)
                     {
-                        if (data94Lista[nui2] == DSP)
+                        if (dataw2[nui2] == DSP)
                         {
                             writer.WriteStartElement("IRS499W2PR");
                             writer.WriteAttributeString("documentName", "IRS499W2PR");
@@ -4243,13 +4243,13 @@ namespace tormetra
                             // with 152 winning when both are set. With neither set, the W2 is the
                             // primary's.
                             clave = IRSNumerodeControlNombre;
-                            if (data94Lista[nui2 + 151] == "1")
+                            if (dataw2[nui2 + 151] == "1")
                             {
                                 clave = IRSNumerodeControlNombre;
 
                             }
 
-                            if (data94Lista[nui2 + 152] == "1")
+                            if (dataw2[nui2 + 152] == "1")
                             {
                                 clave = IRSNumerodeControlNombreConyu;
                             }
@@ -4265,7 +4265,7 @@ namespace tormetra
                             clave = "";
                             // Employee name from slots 18, 59 and 39, joined with spaces. Double
                             // spaces are collapsed once.
-                            clave = data94Lista[nui2 + 18] + " " + data94Lista[nui2 + 59] + " " + data94Lista[nui2 + 39];
+                            clave = dataw2[nui2 + 18] + " " + dataw2[nui2 + 59] + " " + dataw2[nui2 + 39];
                             if (clave == "  ")
                             {
                                 clave = clave.Trim();
@@ -4278,9 +4278,9 @@ namespace tormetra
                             writer.WriteStartElement("EmployeeUSAddress");
 
 
-                            clave = data94Lista[nui2 + 16];
+                            clave = dataw2[nui2 + 16];
                             writer.WriteElementString("AddressLine1Txt", c.quitacaracteresEspecialesypunto(clave));
-                            clave = data94Lista[nui2 + 17];
+                            clave = dataw2[nui2 + 17];
                             if (clave == " ")
                             {
                                 clave = clave.Trim();
@@ -4288,11 +4288,11 @@ namespace tormetra
 
                             if (clave != "")
                                 writer.WriteElementString("AddressLine2Txt", c.quitacaracteresEspecialesypunto(clave));
-                            clave = data94Lista[nui2 + 19];
+                            clave = dataw2[nui2 + 19];
                             writer.WriteElementString("CityNm", clave);
-                            clave = data94Lista[nui2 + 52];
+                            clave = dataw2[nui2 + 52];
                             writer.WriteElementString("StateAbbreviationCd", clave);
-                            clave = data94Lista[nui2 + 54];
+                            clave = dataw2[nui2 + 54];
                             writer.WriteElementString("ZIPCd", c.FormatZZIRS(clave));
 
 
@@ -4301,12 +4301,12 @@ namespace tormetra
 
 
                             clave = "";
-                            clave = fc.fConviertedd_mm_YYaCCYY_MM_DDE(data94Lista[nui2 + 30] + "-" + data94Lista[nui2 + 64] + "-" + data94Lista[nui2 + 47], base.Ano);
+                            clave = fc.fConviertedd_mm_YYaCCYY_MM_DDE(dataw2[nui2 + 30] + "-" + dataw2[nui2 + 64] + "-" + dataw2[nui2 + 47], base.Ano);
                             writer.WriteElementString("BirthDt", clave);
 
                             writer.WriteStartElement("EmployerName");
                             clave = "";
-                            clave = data94Lista[nui2 + 24].Trim();
+                            clave = dataw2[nui2 + 24].Trim();
                             writer.WriteElementString("BusinessNameLine1Txt", clave);
                             writer.WriteEndElement();
 
@@ -4314,56 +4314,56 @@ namespace tormetra
 
                             writer.WriteStartElement("EmployerUSAddress");
                             clave = "";
-                            clave = data94Lista[nui2 + 25];
+                            clave = dataw2[nui2 + 25];
                             writer.WriteElementString("AddressLine1Txt", clave);
-                            clave = data94Lista[nui2 + 26];
+                            clave = dataw2[nui2 + 26];
                             if (clave.Trim() != "")
                                 writer.WriteElementString("AddressLine2Txt", clave);
-                            clave = data94Lista[nui2 + 27];
+                            clave = dataw2[nui2 + 27];
                             writer.WriteElementString("CityNm", clave);
                             clave = "";
-                            clave = data94Lista[nui2 + 44];
+                            clave = dataw2[nui2 + 44];
                             writer.WriteElementString("StateAbbreviationCd", clave);
-                            clave = data94Lista[nui2 + 45];
+                            clave = dataw2[nui2 + 45];
                             writer.WriteElementString("ZIPCd", c.FormatZZIRS(clave));
 
                             writer.WriteEndElement();
 
 
 
-                            clave = data94Lista[nui2 + 29];
+                            clave = dataw2[nui2 + 29];
                             clave = c.formatear_telefIRS(clave);
                             if (clave != "")
                                 writer.WriteElementString("EmployerTelephoneNum", clave);
 
 
 
-                            clave = data94Lista[nui2 + 31];
-                            clave = fc.fConviertedd_mm_YYaCCYY_MM_DDE(data94Lista[nui2 + 31], base.Ano);
+                            clave = dataw2[nui2 + 31];
+                            clave = fc.fConviertedd_mm_YYaCCYY_MM_DDE(dataw2[nui2 + 31], base.Ano);
                             if (clave != "")
                                 writer.WriteElementString("CeaseOperationsDt", clave);
 
 
 
 
-                            clave = data94Lista[nui2 + 48];
+                            clave = dataw2[nui2 + 48];
                             writer.WriteElementString("ElectronicFilingCnfrmNum", clave);
 
 
-                            clave = data94Lista[nui2 + 38];
+                            clave = dataw2[nui2 + 38];
                             writer.WriteElementString("ControlNum", clave);
 
 
-                            clave = data94Lista[nui2 + 1];
+                            clave = dataw2[nui2 + 1];
                             writer.WriteElementString("SSN", clave.Replace("-", ""));
 
 
-                            clave = data94Lista[nui2 + 32];
+                            clave = dataw2[nui2 + 32];
                             writer.WriteElementString("EIN", clave.Replace("-", ""));
 
 
 
-                            clave = data94Lista[nui2 + 42];
+                            clave = dataw2[nui2 + 42];
                             clave = clave.Trim();
                             // The employer name control is cut to 3 characters. An empty value
                             // fails the return but is still written.
@@ -4382,41 +4382,41 @@ namespace tormetra
                             }
                             writer.WriteElementString("EmployerNameControlTxt", clave);
                             clave = "";
-                            clave = data94Lista[nui2 + 28];
+                            clave = dataw2[nui2 + 28];
                             writer.WriteElementString("EmplrSponsoredHealthCvrCostAmt", c.Formatint2(clave));
 
                             clave = "";
-                            clave = data94Lista[nui2 + 41];
+                            clave = dataw2[nui2 + 41];
                             writer.WriteElementString("TotalCharitableContriAmt", c.Formatint2(clave));
 
                             // Payment-type indicators are written as "X" for each flag slot (35,
                             // 91, 72, 73, 92, 93) that is "1".
-                            if (data94Lista[35 + nui2] == "1")
+                            if (dataw2[35 + nui2] == "1")
                             {
                                 writer.WriteElementString("QlfyPhysicianServicesPymtInd", "X");
 
                             }
-                            if (data94Lista[91 + nui2] == "1")
+                            if (dataw2[91 + nui2] == "1")
                             {
                                 writer.WriteElementString("DomesticServicesPaymentInd", "X");
 
                             }
-                            if (data94Lista[72 + nui2] == "1")
+                            if (dataw2[72 + nui2] == "1")
                             {
                                 writer.WriteElementString("AgriculturalLaborSrvcPymtInd", "X");
 
                             }
-                            if (data94Lista[73 + nui2] == "1")
+                            if (dataw2[73 + nui2] == "1")
                             {
                                 writer.WriteElementString("ChurchReligiousOrdSrvcPymtInd", "X");
 
                             }
-                            if (data94Lista[92 + nui2] == "1")
+                            if (dataw2[92 + nui2] == "1")
                             {
                                 writer.WriteElementString("OtherPaymentsInd", "X");
 
                             }
-                            if (data94Lista[93 + nui2] == "1")
+                            if (dataw2[93 + nui2] == "1")
                             {
                                 writer.WriteElementString("OthSrvcSalaryPaymentConceptTxt", "X");
 
@@ -4424,52 +4424,52 @@ namespace tormetra
 
 
 
-                            clave = data94Lista[nui2 + 2];
+                            clave = dataw2[nui2 + 2];
                             writer.WriteElementString("WagesAmt", c.Formatint(clave));
 
                             clave = "";
-                            clave = data94Lista[nui2 + 3];
+                            clave = dataw2[nui2 + 3];
                             writer.WriteElementString("CommissionsAmt", c.Formatint2(clave));
 
                             clave = "";
-                            clave = data94Lista[nui2 + 4];
+                            clave = dataw2[nui2 + 4];
                             writer.WriteElementString("ExpenseAllowancesAmt", c.Formatint2(clave));
 
                             clave = "";
-                            clave = data94Lista[nui2 + 5];
+                            clave = dataw2[nui2 + 5];
                             writer.WriteElementString("EmployeeTipsAmt", c.Formatint2(clave));
 
                             clave = "";
-                            clave = data94Lista[nui2 + 51];
+                            clave = dataw2[nui2 + 51];
                             writer.WriteElementString("TotalIncomeAmt", c.Formatint2(clave));
 
                             clave = "";
-                            clave = data94Lista[nui2 + 6];
+                            clave = dataw2[nui2 + 6];
                             writer.WriteElementString("EmployeeReimbursedExpenseAmt", c.Formatint2(clave));
 
                             clave = "";
-                            clave = data94Lista[nui2 + 7];
+                            clave = dataw2[nui2 + 7];
                             writer.WriteElementString("WithholdingAmt", c.Formatint2(clave));
 
                             clave = "";
-                            clave = data94Lista[nui2 + 8];
+                            clave = dataw2[nui2 + 8];
                             writer.WriteElementString("RetirementFundAmt", c.Formatint2(clave));
 
                             clave = "";
-                            clave = data94Lista[nui2 + 9];
+                            clave = dataw2[nui2 + 9];
                             writer.WriteElementString("ContributionsToCODAPlansAmt", c.Formatint2(clave));
 
                             clave = "";
                             // Up to three exempt-salary groups: amount slots 70, 20 and 90 paired
                             // with code slots 71, 75 and 89. Each group is written only when its
                             // amount is present.
-                            clave = data94Lista[nui2 + 70];
+                            clave = dataw2[nui2 + 70];
                             if (clave != "")
                             {
                                 writer.WriteStartElement("ExemptSalariesPaidGrp");
-                                clave = data94Lista[nui2 + 71];
+                                clave = dataw2[nui2 + 71];
                                 writer.WriteElementString("ExemptSalaryPaidCd", clave);
-                                clave = data94Lista[nui2 + 70];
+                                clave = dataw2[nui2 + 70];
                                 writer.WriteElementString("ExemptSalaryPaidAmt", c.Formatint(clave));
 
                                 writer.WriteEndElement();
@@ -4477,62 +4477,62 @@ namespace tormetra
 
 
                             clave = "";
-                            clave = data94Lista[nui2 + 20];
+                            clave = dataw2[nui2 + 20];
                             if (clave != "")
                             {
                                 writer.WriteStartElement("ExemptSalariesPaidGrp");
-                                clave = data94Lista[nui2 + 75];
+                                clave = dataw2[nui2 + 75];
                                 writer.WriteElementString("ExemptSalaryPaidCd", clave);
-                                clave = data94Lista[nui2 + 20];
+                                clave = dataw2[nui2 + 20];
                                 writer.WriteElementString("ExemptSalaryPaidAmt", c.Formatint(clave));
 
                                 writer.WriteEndElement();
                             }
 
                             clave = "";
-                            clave = data94Lista[nui2 + 90];
+                            clave = dataw2[nui2 + 90];
                             if (clave != "")
                             {
                                 writer.WriteStartElement("ExemptSalariesPaidGrp");
-                                clave = data94Lista[nui2 + 89];
+                                clave = dataw2[nui2 + 89];
                                 writer.WriteElementString("ExemptSalaryPaidCd", clave);
-                                clave = data94Lista[nui2 + 90];
+                                clave = dataw2[nui2 + 90];
                                 writer.WriteElementString("ExemptSalaryPaidAmt", c.Formatint(clave));
 
                                 writer.WriteEndElement();
                             }
 
                             clave = "";
-                            clave = data94Lista[nui2 + 23];
+                            clave = dataw2[nui2 + 23];
                             writer.WriteElementString("SaveAndDoubleMonyProgContriAmt", c.Formatint2(clave));
 
                             clave = "";
-                            clave = data94Lista[nui2 + 33];
+                            clave = dataw2[nui2 + 33];
                             writer.WriteElementString("SocialSecurityWagesAmt", c.Formatint2(clave));
 
                             clave = "";
-                            clave = data94Lista[nui2 + 11];
+                            clave = dataw2[nui2 + 11];
                             writer.WriteElementString("SocialSecurityTaxAmt", c.Formatint2(clave));
 
 
                             clave = "";
-                            clave = data94Lista[nui2 + 21];
+                            clave = dataw2[nui2 + 21];
                             writer.WriteElementString("MedicareWagesAndTipsAmt", c.Formatint2(clave));
 
                             clave = "";
-                            clave = data94Lista[nui2 + 12];
+                            clave = dataw2[nui2 + 12];
                             writer.WriteElementString("MedicareTaxWithheldAmt", c.Formatint2(clave));
 
                             clave = "";
-                            clave = data94Lista[nui2 + 13];
+                            clave = dataw2[nui2 + 13];
                             writer.WriteElementString("SocialSecurityTipsAmt", c.Formatint2(clave));
 
                             clave = "";
-                            clave = data94Lista[nui2 + 14];
+                            clave = dataw2[nui2 + 14];
                             writer.WriteElementString("UncollectedSocSecTaxOnTipsAmt", c.Formatint2(clave));
 
                             clave = "";
-                            clave = data94Lista[nui2 + 15];
+                            clave = dataw2[nui2 + 15];
                             writer.WriteElementString("UncollectedMedcrTaxOnTipsAmt", c.Formatint2(clave));
 
                             writer.WriteEndElement();
