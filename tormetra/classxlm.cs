@@ -1,7 +1,6 @@
 using System;
 using System.Text;
 using System.Xml;
-using System.Windows.Forms;
 using System.Xml.Schema;
 
 namespace tormetra
@@ -17,30 +16,30 @@ namespace tormetra
        /// Backing field for DeviceIdIrs. It is written unchanged as DeviceId in both
        /// FilingSecurityInformation groups.
        /// </summary>
-       string demk1944mlas = "";
+       string deviceid = "";
 
        public string DeviceIdIrs
        {
-           get { return demk1944mlas; }
-           set { demk1944mlas = value; }
+           get { return deviceid; }
+           set { deviceid = value; }
        }
        /// <summary>
        /// Backing field for Ipadresrecorded. It is written unchanged as IPv4AddressTxt in both
        /// FilingSecurityInformation groups.
        /// </summary>
-       string demk1944mla = "";
+       string ipadres = "";
 
         public string Ipadresrecorded
         {
-            get { return demk1944mla; }
-            set { demk1944mla = value; }
+            get { return ipadres; }
+            set { ipadres = value; }
         }
 
         int tipoplanilla;
-        bool mmm;
-        bool lla18pru;
-        bool cz75ck22;
-        bool cz75ck22g;
+        bool extranjero;
+        bool prueva;
+        bool conpago;
+        bool chekepago;
         
         /// <summary>
         /// These flags gate optional header groups. Only FilingSecurityInformation is assigned in
@@ -82,8 +81,8 @@ namespace tormetra
 
         public bool ExtranjeroSi
         {
-            get {return mmm;}
-            set {mmm=value;}
+            get {return extranjero;}
+            set {extranjero=value;}
         }
 
        automlib.Classfechas1 fc= new automlib.Classfechas1();
@@ -93,46 +92,46 @@ namespace tormetra
        /// <summary>
        /// Defaults to true. Nothing in this file reads it.
        /// </summary>
-       bool lla1 = true;
+       bool tipoanejoa = true;
        public bool TipoAnejA
        {
-           get { return lla1; }
-           set { lla1 = value; }
+           get { return tipoanejoa; }
+           set { tipoanejoa = value; }
        }
         public bool Prueva
         {
-            get { return lla18pru; }
-            set { lla18pru = value; }
+            get { return prueva; }
+            set { prueva = value; }
         }
 
         /// <summary>
         /// Written as the FreeTaxForm attribute on the long-form and W2 root elements. Defaults to
         /// "Yes".
         /// </summary>
-        string mmm1 = "Yes";
+        string verciongratis = "Yes";
         public string Verciongratis
         {
-            get { return mmm1; }
-            set { mmm1 = value; }
+            get { return verciongratis; }
+            set { verciongratis = value; }
         }
 
-        string marbcolp = "";
-        string macolp = "";
-        string tmacolp = "";
-        string tmacolpXX = "";
-        string dexix44com = "";
-        string demxix44com = "";
-        string macolpx = "";
+        string softwareid = "";
+        string formversion = "";
+        string tipopreparador = "";
+        string iba = "";
+        string controlnombre = "";
+        string controlnombreconyu = "";
+        string softwareversion = "";
 
         public string TSoftwareIdm
         {
-            get { return marbcolp; }
-            set { marbcolp = value; }
+            get { return softwareid; }
+            set { softwareid = value; }
         }
         public string TFormVersion
         {
-            get { return macolp; }
-            set { macolp = value; }
+            get { return formversion; }
+            set { formversion = value; }
         }
         /// <summary>
         /// Preparer type. "1" turns on the practitioner PIN codes and the paid preparer group, and
@@ -140,13 +139,13 @@ namespace tormetra
         /// </summary>
         public string TipopreparadorEsp1ind2
         {
-            get { return tmacolp; }
-            set { tmacolp = value; }
+            get { return tipopreparador; }
+            set { tipopreparador = value; }
         }
         public string IBA
         {
-            get { return tmacolpXX; }
-            set { tmacolpXX = value; }
+            get { return iba; }
+            set { iba = value; }
         }
 
         /// <summary>
@@ -155,27 +154,27 @@ namespace tormetra
         /// </summary>
         public string IRSNumerodeControlNombre
         {
-            get { return dexix44com; }
-            set { dexix44com = value; }
+            get { return controlnombre; }
+            set { controlnombre = value; }
         }
         /// <summary>
         /// Spouse name control. SpouseNameControlTxt is written only when this is not empty.
         /// </summary>
         public string IRSNumerodeControlNombreConyu
         {
-            get { return demxix44com; }
-            set { demxix44com = value; }
+            get { return controlnombreconyu; }
+            set { controlnombreconyu = value; }
         }
         public string TSoftwareVersion
         {
-            get { return macolpx; }
-            set { macolpx = value; }
+            get { return softwareversion; }
+            set { softwareversion = value; }
         }
-        string macol9222 = "";
+        string transmissionid = "";
         public string TransmissionId
         {
-            get { return macol9222; }
-            set { macol9222 = value; }
+            get { return transmissionid; }
+            set { transmissionid = value; }
         }
 
         /// <summary>
@@ -183,8 +182,8 @@ namespace tormetra
         /// </summary>
         public bool Planillaconpago
         {
-            get { return cz75ck22; }
-            set { cz75ck22 = value; }
+            get { return conpago; }
+            set { conpago = value; }
         }
 
         /// <summary>
@@ -193,18 +192,18 @@ namespace tormetra
         /// </summary>
         public bool Chekepago
         {
-            get { return cz75ck22g; }
-            set { cz75ck22g = value; }
+            get { return chekepago; }
+            set { chekepago = value; }
         }
 
         /// <summary>
         /// Defaults to true. It gates AtSubmissionCreationGrp inside AdditionalFilerInformation.
         /// </summary>
-        bool cz75ck22g34=true;
+        bool dataadicionalopago=true;
         public bool DataadicionalopagoCreado
         {
-            get { return cz75ck22g34; }
-            set { cz75ck22g34 = value; }
+            get { return dataadicionalopago; }
+            set { dataadicionalopago = value; }
         }
 
         /// <summary>
@@ -212,14 +211,14 @@ namespace tormetra
         /// it as IndividualReturnFilingStatusCd.
         /// </summary>
         string estadopersonalfinalano = "";
-        string ppkq5m900 = "";
+        string queplanilla = "";
 
         public string Queplanillaes
         {
-            get { return ppkq5m900; }
-            set { ppkq5m900 = value; }
+            get { return queplanilla; }
+            set { queplanilla = value; }
         }
-        string g34ppkq5m900 = "";
+        string archibocreado = "";
 
         /// <summary>
         /// Holds the path of the last file written successfully by Guarda_1040 or
@@ -227,16 +226,16 @@ namespace tormetra
         /// </summary>
         public string archiboCreado
         {
-            get { return g34ppkq5m900; }
-            set { g34ppkq5m900 = value; }
+            get { return archibocreado; }
+            set { archibocreado = value; }
         }
 
-        string g34ppkq5m900x = "";
+        string pinpreparer = "";
 
         public string PINPREPARER
         {
-            get { return g34ppkq5m900x; }
-            set { g34ppkq5m900x = value; }
+            get { return pinpreparer; }
+            set { pinpreparer = value; }
         }
         /// <summary>
         /// Validation messages from the last Guarda_1040 call. Each problem is added as a header
@@ -267,7 +266,7 @@ namespace tormetra
             listadeerrores.Clear();
             // Result flag. Every data check that fails sets it to false, and nothing sets it back
             // to true.
-            bool data1040irsdsp = true;
+            bool correcto = true;
             System.Xml.XmlWriter writer = null;
 
             try
@@ -276,8 +275,8 @@ namespace tormetra
                 // never matches in this method.
                 Queplanillaes = "1040PR";
                 // Supplies the prior-year AGI and self-select PIN values used in SelfSelectPINGrp.
-                automlib.Efiledataextra ixc334 = new automlib.Efiledataextra();
-                ixc334 = new automlib.Efiledataextra(Servidor, clienteid);
+                automlib.Efiledataextra dataextra = new automlib.Efiledataextra();
+                dataextra = new automlib.Efiledataextra(Servidor, clienteid);
 
                 string clave = "";
                 // 200 empty strings used as the fallback for missing records, so later indexing
@@ -303,8 +302,8 @@ namespace tormetra
 
                 // These two client records have no null fallback. If either is missing, the
                 // indexing below throws and the method returns false from the catch.
-                string[] clienteid1 = c.BinRecordLectorI(clienteid + Forma1040, Servidor);
-                string[] clienteid11 = c.BinRecordLectorI(clienteid + Forma1040cb, Servidor);
+                string[] data1040 = c.BinRecordLectorI(clienteid + Forma1040, Servidor);
+                string[] data1040cb = c.BinRecordLectorI(clienteid + Forma1040cb, Servidor);
             
                 // Placeholders only. Each of these is replaced by a record read below.
                 string[] data1040schedulAdatos = nulstring;
@@ -315,33 +314,33 @@ namespace tormetra
                 string[] data1040schedulEdatosCony = nulstring;
                 // Null slots become "" so the later != "" tests, Replace calls and Length checks
                 // do not throw.
-                for (int elar = 0; elar < clienteid1.Length; elar++)
+                for (int elar = 0; elar < data1040.Length; elar++)
                 {
-                    if (clienteid1[elar] == null)
+                    if (data1040[elar] == null)
                     {
-                        clienteid1[elar] = "";
+                        data1040[elar] = "";
                     }
                 }
 
                 // Filing status is decided by overwriting, so the order of these checks matters. A
                 // "1" in slot 3 beats slot 2, which beats slot 1.
-                if (clienteid11[1] == "1")
+                if (data1040cb[1] == "1")
                 {
                     estadopersonalfinalano = "1";
                 }
-                if (clienteid11[2] == "1")
+                if (data1040cb[2] == "1")
                 {
                     estadopersonalfinalano = "2";
                 }
                 // Evaluated before the slot-3 check. The spouse schedules follow this flag even
                 // when the status later becomes "3".
-                bool jwj6000 = false;
-                if (clienteid11[5] == "1" && estadopersonalfinalano=="2")
+                bool incluyeconyuge = false;
+                if (data1040cb[5] == "1" && estadopersonalfinalano=="2")
                 {
-                    jwj6000 = true;
+                    incluyeconyuge = true;
                 }
 
-                if (clienteid11[3] == "1")
+                if (data1040cb[3] == "1")
                 {
                     estadopersonalfinalano = "3";
                 }
@@ -361,19 +360,19 @@ namespace tormetra
                 data1040schedulDdatos = c.BinRecordLectorI(clienteid + Forma10404C, Servidor);
                 if (data1040schedulDdatos == null) data1040schedulDdatos = nulstring;
                 // The converted value is not kept.
-                c.tranformacadeainte(clienteid1[29]);
-                bool ert31xx = false;
+                c.tranformacadeainte(data1040[29]);
+                bool intercambiaconyuge = false;
                 // When slot 12 is "1", the spouse's name and SSN (heding 43–46, 59) are used as
                 // the primary's, and the primary's become the spouse's.
-                if (clienteid11[12] == "1")
+                if (data1040cb[12] == "1")
                 {
-                    ert31xx = true;
+                    intercambiaconyuge = true;
                 }
 
                 // The payment record. Slot 51 selects a check, and slots 1 and 2 hold the account
                 // and routing numbers for OnlineFilerInformation.
-                string[] nulldata = c.BinRecordLectorI(clienteid + dt.Forma1040v, Servidor);
-                if (nulldata == null) nulldata = nulstring;
+                string[] data1040v = c.BinRecordLectorI(clienteid + dt.Forma1040v, Servidor);
+                if (data1040v == null) data1040v = nulstring;
 
                 System.Xml.XmlWriterSettings settings = new System.Xml.XmlWriterSettings();
                 // UTF-8 without a byte-order mark.
@@ -458,7 +457,7 @@ namespace tormetra
                 if (fechax!="")
                 writer.WriteElementString("SpouseBirthDt", fechax);
 
-                clave = ixc334.IRSIbajustadoPreviosyIRS;
+                clave = dataextra.IRSIbajustadoPreviosyIRS;
                 // For a type-"1" preparer without setup flag 16, the prior-year AGI is blanked
                 // before formatting.
                 if (TipopreparadorEsp1ind2 == "1" && DataSetup[16] != "1")
@@ -467,7 +466,7 @@ namespace tormetra
                 }               
                 writer.WriteElementString("PrimaryPriorYearAGIAmt", c.Formatint2(clave));
 
-                clave = ixc334.IRSIbajustadoPreviosyConyIRS;
+                clave = dataextra.IRSIbajustadoPreviosyConyIRS;
                 if (TipopreparadorEsp1ind2 == "1" && DataSetup[16] != "1")
                 {
                     clave = "";
@@ -475,13 +474,13 @@ namespace tormetra
                 writer.WriteElementString("SpousePriorYearAGIAmt", c.Formatint2(clave));
 
 
-                clave = ixc334.IRSpinselfselectIRS;
+                clave = dataextra.IRSpinselfselectIRS;
                 // A prior-year PIN is written only when one is on file.
-                if (ixc334.IRSpinselfselectIRS!="")
+                if (dataextra.IRSpinselfselectIRS!="")
                     writer.WriteElementString("PrimaryPriorYearPIN", clave);
 
-                clave = ixc334.IRSpinselfselectconyIRS;
-                if (ixc334.IRSpinselfselectconyIRS!="")
+                clave = dataextra.IRSpinselfselectconyIRS;
+                if (dataextra.IRSpinselfselectconyIRS!="")
                     writer.WriteElementString("SpousePriorYearPIN", clave);
 
                 writer.WriteEndElement();
@@ -568,7 +567,7 @@ namespace tormetra
 
                 // The primary signature PIN comes from status-record slot 32, and the spouse PIN
                 // from slot 30.
-                clave = clienteid11[32];
+                clave = data1040cb[32];
                 if (clave != "")
                 {
                     writer.WriteElementString("PrimarySignaturePIN", clave);
@@ -576,7 +575,7 @@ namespace tormetra
 
                 clave = "";
                 clave = "";
-                clave = clienteid11[30];
+                clave = data1040cb[30];
                 if (estadopersonalfinalano != "2")
                 {
                     clave = "";
@@ -610,9 +609,9 @@ namespace tormetra
                 writer.WriteElementString("ReturnTypeCd",clave);
 
                 writer.WriteStartElement("Filer");
-                // ert31xx swaps which heding SSN is written as the primary and which as the
+                // intercambiaconyuge swaps which heding SSN is written as the primary and which as the
                 // spouse.
-                if (ert31xx)
+                if (intercambiaconyuge)
                 {
                     clave =heding[46];
                 }
@@ -622,7 +621,7 @@ namespace tormetra
                 }
                 // Dashes are removed from SSNs throughout.
                 writer.WriteElementString("PrimarySSN", clave.Replace("-",""));
-                if (ert31xx)
+                if (intercambiaconyuge)
                 {
                     clave =heding[28];
                 }
@@ -851,7 +850,7 @@ namespace tormetra
                     writer.WriteStartElement("OnlineFilerInformation");
                    
                     // Payment record slot 51 set to "1" means payment by check, not by bank draft.
-                    if (nulldata[51] == "1")
+                    if (data1040v[51] == "1")
                     {
                         Chekepago = true;
                     }
@@ -862,13 +861,13 @@ namespace tormetra
                     }
                     else
                     {
-                        clave = nulldata[2];
+                        clave = data1040v[2];
                         if (clave != "")
                             writer.WriteElementString("RoutingTransitNum", clave);
 
                     }
 
-                    clave = nulldata[1];
+                    clave = data1040v[1];
                     if (clave != "")
                         writer.WriteElementString("DepositorAccountNum", clave);
                     writer.WriteEndElement();
@@ -882,11 +881,11 @@ namespace tormetra
 
                     // Routing and account come from client-record slots 30 and 31. The capture
                     // time is written only when an account number is present.
-                    clave = clienteid1[30];
+                    clave = data1040[30];
                     if (clave != "")
                         writer.WriteElementString("RoutingTransitNum", clave);
 
-                    clave = clienteid1[31];
+                    clave = data1040[31];
                     if (clave != "")
                         writer.WriteElementString("DepositorAccountNum", clave);
                     if (clave != "")
@@ -941,7 +940,7 @@ namespace tormetra
                 writer.WriteStartElement("AtSubmissionFilingGrp");
                 // Slot 26 holds the refund amount. A positive refund adds RefundProductElectionInd
                 // "0".
-                long ffr31 = c.tranformacadealong(clienteid1[26]);
+                long ffr31 = c.tranformacadealong(data1040[26]);
                 if (ffr31 > 0)
                 {
                     clave = "0";
@@ -951,7 +950,7 @@ namespace tormetra
                 writer.WriteStartElement("RefundDisbursementGrp");
                 clave = "0";
                 clave = "0";
-                ffr31 = c.tranformacadealong(clienteid1[28]);
+                ffr31 = c.tranformacadealong(data1040[28]);
                 if (ffr31 > 0)
                 {
                     clave = "0";
@@ -960,24 +959,24 @@ namespace tormetra
                 // Disbursement code: "2" when there is a refund and both routing (slot 30) and
                 // account (slot 31) convert to non-zero, "3" when either converts to 0, and "0"
                 // with no refund. Example: refund 500, routing "021000021", account "" gives "3".
-                ffr31 = c.tranformacadealong(clienteid1[26]);
+                ffr31 = c.tranformacadealong(data1040[26]);
                 if (ffr31 > 0)
                 {
                     clave = "2";
-                    ffr31 = c.tranformacadealong(clienteid1[30]);
+                    ffr31 = c.tranformacadealong(data1040[30]);
                     if (ffr31 == 0) clave = "3";
-                    ffr31 = c.tranformacadealong(clienteid1[31]);
+                    ffr31 = c.tranformacadealong(data1040[31]);
                     if (ffr31 == 0) clave = "3";
                     
                 }
 
                 writer.WriteElementString("RefundDisbursementCd", clave);
-                clave = clienteid1[30];
+                clave = data1040[30];
                 if (clave != "")
                 {
                     writer.WriteElementString("RoutingTransitNum", clave);
                 }
-                clave = clienteid1[31];
+                clave = data1040[31];
                 if (clave != "")
                 {
                     writer.WriteElementString("DepositorAccountNum", clave);
@@ -1349,65 +1348,65 @@ namespace tormetra
 
                 
                 writer.WriteEndElement();
-                string[] Datagenerales3 = new string[10];
-                string Datagenerales2 = "";
+                string[] idsw2 = new string[10];
+                string listaidsw2 = "";
                 // The W2 record is the only one read with decryption. The flag is switched off
                 // again right after the read.
                 c.encripta = true;
-                string [] data94Lista = c.BinRecordLectorI(clienteid + W2data, Servidor);
+                string [] dataw2 = c.BinRecordLectorI(clienteid + W2data, Servidor);
                 c.encripta = false;
                 int con3 = 0;
 
-                if (data94Lista != null)
+                if (dataw2 != null)
                 {
                     // Two passes: the first counts the DSP markers to size the id array, and the
                     // second fills it.
-                    for (int i = 0; i < data94Lista.Length; i++)
+                    for (int i = 0; i < dataw2.Length; i++)
                     {
-                        if (data94Lista[i] == DSP)
+                        if (dataw2[i] == DSP)
                         {
                             con3 = con3 + 1;
                         }
                     }
-                    Datagenerales3 = new string[con3];
+                    idsw2 = new string[con3];
                     con3 = 0;
-                    for (int i = 0; i < data94Lista.Length; i++)
+                    for (int i = 0; i < dataw2.Length; i++)
                     {
-                        if (data94Lista[i] == DSP)
+                        if (dataw2[i] == DSP)
                         {
                             incluyew2 = true;
                             // W2 document id: "w2", SSN characters 6–9, the current hour, minute
                             // and second, and the record index. heding[28] must hold at least 10
                             // characters, or Substring throws and the method ends in the catch.
-                            Datagenerales3[con3] = "w2" + heding[28].Substring(6, 4).Trim() + fc.horahuy().Trim() + fc.minutoshuy().Trim() + fc.Segundo() + i.ToString();
-                            Datagenerales3[con3] = Datagenerales3[con3].Replace(" ", "").Trim();
+                            idsw2[con3] = "w2" + heding[28].Substring(6, 4).Trim() + fc.horahuy().Trim() + fc.minutoshuy().Trim() + fc.Segundo() + i.ToString();
+                            idsw2[con3] = idsw2[con3].Replace(" ", "").Trim();
                             // Ids over 30 characters are cut to 29.
-                            if (Datagenerales3[con3].Length > 30)
+                            if (idsw2[con3].Length > 30)
                             {
-                                Datagenerales3[con3] = Datagenerales3[con3].Substring(0, 29).Trim();
+                                idsw2[con3] = idsw2[con3].Substring(0, 29).Trim();
                             };
                             // The ids are joined with single spaces into one value for the
                             // referenceDocumentId lists.
                             if (con3 > 0)
                             {
-                                Datagenerales2 = Datagenerales2 + " " + Datagenerales3[con3];
+                                listaidsw2 = listaidsw2 + " " + idsw2[con3];
                             }
                             else
                             {
-                                Datagenerales2 = Datagenerales2 + Datagenerales3[con3];
+                                listaidsw2 = listaidsw2 + idsw2[con3];
                             }
                             con3 = con3 + 1;
                         }
                     }
                 }
 
-                string Datagenerales5 = "";
-                string[] Datagenerales4 = c.BinRecordLectorI(clienteid + base.Forma8867, Servidor);
+                string id8867 = "";
+                string[] data8867 = c.BinRecordLectorI(clienteid + base.Forma8867, Servidor);
                 // The 8867 id is set only when its record exists. Without the record the IRS8867
                 // block reads the empty array, so its questions count as unanswered.
-                if (Datagenerales4 != null)
+                if (data8867 != null)
                 {
-                    Datagenerales5 = "datasForma8867IDnombre";
+                    id8867 = "datasForma8867IDnombre";
                 }
 
                 writer.WriteStartElement("ReturnData");
@@ -1429,9 +1428,7 @@ namespace tormetra
                 // The main form references the W2 ids only when at least one W2 was found.
                 if (incluyew2)
                 {
-                    string clavex = Datagenerales2;
-
-                    writer.WriteAttributeString("referenceDocumentId", clavex);
+                    writer.WriteAttributeString("referenceDocumentId", listaidsw2);
                 }
                 clave = "";
                 clave = "";
@@ -1479,7 +1476,7 @@ namespace tormetra
                 clave = "0";
                 // Virtual-currency indicator: "1" when status slot 35 is "1", otherwise "0". It is
                 // always written.
-                if (clienteid11[35] == "1")
+                if (data1040cb[35] == "1")
                 {
                     clave = "1";
                 }
@@ -1501,7 +1498,7 @@ namespace tormetra
 
                 clave = "";
 
-                int nuuuu = 0;
+                int dependientes = 0;
                 c.encripta = false;
                 string[] data1040dp = c.BinRecordLectorI(clienteid + dt.Forma1040DP, Servidor);
                 c.encripta = false;
@@ -1515,7 +1512,7 @@ namespace tormetra
                         if (data1040dp[i] == dt.DSP)
                         {
                             writer.WriteStartElement("QualifyingChildInfoSSPRGrp");
-                            nuuuu = nuuuu + 1;
+                            dependientes = dependientes + 1;
                             
                             
                             clave = "";
@@ -1552,113 +1549,113 @@ namespace tormetra
                             writer.WriteElementString("IdentityProtectionPIN", clave);
 
                             clave = "";
-                            bool dasolit7=false;
+                            bool parentescovalido=false;
                             clave = data1040dp[i + 7];
                             // The relationship is uppercased and must match one of the English or
                             // Spanish terms below exactly. Extra spaces or accents fail the match.
                             clave = clave.ToUpper();
                             if (clave == "SON")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "DAUGHTER")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "STEPCHILD")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "FOSTER CHILD")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "BROTHER")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "SISTER")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "STEPBROTHER")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "STEPSISTER")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "HALF BROTHER")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "HALF SISTER")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "GRANDCHILD")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "NEPHEW")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "NIECE")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
 
                             if (clave == "NINO")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "NINA")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "HIJA DE CRIANZA")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "HIJO DE CRIANZA")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "NIETA")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "NIETO")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "HERMANA")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "HERMANO")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "SOBRINA")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "SOBRINO")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "HIJA")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
                             if (clave == "HIJO")
                             {
-                                dasolit7 = true;
+                                parentescovalido = true;
                             }
-                            if (dasolit7)
+                            if (parentescovalido)
                             {                                
                                 writer.WriteElementString("ChildRelationshipSSPRCd", clave);
                             }
@@ -1666,10 +1663,10 @@ namespace tormetra
                             // An unmatched relationship leaves out ChildRelationshipSSPRCd, fails
                             // the return and lists the accepted terms. The dependent group is
                             // still written.
-                            if (!dasolit7)
+                            if (!parentescovalido)
                             {
 
-                                data1040irsdsp = false;
+                                correcto = false;
                                 listadeerrores.Add("ERROR:");
                                 listadeerrores.Add("DEPENDIENTES SELECCIONADOS VALIDOS: SON, DAUGHTER, STEPCHILD, FOSTER CHILD, BROTHER");
                                 listadeerrores.Add(" SISTER, STEPBROTHER, STEPSISTER, HALF BROTHER, HALF SISTER, GRANDCHILD, NIECE,");
@@ -1688,7 +1685,7 @@ namespace tormetra
 
                 clave = "0";
                 // More than four dependents sets MoreDependentsInd.
-                if (nuuuu > 4)
+                if (dependientes > 4)
                 {
                     writer.WriteElementString("MoreDependentsInd", "X");
                 }
@@ -1703,7 +1700,7 @@ namespace tormetra
 
                 clave = "";
                 clave = "";
-                clave = clienteid1[18];
+                clave = data1040[18];
                 if (clave != "")
                 {
                     writer.WriteStartElement("HouseholdEmploymentTaxAmt");
@@ -1720,19 +1717,19 @@ namespace tormetra
 
                 clave = "";
                 clave = "";
-                clave = clienteid1[32];
+                clave = data1040[32];
                 // Written even when empty. Formatint2 then decides the output value.
                 writer.WriteElementString("TotalAMRRTTaxAmt", c.Formatint2(clave));
 
                 clave = "";
-                clave = clienteid1[61];
+                clave = data1040[61];
                 
                 writer.WriteElementString("AdvncCTCAdditionalTaxAmt", c.Formatint2(clave));
 
                 writer.WriteStartElement("TotalTaxAdditionsGrp");                
 
                 clave = "";
-                clave = clienteid1[19];
+                clave = data1040[19];
                 writer.WriteElementString("TotalTaxAmt", c.Formatint2(clave));
                 clave = "";
 
@@ -1740,18 +1737,18 @@ namespace tormetra
                 writer.WriteEndElement();
 
                 clave = "";
-                clave = clienteid1[20];
+                clave = data1040[20];
                 if (clave != "")
                 {
                     writer.WriteElementString("EstimatedTaxPaymentsAmt", c.Formatint2(clave));
                 }
 
                 clave = "";
-                clave = clienteid1[21];
+                clave = data1040[21];
                 if (clave != "")
                 {
                     writer.WriteStartElement("ExSocSecTaxWithheldAmt");
-                    writer.WriteAttributeString("referenceDocumentId", Datagenerales2);
+                    writer.WriteAttributeString("referenceDocumentId", listaidsw2);
                     writer.WriteAttributeString("referenceDocumentName", "IRS499W2PR");
                     writer.WriteString(clave);
                     writer.WriteEndElement();
@@ -1759,7 +1756,7 @@ namespace tormetra
                 }
 
                 clave = "";
-                clave = clienteid1[23];
+                clave = data1040[23];
                 if (clave != "")
                 {
                     writer.WriteStartElement("HealthCoverageTaxCreditAmt");                   
@@ -1769,7 +1766,7 @@ namespace tormetra
 
                 clave = "";
                 clave = "";
-                clave = clienteid1[62];
+                clave = data1040[62];
                 if (clave != "")
                 {
                     writer.WriteStartElement("RfdblCrQlfySLFMLWagesAmt");
@@ -1778,13 +1775,13 @@ namespace tormetra
                 }
 
                 clave = "";
-                clave = clienteid1[33];
+                clave = data1040[33];
                 if (clave != "")
                 {
                     writer.WriteStartElement("RfdblCrQlfySLFMLWagesAftrAmt");
                     // The element is gated by slot 33 but filled from slot 24, the same slot used
                     // for TotalPaymentsAmt.
-                    clave = clienteid1[24];
+                    clave = data1040[24];
                     writer.WriteString(c.Formatint2(clave));
                     writer.WriteEndElement();
                 }
@@ -1792,7 +1789,7 @@ namespace tormetra
                
                 clave = "";
                 clave = "";
-                clave = clienteid1[24];
+                clave = data1040[24];
                 if (clave != "")
                 {
                     writer.WriteStartElement("TotalPaymentsAmt");
@@ -1801,7 +1798,7 @@ namespace tormetra
                 }
 
                 clave = "";
-                clave = clienteid1[25];
+                clave = data1040[25];
                 if (clave != "")
                 {
                     writer.WriteElementString("OverpaidAmt", c.Formatint2(clave));
@@ -1809,14 +1806,14 @@ namespace tormetra
 
                 clave = "";
                 clave = "";
-                clave = clienteid1[26];
+                clave = data1040[26];
                 if (clave != "")
                 {
                     writer.WriteElementString("RefundAmt", c.Formatint2(clave));
                 }
 
                 clave = "";
-                clave = clienteid1[41];
+                clave = data1040[41];
                 if (clave == "1")
                 {
                     writer.WriteStartElement("Form8888Ind");
@@ -1829,7 +1826,7 @@ namespace tormetra
                 }
 
                 clave = "";
-                clave = clienteid1[30];
+                clave = data1040[30];
                 if (clave != "")
                 {
                     writer.WriteElementString("RoutingTransitNum", c.Formatint2(clave));
@@ -1838,11 +1835,11 @@ namespace tormetra
                 clave = "";
                 // Account type: slot 42 gives "1" and slot 43 gives "2". Slot 43 wins when both
                 // are set.
-                if (clienteid1[42] == "1")
+                if (data1040[42] == "1")
                 {
                     clave = "1";
                 }
-                if (clienteid1[43] == "1")
+                if (data1040[43] == "1")
                 {
                     clave = "2";
                 }
@@ -1852,21 +1849,21 @@ namespace tormetra
                 }
 
                 clave = "";
-                clave = clienteid1[31];
+                clave = data1040[31];
                 if (clave != "")
                 {
                     writer.WriteElementString("DepositorAccountNum", c.Formatint2(clave));
                 }
 
                 clave = "";
-                clave = clienteid1[27];
+                clave = data1040[27];
                 if (clave != "")
                 {
                     writer.WriteElementString("AppliedToEsTaxAmt", c.Formatint2(clave));
                 }
 
                 clave = "";
-                clave = clienteid1[28];
+                clave = data1040[28];
                 if (clave != "")
                 {
                     writer.WriteElementString("OwedAmt", c.Formatint2(clave));
@@ -1874,7 +1871,7 @@ namespace tormetra
 
 
                 clave = "0";
-                if (clienteid11[2] == "1")
+                if (data1040cb[2] == "1")
                 {
                     clave = "1";
                 }
@@ -1884,26 +1881,26 @@ namespace tormetra
                 }
 
                 clave = "";
-                clave = clienteid11[33];
+                clave = data1040cb[33];
                 if (clave != "")
                 {
                     writer.WriteElementString("ThirdPartyDesigneeNm", c.Formatint2(clave));
                 }
 
                 clave = "";
-                clave = clienteid11[34];
+                clave = data1040cb[34];
                 if (clave != "")
                 {
                     writer.WriteElementString("ThirdPartyDesigneePhoneNum", c.Formatint2(clave));
                 }
 
                 clave = "";
-                clave = clienteid11[31];
+                clave = data1040cb[31];
                 // A designee PIN over 5 characters fails the return, but the value is still
                 // written.
                 if (clave.Length > 5)
                 {
-                    data1040irsdsp = false;
+                    correcto = false;
                      listadeerrores.Add("ERROR");
                      listadeerrores.Add("EL \"THIRD PARTY DESIGNEE PIN\" DEBERA SER NUMERICO Y DE 5 CARACTERES ");
                      listadeerrores.Add("---------------------------------");
@@ -1931,7 +1928,7 @@ namespace tormetra
                 if (clave != "")
                 {
                     writer.WriteStartElement("TotalSocSecAndMedcrWithheldAmt");
-                    writer.WriteAttributeString("referenceDocumentId", Datagenerales2);
+                    writer.WriteAttributeString("referenceDocumentId", listaidsw2);
                     writer.WriteAttributeString("referenceDocumentName", "IRS499W2PR ");
                     writer.WriteString(c.Formatint2(clave));
                     writer.WriteEndElement();
@@ -1948,14 +1945,14 @@ namespace tormetra
 
 
 
-                bool dwg25 = false;
+                bool incluyeseccion = false;
                         // The primary's cash-method farm section is written only when its gross
                         // income (slot 17) converts to non-zero.
                         if (c.tranformacadealong(data1040schedulAdatos[17]) != 0)
                         {
-                            dwg25 = true;
+                            incluyeseccion = true;
                         }
-                if (dwg25)
+                if (incluyeseccion)
                 {
                     writer.WriteStartElement("FarmingProfitLoss");
 
@@ -2283,16 +2280,16 @@ namespace tormetra
                     
                 }
 
-                dwg25 = false;
+                incluyeseccion = false;
                         if (c.tranformacadealong(data1040schedulEdatos[17]) != 0)
                         {
-                            dwg25 = true;
+                            incluyeseccion = true;
                         }
-                if (dwg25)
+                if (incluyeseccion)
                 {
-                    // The spouse farm section also needs jwj6000, meaning filing status was "2"
+                    // The spouse farm section also needs incluyeconyuge, meaning filing status was "2"
                     // with status-record slot 5 set.
-                    if (jwj6000)
+                    if (incluyeconyuge)
                     {
 
                
@@ -2622,14 +2619,14 @@ namespace tormetra
                     }
 
 
-                dwg25 = false;
+                incluyeseccion = false;
                         // The accrual-method farm group is written only when its gross income
                         // (slot 14) converts to non-zero.
                         if (c.tranformacadealong(data1040schedulBdatos[14]) != 0)
                         {
-                            dwg25 = true;
+                            incluyeseccion = true;
                         }
-                if (dwg25)
+                if (incluyeseccion)
                 {
                     writer.WriteStartElement("FarmIncomeAccrualMethodGrp");
 
@@ -2770,14 +2767,14 @@ namespace tormetra
                     writer.WriteEndElement();
                 }
 
-                dwg25 = false;
+                incluyeseccion = false;
                         if (c.tranformacadealong(data1040schedulEdatosCony[14]) != 0)
                         {
-                            dwg25 = true;
+                            incluyeseccion = true;
                         }
-                if (dwg25)
+                if (incluyeseccion)
                 {
-                    if (jwj6000)
+                    if (incluyeconyuge)
                     {
                         writer.WriteStartElement("FarmIncomeAccrualMethodGrp");
 
@@ -2916,30 +2913,30 @@ namespace tormetra
                     }
                 }
 
-                dwg25 = false;
+                incluyeseccion = false;
                 
                         if (c.tranformacadealong(data1040schedulBdatos[60]) != 0)
                         {
-                            dwg25 = true;
+                            incluyeseccion = true;
                         }
                 
                 // The business section is written when net profit (slot 60) is non-zero or,
                 // failing that, gross income (slot 28) is non-zero.
-                if (dwg25==false)
+                if (incluyeseccion==false)
                 {
                     if (c.tranformacadealong(data1040schedulBdatos[28]) != 0)
                     {
-                        dwg25 = true;
+                        incluyeseccion = true;
                     }
                 }
 
-                if (dwg25)
+                if (incluyeseccion)
                 {
                     writer.WriteStartElement("ProfitLossFromBusiness");
                     
-                    if (ert31xx)
+                    if (intercambiaconyuge)
                     {
-                        // The proprietor is the primary, or the swapped spouse when ert31xx is
+                        // The proprietor is the primary, or the swapped spouse when intercambiaconyuge is
                         // set. The name is the heding parts joined by spaces with dashes removed.
                         clave = heding[43] +" "+ heding[59] +" "+ heding[44] +" "+ heding[45];
                     }
@@ -2960,7 +2957,7 @@ namespace tormetra
                         writer.WriteElementString("ProprietorNm", clave.Replace("-", ""));
                     }
 
-                    if (ert31xx)
+                    if (intercambiaconyuge)
                     {
                         clave = heding[46];
                     }
@@ -3295,37 +3292,37 @@ namespace tormetra
                     writer.WriteEndElement();
                 }
 
-                // The spouse's business section needs jwj6000 as well as a non-zero net profit or
+                // The spouse's business section needs incluyeconyuge as well as a non-zero net profit or
                 // gross income.
-                if (jwj6000) 
+                if (incluyeconyuge) 
                 {
 
-                dwg25 = false;
+                incluyeseccion = false;
 
                 if (data1040schedulEdatosCony!=null)
                 {
 
                     if (c.tranformacadealong(data1040schedulEdatosCony[60]) != 0)
                     {
-                        dwg25 = true;
+                        incluyeseccion = true;
                     }
                 }
                 if (data1040schedulEdatosCony!=null)
                 {
-                    if (dwg25 == false)
+                    if (incluyeseccion == false)
                     {
                         if (c.tranformacadealong(data1040schedulEdatosCony[28]) != 0)
                         {
-                            dwg25 = true;
+                            incluyeseccion = true;
                         }
                     }
                  }
 
-                if (dwg25)
+                if (incluyeseccion)
                 {
                     writer.WriteStartElement("ProfitLossFromBusiness");
 
-                    if (!ert31xx)
+                    if (!intercambiaconyuge)
                     {
                         clave = heding[43] + " " + heding[59] + " " + heding[44] + " " + heding[45];
                     }
@@ -3346,7 +3343,7 @@ namespace tormetra
                         writer.WriteElementString("ProprietorNm", clave);
                     }
 
-                    if (!ert31xx)
+                    if (!intercambiaconyuge)
                     {
                         clave = heding[46];
                     }
@@ -3684,7 +3681,7 @@ namespace tormetra
                 // schedule is empty.
                 writer.WriteStartElement("SelfEmploymentTaxGrp");
                     
-                if(ert31xx)
+                if(intercambiaconyuge)
                     {
                         clave = heding[43] +" "+ heding[59] +" "+ heding[44] +" "+ heding[45];
                     }
@@ -3706,7 +3703,7 @@ namespace tormetra
 
                     clave = "";
 
-                    if(ert31xx)
+                    if(intercambiaconyuge)
                     {
                         clave = heding[46];
                     }
@@ -3950,14 +3947,14 @@ namespace tormetra
 
                     writer.WriteEndElement();
 
-                // The spouse's SE tax group needs jwj6000. Unlike the primary group, its
+                // The spouse's SE tax group needs incluyeconyuge. Unlike the primary group, its
                 // attributes are written even when empty.
-                if (jwj6000 && data1040schedulDdatos != null)
+                if (incluyeconyuge && data1040schedulDdatos != null)
                 {
 
                 writer.WriteStartElement("SelfEmploymentTaxGrp");
 
-                if (!ert31xx)
+                if (!intercambiaconyuge)
                 {
                     clave = heding[43] + " " + heding[59] + " " + heding[44] + " " + heding[45];
                 }
@@ -3979,7 +3976,7 @@ namespace tormetra
 
                 clave = "";
 
-                if (!ert31xx)
+                if (!intercambiaconyuge)
                 {
                     clave = heding[46];
                 }
@@ -4227,18 +4224,18 @@ namespace tormetra
 
                 int nui = 0;
                 int nui2 = 0;
-                if (data94Lista != null)
+                if (dataw2 != null)
                 {
                     // A second pass over the same DSP markers. nui advances in the same order as
                     // the first pass, so each W2 gets the id already listed in
                     // referenceDocumentId.
-                    for (; nui2 < data94Lista.Length; nui2++)
+                    for (; nui2 < dataw2.Length; nui2++)
                     {
-                        if (data94Lista[nui2] == DSP)
+                        if (dataw2[nui2] == DSP)
                         {
                             writer.WriteStartElement("IRS499W2PR");
                             writer.WriteAttributeString("documentName", "IRS499W2PR");
-                            writer.WriteAttributeString("documentId", Datagenerales3[nui]);
+                            writer.WriteAttributeString("documentId", idsw2[nui]);
 
                             nui = nui + 1;
 
@@ -4246,13 +4243,13 @@ namespace tormetra
                             // with 152 winning when both are set. With neither set, the W2 is the
                             // primary's.
                             clave = IRSNumerodeControlNombre;
-                            if (data94Lista[nui2 + 151] == "1")
+                            if (dataw2[nui2 + 151] == "1")
                             {
                                 clave = IRSNumerodeControlNombre;
 
                             }
 
-                            if (data94Lista[nui2 + 152] == "1")
+                            if (dataw2[nui2 + 152] == "1")
                             {
                                 clave = IRSNumerodeControlNombreConyu;
                             }
@@ -4268,7 +4265,7 @@ namespace tormetra
                             clave = "";
                             // Employee name from slots 18, 59 and 39, joined with spaces. Double
                             // spaces are collapsed once.
-                            clave = data94Lista[nui2 + 18] + " " + data94Lista[nui2 + 59] + " " + data94Lista[nui2 + 39];
+                            clave = dataw2[nui2 + 18] + " " + dataw2[nui2 + 59] + " " + dataw2[nui2 + 39];
                             if (clave == "  ")
                             {
                                 clave = clave.Trim();
@@ -4281,9 +4278,9 @@ namespace tormetra
                             writer.WriteStartElement("EmployeeUSAddress");
 
 
-                            clave = data94Lista[nui2 + 16];
+                            clave = dataw2[nui2 + 16];
                             writer.WriteElementString("AddressLine1Txt", c.quitacaracteresEspecialesypunto(clave));
-                            clave = data94Lista[nui2 + 17];
+                            clave = dataw2[nui2 + 17];
                             if (clave == " ")
                             {
                                 clave = clave.Trim();
@@ -4291,11 +4288,11 @@ namespace tormetra
 
                             if (clave != "")
                                 writer.WriteElementString("AddressLine2Txt", c.quitacaracteresEspecialesypunto(clave));
-                            clave = data94Lista[nui2 + 19];
+                            clave = dataw2[nui2 + 19];
                             writer.WriteElementString("CityNm", clave);
-                            clave = data94Lista[nui2 + 52];
+                            clave = dataw2[nui2 + 52];
                             writer.WriteElementString("StateAbbreviationCd", clave);
-                            clave = data94Lista[nui2 + 54];
+                            clave = dataw2[nui2 + 54];
                             writer.WriteElementString("ZIPCd", c.FormatZZIRS(clave));
 
 
@@ -4304,12 +4301,12 @@ namespace tormetra
 
 
                             clave = "";
-                            clave = fc.fConviertedd_mm_YYaCCYY_MM_DDE(data94Lista[nui2 + 30] + "-" + data94Lista[nui2 + 64] + "-" + data94Lista[nui2 + 47], base.Ano);
+                            clave = fc.fConviertedd_mm_YYaCCYY_MM_DDE(dataw2[nui2 + 30] + "-" + dataw2[nui2 + 64] + "-" + dataw2[nui2 + 47], base.Ano);
                             writer.WriteElementString("BirthDt", clave);
 
                             writer.WriteStartElement("EmployerName");
                             clave = "";
-                            clave = data94Lista[nui2 + 24].Trim();
+                            clave = dataw2[nui2 + 24].Trim();
                             writer.WriteElementString("BusinessNameLine1Txt", clave);
                             writer.WriteEndElement();
 
@@ -4317,56 +4314,56 @@ namespace tormetra
 
                             writer.WriteStartElement("EmployerUSAddress");
                             clave = "";
-                            clave = data94Lista[nui2 + 25];
+                            clave = dataw2[nui2 + 25];
                             writer.WriteElementString("AddressLine1Txt", clave);
-                            clave = data94Lista[nui2 + 26];
+                            clave = dataw2[nui2 + 26];
                             if (clave.Trim() != "")
                                 writer.WriteElementString("AddressLine2Txt", clave);
-                            clave = data94Lista[nui2 + 27];
+                            clave = dataw2[nui2 + 27];
                             writer.WriteElementString("CityNm", clave);
                             clave = "";
-                            clave = data94Lista[nui2 + 44];
+                            clave = dataw2[nui2 + 44];
                             writer.WriteElementString("StateAbbreviationCd", clave);
-                            clave = data94Lista[nui2 + 45];
+                            clave = dataw2[nui2 + 45];
                             writer.WriteElementString("ZIPCd", c.FormatZZIRS(clave));
 
                             writer.WriteEndElement();
 
 
 
-                            clave = data94Lista[nui2 + 29];
+                            clave = dataw2[nui2 + 29];
                             clave = c.formatear_telefIRS(clave);
                             if (clave != "")
                                 writer.WriteElementString("EmployerTelephoneNum", clave);
 
 
 
-                            clave = data94Lista[nui2 + 31];
-                            clave = fc.fConviertedd_mm_YYaCCYY_MM_DDE(data94Lista[nui2 + 31], base.Ano);
+                            clave = dataw2[nui2 + 31];
+                            clave = fc.fConviertedd_mm_YYaCCYY_MM_DDE(dataw2[nui2 + 31], base.Ano);
                             if (clave != "")
                                 writer.WriteElementString("CeaseOperationsDt", clave);
 
 
 
 
-                            clave = data94Lista[nui2 + 48];
+                            clave = dataw2[nui2 + 48];
                             writer.WriteElementString("ElectronicFilingCnfrmNum", clave);
 
 
-                            clave = data94Lista[nui2 + 38];
+                            clave = dataw2[nui2 + 38];
                             writer.WriteElementString("ControlNum", clave);
 
 
-                            clave = data94Lista[nui2 + 1];
+                            clave = dataw2[nui2 + 1];
                             writer.WriteElementString("SSN", clave.Replace("-", ""));
 
 
-                            clave = data94Lista[nui2 + 32];
+                            clave = dataw2[nui2 + 32];
                             writer.WriteElementString("EIN", clave.Replace("-", ""));
 
 
 
-                            clave = data94Lista[nui2 + 42];
+                            clave = dataw2[nui2 + 42];
                             clave = clave.Trim();
                             // The employer name control is cut to 3 characters. An empty value
                             // fails the return but is still written.
@@ -4377,7 +4374,7 @@ namespace tormetra
 
                             if (clave == "")
                             {
-                                data1040irsdsp = false;
+                                correcto = false;
                                 listadeerrores.Add("ERROR");
                                 listadeerrores.Add("FALTA NUMERO CONTROL IRS - REQUERIDO EN LA W2");
                                 listadeerrores.Add("---------------------------------");
@@ -4385,41 +4382,41 @@ namespace tormetra
                             }
                             writer.WriteElementString("EmployerNameControlTxt", clave);
                             clave = "";
-                            clave = data94Lista[nui2 + 28];
+                            clave = dataw2[nui2 + 28];
                             writer.WriteElementString("EmplrSponsoredHealthCvrCostAmt", c.Formatint2(clave));
 
                             clave = "";
-                            clave = data94Lista[nui2 + 41];
+                            clave = dataw2[nui2 + 41];
                             writer.WriteElementString("TotalCharitableContriAmt", c.Formatint2(clave));
 
                             // Payment-type indicators are written as "X" for each flag slot (35,
                             // 91, 72, 73, 92, 93) that is "1".
-                            if (data94Lista[35 + nui2] == "1")
+                            if (dataw2[35 + nui2] == "1")
                             {
                                 writer.WriteElementString("QlfyPhysicianServicesPymtInd", "X");
 
                             }
-                            if (data94Lista[91 + nui2] == "1")
+                            if (dataw2[91 + nui2] == "1")
                             {
                                 writer.WriteElementString("DomesticServicesPaymentInd", "X");
 
                             }
-                            if (data94Lista[72 + nui2] == "1")
+                            if (dataw2[72 + nui2] == "1")
                             {
                                 writer.WriteElementString("AgriculturalLaborSrvcPymtInd", "X");
 
                             }
-                            if (data94Lista[73 + nui2] == "1")
+                            if (dataw2[73 + nui2] == "1")
                             {
                                 writer.WriteElementString("ChurchReligiousOrdSrvcPymtInd", "X");
 
                             }
-                            if (data94Lista[92 + nui2] == "1")
+                            if (dataw2[92 + nui2] == "1")
                             {
                                 writer.WriteElementString("OtherPaymentsInd", "X");
 
                             }
-                            if (data94Lista[93 + nui2] == "1")
+                            if (dataw2[93 + nui2] == "1")
                             {
                                 writer.WriteElementString("OthSrvcSalaryPaymentConceptTxt", "X");
 
@@ -4427,52 +4424,52 @@ namespace tormetra
 
 
 
-                            clave = data94Lista[nui2 + 2];
+                            clave = dataw2[nui2 + 2];
                             writer.WriteElementString("WagesAmt", c.Formatint(clave));
 
                             clave = "";
-                            clave = data94Lista[nui2 + 3];
+                            clave = dataw2[nui2 + 3];
                             writer.WriteElementString("CommissionsAmt", c.Formatint2(clave));
 
                             clave = "";
-                            clave = data94Lista[nui2 + 4];
+                            clave = dataw2[nui2 + 4];
                             writer.WriteElementString("ExpenseAllowancesAmt", c.Formatint2(clave));
 
                             clave = "";
-                            clave = data94Lista[nui2 + 5];
+                            clave = dataw2[nui2 + 5];
                             writer.WriteElementString("EmployeeTipsAmt", c.Formatint2(clave));
 
                             clave = "";
-                            clave = data94Lista[nui2 + 51];
+                            clave = dataw2[nui2 + 51];
                             writer.WriteElementString("TotalIncomeAmt", c.Formatint2(clave));
 
                             clave = "";
-                            clave = data94Lista[nui2 + 6];
+                            clave = dataw2[nui2 + 6];
                             writer.WriteElementString("EmployeeReimbursedExpenseAmt", c.Formatint2(clave));
 
                             clave = "";
-                            clave = data94Lista[nui2 + 7];
+                            clave = dataw2[nui2 + 7];
                             writer.WriteElementString("WithholdingAmt", c.Formatint2(clave));
 
                             clave = "";
-                            clave = data94Lista[nui2 + 8];
+                            clave = dataw2[nui2 + 8];
                             writer.WriteElementString("RetirementFundAmt", c.Formatint2(clave));
 
                             clave = "";
-                            clave = data94Lista[nui2 + 9];
+                            clave = dataw2[nui2 + 9];
                             writer.WriteElementString("ContributionsToCODAPlansAmt", c.Formatint2(clave));
 
                             clave = "";
                             // Up to three exempt-salary groups: amount slots 70, 20 and 90 paired
                             // with code slots 71, 75 and 89. Each group is written only when its
                             // amount is present.
-                            clave = data94Lista[nui2 + 70];
+                            clave = dataw2[nui2 + 70];
                             if (clave != "")
                             {
                                 writer.WriteStartElement("ExemptSalariesPaidGrp");
-                                clave = data94Lista[nui2 + 71];
+                                clave = dataw2[nui2 + 71];
                                 writer.WriteElementString("ExemptSalaryPaidCd", clave);
-                                clave = data94Lista[nui2 + 70];
+                                clave = dataw2[nui2 + 70];
                                 writer.WriteElementString("ExemptSalaryPaidAmt", c.Formatint(clave));
 
                                 writer.WriteEndElement();
@@ -4480,62 +4477,62 @@ namespace tormetra
 
 
                             clave = "";
-                            clave = data94Lista[nui2 + 20];
+                            clave = dataw2[nui2 + 20];
                             if (clave != "")
                             {
                                 writer.WriteStartElement("ExemptSalariesPaidGrp");
-                                clave = data94Lista[nui2 + 75];
+                                clave = dataw2[nui2 + 75];
                                 writer.WriteElementString("ExemptSalaryPaidCd", clave);
-                                clave = data94Lista[nui2 + 20];
+                                clave = dataw2[nui2 + 20];
                                 writer.WriteElementString("ExemptSalaryPaidAmt", c.Formatint(clave));
 
                                 writer.WriteEndElement();
                             }
 
                             clave = "";
-                            clave = data94Lista[nui2 + 90];
+                            clave = dataw2[nui2 + 90];
                             if (clave != "")
                             {
                                 writer.WriteStartElement("ExemptSalariesPaidGrp");
-                                clave = data94Lista[nui2 + 89];
+                                clave = dataw2[nui2 + 89];
                                 writer.WriteElementString("ExemptSalaryPaidCd", clave);
-                                clave = data94Lista[nui2 + 90];
+                                clave = dataw2[nui2 + 90];
                                 writer.WriteElementString("ExemptSalaryPaidAmt", c.Formatint(clave));
 
                                 writer.WriteEndElement();
                             }
 
                             clave = "";
-                            clave = data94Lista[nui2 + 23];
+                            clave = dataw2[nui2 + 23];
                             writer.WriteElementString("SaveAndDoubleMonyProgContriAmt", c.Formatint2(clave));
 
                             clave = "";
-                            clave = data94Lista[nui2 + 33];
+                            clave = dataw2[nui2 + 33];
                             writer.WriteElementString("SocialSecurityWagesAmt", c.Formatint2(clave));
 
                             clave = "";
-                            clave = data94Lista[nui2 + 11];
+                            clave = dataw2[nui2 + 11];
                             writer.WriteElementString("SocialSecurityTaxAmt", c.Formatint2(clave));
 
 
                             clave = "";
-                            clave = data94Lista[nui2 + 21];
+                            clave = dataw2[nui2 + 21];
                             writer.WriteElementString("MedicareWagesAndTipsAmt", c.Formatint2(clave));
 
                             clave = "";
-                            clave = data94Lista[nui2 + 12];
+                            clave = dataw2[nui2 + 12];
                             writer.WriteElementString("MedicareTaxWithheldAmt", c.Formatint2(clave));
 
                             clave = "";
-                            clave = data94Lista[nui2 + 13];
+                            clave = dataw2[nui2 + 13];
                             writer.WriteElementString("SocialSecurityTipsAmt", c.Formatint2(clave));
 
                             clave = "";
-                            clave = data94Lista[nui2 + 14];
+                            clave = dataw2[nui2 + 14];
                             writer.WriteElementString("UncollectedSocSecTaxOnTipsAmt", c.Formatint2(clave));
 
                             clave = "";
-                            clave = data94Lista[nui2 + 15];
+                            clave = dataw2[nui2 + 15];
                             writer.WriteElementString("UncollectedMedcrTaxOnTipsAmt", c.Formatint2(clave));
 
                             writer.WriteEndElement();
@@ -4548,11 +4545,11 @@ namespace tormetra
                 // The due-diligence form IRS8867 is written only for preparer type "2".
                 if (TipopreparadorEsp1ind2 == "2")
                 {
-                    int digit22 = 0;
-                    string[] data1040h8867 = Datagenerales4 ?? nulstring;
+                    int contestadas = 0;
+                    string[] data1040h8867 = data8867 ?? nulstring;
                     writer.WriteStartElement("IRS8867");
                     writer.WriteAttributeString("documentName", "IRS8867");
-                    writer.WriteAttributeString("documentId", Datagenerales5);
+                    writer.WriteAttributeString("documentId", id8867);
 
 
                     clave = DataSetup[1] + " " + DataSetup[2] + " " + DataSetup[6] + " " + DataSetup[7];
@@ -4565,7 +4562,7 @@ namespace tormetra
                     // written.
                     if (clave == "")
                     {
-                        data1040irsdsp = false;
+                        correcto = false;
                         listadeerrores.Add("ERROR:");
                         listadeerrores.Add("8867 FALTA DATA");
                         listadeerrores.Add("---------------------------------");
@@ -4577,18 +4574,18 @@ namespace tormetra
 
                     if (base.PTIN == "")
                     {
-                        data1040irsdsp = false;
+                        correcto = false;
 
                         listadeerrores.Add("ERROR:");
                         listadeerrores.Add("8867 Preparer PTIN ");
                         listadeerrores.Add("---------------------------------");
                     }
 
-                    // digit22 counts the questions answered. Credit and head-of-household
+                    // contestadas counts the questions answered. Credit and head-of-household
                     // indicators come from slots 48–50 and 14.
                     if (data1040h8867[48] == "1")
                     {
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                         clave = "X";
                         writer.WriteElementString("EICClaimedInd", clave);
                     }
@@ -4596,7 +4593,7 @@ namespace tormetra
                     if (data1040h8867[49] == "1")
                     {
                         clave = "X";
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                         writer.WriteElementString("CTCACTCODCClaimedInd", clave);
                     }
 
@@ -4604,14 +4601,14 @@ namespace tormetra
                     if (data1040h8867[50] == "1")
                     {
                         clave = "X";
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                         writer.WriteElementString("AOTCClaimedInd", clave);
                     }
 
                     if (data1040h8867[14] == "1")
                     {
                         clave = "X";
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                         writer.WriteElementString("HOHFilingStatusInd", clave);
                     }
 
@@ -4633,7 +4630,7 @@ namespace tormetra
 
                     if (clave != "")
                     {
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                         writer.WriteElementString("TxpyrProvidedOrObtainedInfoInd", clave);
                     }
 
@@ -4656,7 +4653,7 @@ namespace tormetra
 
                     if (clave != "")
                     {
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                         writer.WriteElementString("CompleteApplicableWorksheetCd", clave);
                     }
 
@@ -4672,7 +4669,7 @@ namespace tormetra
 
                     if (clave != "")
                     {
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                         writer.WriteElementString("SatisfyKnowledgeRequirementInd", clave);
                     }
 
@@ -4688,7 +4685,7 @@ namespace tormetra
 
                     if (clave != "")
                     {
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                         writer.WriteElementString("IncorIncmplInconInfoInd", clave);
                     }
 
@@ -4703,7 +4700,7 @@ namespace tormetra
                     }
                     if (clave != "")
                     {
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                         writer.WriteElementString("MakeInquiryInd", clave);
                     }
 
@@ -4720,7 +4717,7 @@ namespace tormetra
 
                     if (clave != "")
                     {
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                         writer.WriteElementString("DocumentInquiryInd", clave);
                     }
 
@@ -4736,12 +4733,12 @@ namespace tormetra
 
                     if (clave != "")
                     {
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                         writer.WriteElementString("SatisfyRecordRetentionRqrInd", clave);
                     }
 
 
-                    // Slot 100 holds a work-paper name and does not count toward digit22.
+                    // Slot 100 holds a work-paper name and does not count toward contestadas.
                     if (data1040h8867[100] != "")
                     {
                         writer.WriteElementString("WorkPaperDocumentNm", data1040h8867[100]);
@@ -4760,7 +4757,7 @@ namespace tormetra
                     }
                     if (clave != "")
                     {
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                         writer.WriteElementString("SubstantiateCrEligibilityInd", clave);
                     }
 
@@ -4780,7 +4777,7 @@ namespace tormetra
 
                     if (clave != "")
                     {
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                         writer.WriteElementString("PrevDisallowedOrReducedCrCd", clave);
                     }
 
@@ -4799,7 +4796,7 @@ namespace tormetra
                     }
                     if (clave != "")
                     {
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                         writer.WriteElementString("CompleteRequiredRecertFormCd", clave);
                     }
 
@@ -4819,7 +4816,7 @@ namespace tormetra
 
                     if (clave != "")
                     {
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                         writer.WriteElementString("QstnToCompleteCorrectSchCCd", clave);
                     }
 
@@ -4836,7 +4833,7 @@ namespace tormetra
                     if (clave != "")
                     {
                         writer.WriteElementString("EICEligibleClaimQlfyChildInd", clave);
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                     }
 
                     clave = "";
@@ -4851,7 +4848,7 @@ namespace tormetra
 
                     if (clave != "")
                     {
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                         writer.WriteElementString("ExplainLiveWithChldRqrClaimInd", clave);
                     }
 
@@ -4871,7 +4868,7 @@ namespace tormetra
 
                     if (clave != "")
                     {
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                         writer.WriteElementString("ExplainTiebreakerRulesCd", clave);
                     }
 
@@ -4886,7 +4883,7 @@ namespace tormetra
                     }
                     if (clave != "")
                     {
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                     }
 
                     if (clave != "")
@@ -4911,7 +4908,7 @@ namespace tormetra
 
                     if (clave != "")
                     {
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                         writer.WriteElementString("ExplainLiveWithChldRqrClaimCd", clave);
                     }
 
@@ -4931,7 +4928,7 @@ namespace tormetra
 
                     if (clave != "")
                     {
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                         writer.WriteElementString("ExplainRuleClmCrDivPrnts8332Cd", clave);
                     }
 
@@ -4947,7 +4944,7 @@ namespace tormetra
 
                     if (clave != "")
                     {
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
                         writer.WriteElementString("SubstProvQlfyTuitionExpnssInd", clave);
                     }
 
@@ -4963,7 +4960,7 @@ namespace tormetra
                     }
                     if (clave != "")
                     {
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
 
                         writer.WriteElementString("EligibleClaimHOHInd", clave);
                     }
@@ -4979,15 +4976,15 @@ namespace tormetra
                     }
                     if (clave != "")
                     {
-                        digit22 = digit22 + 1;
+                        contestadas = contestadas + 1;
 
                         writer.WriteElementString("CrEligibilityCertificationInd", clave);
                     }
 
                     // Fewer than five answered questions fails the return.
-                    if (digit22 < 5)
+                    if (contestadas < 5)
                     {
-                        data1040irsdsp = false;
+                        correcto = false;
 
                         listadeerrores.Add("ERROR:");
                         listadeerrores.Add("8867 FALTA CONTESTAR PREGUNTAS");
@@ -5007,18 +5004,18 @@ namespace tormetra
                 // Debug only: validates against a fixed local schema and opens the file.
                 if (derbugin)
                                 {
-                     string d12158f = "D:\\imp\\publico21\\irsnew\\IMF_Schema_2022v1.0\\efile1040x_schema_2022v1.0\\efile1040x_2022v1.0\\2022v1.0\\IndividualIncomeTax\\Ind1040SSPR\\Return1040SSPR.xsd";
-                                    d12158f = "D:\\imp\\publico21\\irsnew\\IMF_Schema_2021v5.1\\efile1040x_schema_2021v5.1\\efile1040x_2021v5.1\\2021v5.1\\IndividualIncomeTax\\Ind1040SSPR\\Return1040SSPR.xsd";
-                    validarXlm(achivoaguardar, d12158f, 1);
+                     string esquema = "D:\\imp\\publico21\\irsnew\\IMF_Schema_2022v1.0\\efile1040x_schema_2022v1.0\\efile1040x_2022v1.0\\2022v1.0\\IndividualIncomeTax\\Ind1040SSPR\\Return1040SSPR.xsd";
+                                    esquema = "D:\\imp\\publico21\\irsnew\\IMF_Schema_2021v5.1\\efile1040x_schema_2021v5.1\\efile1040x_2021v5.1\\2021v5.1\\IndividualIncomeTax\\Ind1040SSPR\\Return1040SSPR.xsd";
+                    validarXlm(achivoaguardar, esquema, 1);
                     new automlib.lasador_de_programas(achivoaguardar).Launch();
                 }
 
-                return data1040irsdsp;
+                return correcto;
             }
             catch (Exception e)
             {
                 if (writer != null) writer.Close();
-                data1040irsdsp = false;
+                correcto = false;
 
                 listadeerrores.Add("ERROR");
                 listadeerrores.Add("GENERAL XLM" + e.StackTrace);
@@ -5032,7 +5029,7 @@ namespace tormetra
 
         /// <summary>
         /// Writes the submission manifest for the same return. It uses the same date slots as the
-        /// return header and the primary SSN from heding[28] without the ert31xx swap.
+        /// return header and the primary SSN from heding[28] without the intercambiaconyuge swap.
         /// </summary>
         public bool Guarda_Sumitionmanifest(string achivoaguardar, string[] heding, string clienteid, string EFIN, string TSubmissionID,string taxyearr)
         {
@@ -5086,9 +5083,9 @@ namespace tormetra
 
                 if (derbugin)
                 {
-                    string d12158f ="D:\\imp\\publico21\\irsnew\\IMF_Schema_2022v1.0\\efile1040x_schema_2022v1.0\\efile1040x_2022v1.0\\2022v1.0\\IndividualIncomeTax\\Ind1040SSPR\\Return1040SSPR.xsd";
-                    d12158f = "D:\\imp\\publico21\\irsnew\\IMF_Schema_2022v1.0\\efile1040x_schema_2022v1.0\\efile1040x_2022v1.0\\2022v1.0\\Common\\efileAttachments.xsd";
-                    validarXlm(achivoaguardar, d12158f,2);
+                    string esquema ="D:\\imp\\publico21\\irsnew\\IMF_Schema_2022v1.0\\efile1040x_schema_2022v1.0\\efile1040x_2022v1.0\\2022v1.0\\IndividualIncomeTax\\Ind1040SSPR\\Return1040SSPR.xsd";
+                    esquema = "D:\\imp\\publico21\\irsnew\\IMF_Schema_2022v1.0\\efile1040x_schema_2022v1.0\\efile1040x_2022v1.0\\2022v1.0\\Common\\efileAttachments.xsd";
+                    validarXlm(achivoaguardar, esquema,2);
                 }
                 return true;
 
@@ -5124,7 +5121,7 @@ namespace tormetra
 
             System.Xml.XmlWriter writer = System.Xml.XmlWriter.Create(achivoaguardar, settings);
 
-            string ovinoll1 = "12458ghjk";
+            string origenid = "12458ghjk";
             
             string locasionn = "locasionnn12458ghjk";
             writer.WriteStartElement("SOAP", "Envelope", "http://schemas.xmlsoap.org/soap/envelope/");
@@ -5147,7 +5144,7 @@ namespace tormetra
                         writer.WriteStartElement("OriginHeaderReference");
                         // The same origin id links the transmission manifest to the origin header
                         // below.
-                        writer.WriteAttributeString("originId", ovinoll1);
+                        writer.WriteAttributeString("originId", origenid);
                         writer.WriteEndElement();
                     writer.WriteEndElement();
 
@@ -5160,7 +5157,7 @@ namespace tormetra
 
             writer.WriteStartElement("efile", "OriginHeader", null);
             writer.WriteStartElement("ReturnOriginHeader");
-            writer.WriteElementString("OriginId", ovinoll1);
+            writer.WriteElementString("OriginId", origenid);
             writer.WriteElementString("Timestamp", "2001-12-17T09:30:47Z");
 
             writer.WriteStartElement("OriginManifest");
@@ -6129,7 +6126,7 @@ namespace tormetra
 
                     // "separador" marks the start of each W2 record. Every field is read at a
                     // fixed offset after it.
-                    if (w2[gf] == "separador")
+                    if (w2[gf] == DSP)
                     {
                         writer.WriteStartElement("W2");
 
@@ -6492,7 +6489,7 @@ namespace tormetra
 
         /// <summary>
         /// Collects every validation message, warnings included, with a running count. validarXlm
-        /// uses booksSettingsValidationEventHandler instead.
+        /// uses ErroresValidationEventHandler instead.
         /// </summary>
         public void ValidationHandler(object sender, ValidationEventArgs args)
         {
@@ -6520,14 +6517,13 @@ namespace tormetra
                 // Warnings are reported to the handler, but only errors are collected.
                 settings.ValidationFlags = System.Xml.Schema.XmlSchemaValidationFlags.ReportValidationWarnings;
                 settings.ValidationType = System.Xml.ValidationType.Schema;
-                settings.ValidationEventHandler += new System.Xml.Schema.ValidationEventHandler(booksSettingsValidationEventHandler);
+                settings.ValidationEventHandler += new System.Xml.Schema.ValidationEventHandler(ErroresValidationEventHandler);
                 System.Xml.XmlReader reader = System.Xml.XmlReader.Create(strXMLDoc, settings);
                 while (reader.Read()) ;
                 reader.Close();
                 if (listaqerrores != "")
                 {
-                    string ereror31 = listaqerrores;
-                    ErrorMessage = ereror31;
+                    ErrorMessage = listaqerrores;
                     correctoo = false;
                 }
 
@@ -6569,7 +6565,7 @@ private static string listaqerrores = "";
         /// <summary>
         /// Adds only errors, not warnings, with the line number taken from the event's exception.
         /// </summary>
-        private static void booksSettingsValidationEventHandler(object sender, System.Xml.Schema.ValidationEventArgs e)
+        private static void ErroresValidationEventHandler(object sender, System.Xml.Schema.ValidationEventArgs e)
         {
             if (e.Severity == System.Xml.Schema.XmlSeverityType.Error)
             {
