@@ -41,7 +41,7 @@ namespace TributaTipo1
 
         #region herramientas
         automlib.Cautom c = new automlib.Cautom();
-        /// <summary>The name FormLargaNueva.4.cs uses for c.</summary>
+        /// <summary>The name FormLargaNueva.AnejosOPRDHF.cs uses for c.</summary>
         automlib.Cautom herramientas { get { return c; } }
         automlib.Classfechas1 fc = new automlib.Classfechas1();
         automlib.Clasedata dt = new automlib.Clasedata();
