@@ -77,9 +77,9 @@ namespace TributaTipo1
         public string DeducionesMconyT { get; private set; } = "";
         public string DeducionesNconyT { get; private set; } = "";
         /// <summary>Schedules K, L and M of both spouses together.</summary>
-        public string nuevamierrdaK { get; private set; } = "";
-        public string nuevamierrdaL { get; private set; } = "";
-        public string nuevamierrdaM { get; private set; } = "";
+        public string DeducioneskAmbos { get; private set; } = "";
+        public string DeducionesLAmbos { get; private set; } = "";
+        public string DeducionesMAmbos { get; private set; } = "";
         /// <summary>For the work credit (creditotrabajosuma): wages (lines 1 and 2) and business income (lines 4 to 6).</summary>
         public long SalariosSueldospropinasCt { get; private set; }
         public long SalariosSueldospropinasCtCony { get; private set; }
@@ -161,9 +161,9 @@ namespace TributaTipo1
             DeducionesLConyuT = linea(4, 1).ToString();
             DeducionesMconyT = linea(5, 1).ToString();
             DeducionesNconyT = linea(6, 1).ToString();
-            nuevamierrdaK = (linea(3, 0) + linea(3, 1)).ToString();
-            nuevamierrdaL = (linea(4, 0) + linea(4, 1)).ToString();
-            nuevamierrdaM = (linea(5, 0) + linea(5, 1)).ToString();
+            DeducioneskAmbos = (linea(3, 0) + linea(3, 1)).ToString();
+            DeducionesLAmbos = (linea(4, 0) + linea(4, 1)).ToString();
+            DeducionesMAmbos = (linea(5, 0) + linea(5, 1)).ToString();
             ResidentePr = checkBox1.Checked;
             ciudadanoUS = checkBox2.Checked;
             hay480a = checkBox3.Checked;

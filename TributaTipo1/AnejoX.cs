@@ -37,8 +37,8 @@ namespace TributaTipo1
         public bool formalarga;
         public bool soydiag;
         /// <summary>Each spouse's other income under the optional computation (line 2).</summary>
-        public string igrsocoparaxxxx = "";
-        public string igrsocoparaxxxxyuge = "";
+        public string ingresoCOparaAnejoX = "";
+        public string ingresoCOparaAnejoXyuge = "";
         public string Servidor = "";
         /// <summary>The return's other income, line 2 of the contributor column without UsarCO.</summary>
         public long linea2;
@@ -156,13 +156,13 @@ namespace TributaTipo1
             {
                 // Without the optional computation line 2 is the return's own total; under it
                 // each spouse brings the other income the CO schedule gave them.
-                long otros = UsarCO ? c.tranformacadealong(igrsocoparaxxxx) : linea2;
+                long otros = UsarCO ? c.tranformacadealong(ingresoCOparaAnejoX) : linea2;
                 salida1c = columna(textBox1, textBox2, textBox3, textBox4, textBox5, textBox6, textBox7, otros, checkBox1.Checked);
                 salida2cy = 0;
                 if (ColumnaConyuge())
                 {
                     salida2cy = columna(textBox8, textBox9, textBox10, textBox11, textBox12, textBox13, textBox14,
-                        c.tranformacadealong(igrsocoparaxxxxyuge), checkBox2.Checked);
+                        c.tranformacadealong(ingresoCOparaAnejoXyuge), checkBox2.Checked);
                 }
             }
             catch (Exception ex)

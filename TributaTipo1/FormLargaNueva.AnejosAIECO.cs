@@ -958,9 +958,9 @@ namespace TributaTipo1
                     // These are read in both modes, including after this form has been closed in
                     // the visible case.
                     IngresoexentoJobenesfedco = esp_AnejoCO.textBox120.Text;
-                    nuevamierrdaM = esp_AnejoCO.nuevamierrdaM;
-                    nuevamierrdaL = esp_AnejoCO.nuevamierrdaL;
-                    nuevamierrdaK = esp_AnejoCO.nuevamierrdaK;
+                    DeducionesMAmbos = esp_AnejoCO.DeducionesMAmbos;
+                    DeducionesLAmbos = esp_AnejoCO.DeducionesLAmbos;
+                    DeducioneskAmbos = esp_AnejoCO.DeducioneskAmbos;
                     if (sylentetrue)
                     {
                         esp_AnejoCO.Close();

@@ -639,7 +639,7 @@ namespace TributaTipo1
 			}
 		}
 
-		public string igrsocoparaxxxx
+		public string ingresoCOparaAnejoX
 		{
 			get
 			{
@@ -651,7 +651,7 @@ namespace TributaTipo1
 			}
 		}
 
-		public string igrsocoparaxxxxyuge
+		public string ingresoCOparaAnejoXyuge
 		{
 			get
 			{
@@ -711,8 +711,8 @@ namespace TributaTipo1
 				anejoX.CanIEparachekearajustegradualtotexensionbConyu = c.tranformacadealong(CanIEparachekearajustegradualtotexensionbConyu);
 				anejoX.formalarga = true;
 				anejoX.soydiag = true;
-				anejoX.igrsocoparaxxxx = igrsocoparaxxxx;
-				anejoX.igrsocoparaxxxxyuge = igrsocoparaxxxxyuge;
+				anejoX.ingresoCOparaAnejoX = ingresoCOparaAnejoX;
+				anejoX.ingresoCOparaAnejoXyuge = ingresoCOparaAnejoXyuge;
 				anejoX.Servidor = Servidor;
 				anejoX.linea2 = num;
 				anejoX.ShowDialog(this);

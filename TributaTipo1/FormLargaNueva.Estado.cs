@@ -63,7 +63,7 @@ namespace TributaTipo1
         #endregion
 
         #region valores guardados en el registro principal
-        string AnejoNcomoprincipalUnosyIRA = "", ingresonetodelA2 = "", nuevamierrdaK = "", nuevamierrdaL = "", nuevamierrdaM = "";
+        string AnejoNcomoprincipalUnosyIRA = "", ingresonetodelA2 = "", DeducioneskAmbos = "", DeducionesLAmbos = "", DeducionesMAmbos = "";
         public string variabledebp3apararestab = "", contribucionTparaCO = "", creditoscontrybdeCO = "";
         public string AportacionesSistemasgubernamentalesPensionesORretiro7 = "", AportacionesSistemasgubernamentalesPensionesORretiro7C = "";
         string Deducionesk = "", DeducioneskT = "", DeducionesN = "", DeducionesNT = "", DeducionesM = "", DeducionesMT = "", DeducionesL = "", DeducionesLT = "", DeducionesJ = "", DeducionesJT = "";

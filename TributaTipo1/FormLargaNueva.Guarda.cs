@@ -557,9 +557,9 @@ namespace TributaTipo1
 				array[175] = AnejoNcomoprincipalUnosyIRA;
 				array[176] = ingresonetodelA2;
 				array[178] = variabledebp3apararestab;
-				array[179] = nuevamierrdaK;
-				array[180] = nuevamierrdaL;
-				array[181] = nuevamierrdaM;
+				array[179] = DeducioneskAmbos;
+				array[180] = DeducionesLAmbos;
+				array[181] = DeducionesMAmbos;
 				array[182] = ingrescreditopensionadosInform.ToString();
 				array[183] = ingrescreditopensionadosInformconyu.ToString();
 				if (hay480a)
@@ -793,8 +793,8 @@ namespace TributaTipo1
 				array[310] = textBox310.Text;
 				array[312] = Ley135_2014500Contry.ToString();
 				array[315] = dendientes.ToString();
-				array[316] = igrsocoparaxxxx;
-				array[317] = igrsocoparaxxxxyuge;
+				array[316] = ingresoCOparaAnejoX;
+				array[317] = ingresoCOparaAnejoXyuge;
 				if (contribquierecoX)
 				{
 					array[318] = "1";

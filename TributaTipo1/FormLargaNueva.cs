@@ -394,9 +394,9 @@ namespace TributaTipo1
                     AnejoNcomoprincipalUnosyIRA = russ[175];
                     ingresonetodelA2 = russ[176];
                     variabledebp3apararestab = russ[178];
-                    nuevamierrdaK = russ[179];
-                    nuevamierrdaL = russ[180];
-                    nuevamierrdaM = russ[181];
+                    DeducioneskAmbos = russ[179];
+                    DeducionesLAmbos = russ[180];
+                    DeducionesMAmbos = russ[181];
                     ingrescreditopensionadosInform = c.tranformacadealong(russ[182]);
                     ingrescreditopensionadosInformconyu = c.tranformacadealong(russ[183]);
                     if (russ[184] == "1") { hay480a = true; }
@@ -510,10 +510,10 @@ namespace TributaTipo1
                     // Fields like this one are filled from the record only while still empty, so
                     // values already supplied by another schedule take priority over the saved
                     // ones.
-                    if (igrsocoparaxxxx == "")
-                    { igrsocoparaxxxx = russ[316]; }
-                    if (igrsocoparaxxxxyuge == "")
-                    { igrsocoparaxxxxyuge = russ[317]; }
+                    if (ingresoCOparaAnejoX == "")
+                    { ingresoCOparaAnejoX = russ[316]; }
+                    if (ingresoCOparaAnejoXyuge == "")
+                    { ingresoCOparaAnejoXyuge = russ[317]; }
                     // These flags are read from the record only when they are currently false. A
                     // flag that is already true is never cleared here.
                     if (contribquierecoX == false)
@@ -678,12 +678,12 @@ namespace TributaTipo1
                     textBox87.Text = russ2[87];
                     // These schedule values are taken from the record only if carga() left them
                     // empty.
-                    if (nuevamierrdaK == "")
-                    { nuevamierrdaK = russ2[179]; }
-                    if (nuevamierrdaL == "")
-                    { nuevamierrdaL = russ2[180]; }
-                    if (nuevamierrdaM == "")
-                    { nuevamierrdaM = russ2[181]; }
+                    if (DeducioneskAmbos == "")
+                    { DeducioneskAmbos = russ2[179]; }
+                    if (DeducionesLAmbos == "")
+                    { DeducionesLAmbos = russ2[180]; }
+                    if (DeducionesMAmbos == "")
+                    { DeducionesMAmbos = russ2[181]; }
                     textBox290.Text = russ2[290];
                 }
                 // Returns true even when there is no record or an error was logged.

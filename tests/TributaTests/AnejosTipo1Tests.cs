@@ -184,7 +184,7 @@ namespace TributaTests
                 // the spouse's 25,800 gives 1,120 + 14% of 800 = 1,232.
                 Assert.Equal("3360", co.ContriDeterminadaInd);
                 Assert.Equal("4000", co.DeducioneskT);
-                Assert.Equal("4000", co.nuevamierrdaK);
+                Assert.Equal("4000", co.DeducioneskAmbos);
                 Assert.Equal(30000, co.SalariosSueldospropinasCt);
                 Assert.Equal(25000, co.SalariosSueldospropinasCtCony);
                 Assert.Equal("4000", co.GananciaIndustriaoNegocioCt);
