@@ -166,26 +166,26 @@ namespace TributaTipo1
 
         public int Cantidadmenoresde17Nde
         {
-            get { return carlingwerwerwer; }
-            set { carlingwerwerwer = value; }
+            get { return _Cantidadmenoresde17Nde; }
+            set { _Cantidadmenoresde17Nde = value; }
         }
 
         public int Cantidadmenoresde17NdeCompartido
         {
-            get { return carlingwerwerwerwf; }
-            set { carlingwerwerwerwf = value; }
+            get { return _Cantidadmenoresde17NdeCompartido; }
+            set { _Cantidadmenoresde17NdeCompartido = value; }
         }
 
         public int Cantidaddependientenocompatido
         {
-            get { return carlingwerwerwer1; }
-            set { carlingwerwerwer1 = value; }
+            get { return _Cantidaddependientenocompatido; }
+            set { _Cantidaddependientenocompatido = value; }
         }
 
         public int CantidaddedependienteCompartido
         {
-            get { return carlingwerwerwer2; }
-            set { carlingwerwerwer2 = value; }
+            get { return _CantidaddedependienteCompartido; }
+            set { _CantidaddedependienteCompartido = value; }
         }
 
         /// <summary>
@@ -323,8 +323,8 @@ namespace TributaTipo1
 
         public string limiteHypotecIEsinH
         {
-            get { return noscx2ts; }
-            set { noscx2ts = value; }
+            get { return _limiteHypotecIEsinH; }
+            set { _limiteHypotecIEsinH = value; }
         }
 
         /// <summary>
@@ -458,199 +458,199 @@ namespace TributaTipo1
 
         public string CanIEparachekearajustegradualtotexensionbContry
         {
-            get { return pxxxlo1; }
-            set { pxxxlo1 = value; }
+            get { return _CanIEparachekearajustegradualtotexensionbContry; }
+            set { _CanIEparachekearajustegradualtotexensionbContry = value; }
         }
 
         public string CanIEparachekearajustegradualtotexensionbConyu
         {
-            get { return pxxxlo2; }
-            set { pxxxlo2 = value; }
+            get { return _CanIEparachekearajustegradualtotexensionbConyu; }
+            set { _CanIEparachekearajustegradualtotexensionbConyu = value; }
         }
 
         public string totalcontribbasicaaltIEcontry
         {
-            get { return pxxexlo2c; }
-            set { pxxexlo2c = value; }
+            get { return _totalcontribbasicaaltIEcontry; }
+            set { _totalcontribbasicaaltIEcontry = value; }
         }
 
         public string totalcontribbasicaaltIEconyu
         {
-            get { return pito; }
-            set { pito = value; }
+            get { return _totalcontribbasicaaltIEconyu; }
+            set { _totalcontribbasicaaltIEconyu = value; }
         }
 
         public string totalIEparte3Alinea1IE
         {
-            get { return pito1; }
-            set { pito1 = value; }
+            get { return _totalIEparte3Alinea1IE; }
+            set { _totalIEparte3Alinea1IE = value; }
         }
 
         public string totalIEparte3Alinea1IEContry
         {
-            get { return pito2; }
-            set { pito2 = value; }
+            get { return _totalIEparte3Alinea1IEContry; }
+            set { _totalIEparte3Alinea1IEContry = value; }
         }
 
         public string totalIEparte3Alinea1IEConyu
         {
-            get { return pito3; }
-            set { pito3 = value; }
+            get { return _totalIEparte3Alinea1IEConyu; }
+            set { _totalIEparte3Alinea1IEConyu = value; }
         }
 
         public long IEingresospensionadosbajos
         {
-            get { return sashagray; }
-            set { sashagray = value; }
+            get { return _IEingresospensionadosbajos; }
+            set { _IEingresospensionadosbajos = value; }
         }
 
         public long IEingresospensionadosbajos2
         {
-            get { return sashagray2; }
-            set { sashagray2 = value; }
+            get { return _IEingresospensionadosbajos2; }
+            set { _IEingresospensionadosbajos2 = value; }
         }
 
         public long IEingresospensionadosbajos3
         {
-            get { return sashagray3; }
-            set { sashagray3 = value; }
+            get { return _IEingresospensionadosbajos3; }
+            set { _IEingresospensionadosbajos3 = value; }
         }
 
         public bool AbiertoInicio
         {
-            get { return dfgfkkk; }
-            set { dfgfkkk = value; }
+            get { return _AbiertoInicio; }
+            set { _AbiertoInicio = value; }
         }
 
         public long totalIESSA1099
         {
-            get { return tot0fmgtlccx; }
-            set { tot0fmgtlccx = value; }
+            get { return _totalIESSA1099; }
+            set { _totalIESSA1099 = value; }
         }
 
         public long totalIESSA1099C
         {
-            get { return tot0fmgtlccxx; }
-            set { tot0fmgtlccxx = value; }
+            get { return _totalIESSA1099C; }
+            set { _totalIESSA1099C = value; }
         }
 
         public double extrade40porjobenesleyW2
         {
-            get { return tot0fmgtlccxx1; }
-            set { tot0fmgtlccxx1 = value; }
+            get { return _extrade40porjobenesleyW2; }
+            set { _extrade40porjobenesleyW2 = value; }
         }
 
         public long extrade40porjobenesleyK
         {
-            get { return tot0fmgtlccxx1k; }
-            set { tot0fmgtlccxx1k = value; }
+            get { return _extrade40porjobenesleyK; }
+            set { _extrade40porjobenesleyK = value; }
         }
 
         public long extrade40porjobenesleyL
         {
-            get { return tot0fmgtlccxx1l; }
-            set { tot0fmgtlccxx1l = value; }
+            get { return _extrade40porjobenesleyL; }
+            set { _extrade40porjobenesleyL = value; }
         }
 
         public long extrade40porjobenesleyM
         {
-            get { return tot0fmgtlccxx1m; }
-            set { tot0fmgtlccxx1m = value; }
+            get { return _extrade40porjobenesleyM; }
+            set { _extrade40porjobenesleyM = value; }
         }
 
         public long extrade40porjobenesleyN
         {
-            get { return tot0fmgtlccxx1n; }
-            set { tot0fmgtlccxx1n = value; }
+            get { return _extrade40porjobenesleyN; }
+            set { _extrade40porjobenesleyN = value; }
         }
 
         public long extrade40porjobenesleyJ
         {
-            get { return tot0fmgtlccxx1kj; }
-            set { tot0fmgtlccxx1kj = value; }
+            get { return _extrade40porjobenesleyJ; }
+            set { _extrade40porjobenesleyJ = value; }
         }
 
         public long extrade40porjobenesleyJC
         {
-            get { return tot0fmgtlccxx11kj; }
-            set { tot0fmgtlccxx11kj = value; }
+            get { return _extrade40porjobenesleyJC; }
+            set { _extrade40porjobenesleyJC = value; }
         }
 
         public double extrade40porjobenesleyW2C
         {
-            get { return tot0fmgtlccxx11; }
-            set { tot0fmgtlccxx11 = value; }
+            get { return _extrade40porjobenesleyW2C; }
+            set { _extrade40porjobenesleyW2C = value; }
         }
 
         public long extrade40porjobenesleyKC
         {
-            get { return tot0fmgtlccxx11k; }
-            set { tot0fmgtlccxx11k = value; }
+            get { return _extrade40porjobenesleyKC; }
+            set { _extrade40porjobenesleyKC = value; }
         }
 
         public long extrade40porjobenesleyLC
         {
-            get { return tot0fmgtlccxx11l; }
-            set { tot0fmgtlccxx11l = value; }
+            get { return _extrade40porjobenesleyLC; }
+            set { _extrade40porjobenesleyLC = value; }
         }
 
         public long extrade40porjobenesleyMC
         {
-            get { return tot0fmgtlccxx11m; }
-            set { tot0fmgtlccxx11m = value; }
+            get { return _extrade40porjobenesleyMC; }
+            set { _extrade40porjobenesleyMC = value; }
         }
 
         public long extrade40porjobenesleyNC
         {
-            get { return tot0fmgtlccxx11n; }
-            set { tot0fmgtlccxx11n = value; }
+            get { return _extrade40porjobenesleyNC; }
+            set { _extrade40porjobenesleyNC = value; }
         }
 
         public long ingresosumarrcreditotrab
         {
-            get { return itsikitcahkk; }
-            set { itsikitcahkk = value; }
+            get { return _ingresosumarrcreditotrab; }
+            set { _ingresosumarrcreditotrab = value; }
         }
 
         public long ingresosumarrcreditotrabc
         {
-            get { return itsikitcahkkf; }
-            set { itsikitcahkkf = value; }
+            get { return _ingresosumarrcreditotrabc; }
+            set { _ingresosumarrcreditotrabc = value; }
         }
         public long ingresosumarrcreditotrabsinrebolsos
         {
-            get { return itsikitcahkkf226; }
-            set { itsikitcahkkf226 = value; }
+            get { return _ingresosumarrcreditotrabsinrebolsos; }
+            set { _ingresosumarrcreditotrabsinrebolsos = value; }
         }
 
         public long ingresosumarrcreditotrabsinrebolsosc
         {
-            get { return itsikitcahkkf226s; }
-            set { itsikitcahkkf226s = value; }
+            get { return _ingresosumarrcreditotrabsinrebolsosc; }
+            set { _ingresosumarrcreditotrabsinrebolsosc = value; }
         }
 
         public long ingresodenegosiosyexentosparacredtrab
         {
-            get { return itsikitcahkkfusp; }
-            set { itsikitcahkkfusp = value; }
+            get { return _ingresodenegosiosyexentosparacredtrab; }
+            set { _ingresodenegosiosyexentosparacredtrab = value; }
         }
 
         public long ingresodenegosiosyexentosparacredtrabc
         {
-            get { return itsikitcahkkfuspc; }
-            set { itsikitcahkkfuspc = value; }
+            get { return _ingresodenegosiosyexentosparacredtrabc; }
+            set { _ingresodenegosiosyexentosparacredtrabc = value; }
         }
 
         public long calculadoralineaporcientodescuento
         {
-            get { return tot0fmgtlccxx1defiori; }
-            set { tot0fmgtlccxx1defiori = value; }
+            get { return _calculadoralineaporcientodescuento; }
+            set { _calculadoralineaporcientodescuento = value; }
         }
 
         public long calculadoralineaporcientodescuentoC
         {
-            get { return tot0fmgtlccxx1deac; }
-            set { tot0fmgtlccxx1deac = value; }
+            get { return _calculadoralineaporcientodescuentoC; }
+            set { _calculadoralineaporcientodescuentoC = value; }
         }
 
         /// <summary>
@@ -794,37 +794,37 @@ namespace TributaTipo1
 
         public long COContribucretenidosal
         {
-            get { return ingrdfdgdgdesocfx; }
-            set { ingrdfdgdgdesocfx = value; }
+            get { return _COContribucretenidosal; }
+            set { _COContribucretenidosal = value; }
         }
 
         public string CoIngresoBrutoajust
         {
-            get { return ingrdfdgdgdesocf; }
-            set { ingrdfdgdgdesocf = value; }
+            get { return _CoIngresoBrutoajust; }
+            set { _CoIngresoBrutoajust = value; }
         }
 
         public string CoIngresoBrutoajustConyu
         {
-            get { return ingrdfdgdgdesocf1; }
-            set { ingrdfdgdgdesocf1 = value; }
+            get { return _CoIngresoBrutoajustConyu; }
+            set { _CoIngresoBrutoajustConyu = value; }
         }
 
         public string ContriDeterminadaInd
         {
             get
             {
-                return pueblo;
+                return _ContriDeterminadaInd;
             }
             set
             {
-                pueblo = value;
+                _ContriDeterminadaInd = value;
             }
         }
         public string ContriDeterminadaIndconyu
         {
-            get { return pueblo1; }
-            set { pueblo1 = value; }
+            get { return _ContriDeterminadaIndconyu; }
+            set { _ContriDeterminadaIndconyu = value; }
         }
         public string PENSIONES
         {

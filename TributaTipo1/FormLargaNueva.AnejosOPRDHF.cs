@@ -678,28 +678,28 @@ namespace TributaTipo1
 
         
         /// <summary>
-        /// Pension income received from schedule H, stored in the field valor3mk.
+        /// Pension income received from schedule H, stored in the field _Ingresopension.
         /// </summary>
         public Int64 Ingresopension
         {
             get
             {
-                return valor3mk;
+                return _Ingresopension;
             }
             set
             {
-                valor3mk = value;
+                _Ingresopension = value;
             }
         }
         public Int64 IngresopensuionYu
         {
             get
             {
-                return valor3demk;
+                return _IngresopensuionYu;
             }
             set
             {
-                valor3demk = value;
+                _IngresopensuionYu = value;
             }
         }
         // Anejo h parte II

@@ -643,11 +643,11 @@ namespace TributaTipo1
 		{
 			get
 			{
-				return valtpsta;
+				return _ingresoCOparaAnejoX;
 			}
 			set
 			{
-				valtpsta = value;
+				_ingresoCOparaAnejoX = value;
 			}
 		}
 
@@ -655,11 +655,11 @@ namespace TributaTipo1
 		{
 			get
 			{
-				return valtpsth;
+				return _ingresoCOparaAnejoXyuge;
 			}
 			set
 			{
-				valtpsth = value;
+				_ingresoCOparaAnejoXyuge = value;
 			}
 		}
 
@@ -811,11 +811,11 @@ namespace TributaTipo1
 		{
 			get
 			{
-				return conyugem;
+				return _PensionesExentasIE;
 			}
 			set
 			{
-				conyugem = value;
+				_PensionesExentasIE = value;
 			}
 		}
 
@@ -823,11 +823,11 @@ namespace TributaTipo1
 		{
 			get
 			{
-				return conyugemp;
+				return _PensionesExentasIECony;
 			}
 			set
 			{
-				conyugemp = value;
+				_PensionesExentasIECony = value;
 			}
 		}
 
@@ -835,11 +835,11 @@ namespace TributaTipo1
 		{
 			get
 			{
-				return conyugemps;
+				return _ingreexejobenes;
 			}
 			set
 			{
-				conyugemps = value;
+				_ingreexejobenes = value;
 			}
 		}
 
@@ -847,11 +847,11 @@ namespace TributaTipo1
 		{
 			get
 			{
-				return conyugempp;
+				return _ingreexejobenesc;
 			}
 			set
 			{
-				conyugempp = value;
+				_ingreexejobenesc = value;
 			}
 		}
 

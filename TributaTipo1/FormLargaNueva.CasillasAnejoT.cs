@@ -1044,8 +1044,8 @@ namespace TributaTipo1
         /// </summary>
         public bool cualificaElanejoT
         {
-            get { return valbool320; }
-            set { valbool320 = value; }
+            get { return _cualificaElanejoT; }
+            set { _cualificaElanejoT = value; }
         }
         /// <summary>
         /// Builds the two amounts for schedule T, shows or silently loads it, then writes its

@@ -93,20 +93,20 @@ namespace TributaTipo1
         #endregion
 
         #region campos de las propiedades declaradas
-        long hk45testmah1x, hk45testmah11;
-        bool stidvd, valffme320, autocl79e, autocl79ee, dfgfkkk, valbool320;
+        long _anualparaIcreditotrabajo7AnejoHc, _anualparaIcreditotrabajo7AnejoHcy;
+        bool _DesconjelaranejoBPorEmienda, _apagarredonlyencomprobantes, _Medicoa142017Cont, _Medicoa142017Yuge, _AbiertoInicio, _cualificaElanejoT;
         bool autocl = true;
-        int carlingwerwerwer, carlingwerwerwerwf, carlingwerwerwer1, carlingwerwerwer2;
-        string noscx2ts = "", pxxxlo1 = "", pxxxlo2 = "", pxxexlo2c = "", pito = "", pito1 = "", pito2 = "", pito3 = "";
-        long sashagray, sashagray2, sashagray3, tot0fmgtlccx, tot0fmgtlccxx;
-        double tot0fmgtlccxx1, tot0fmgtlccxx11;
-        long tot0fmgtlccxx1k, tot0fmgtlccxx1l, tot0fmgtlccxx1m, tot0fmgtlccxx1n, tot0fmgtlccxx11k, tot0fmgtlccxx11l, tot0fmgtlccxx11m, tot0fmgtlccxx11n, tot0fmgtlccxx1kj, tot0fmgtlccxx11kj;
-        long itsikitcahkk, itsikitcahkkf, itsikitcahkkf226, itsikitcahkkf226s, itsikitcahkkfusp, itsikitcahkkfuspc;
-        long tot0fmgtlccxx1defiori, tot0fmgtlccxx1deac, ingrdfdgdgdesocfx;
-        string ingrdfdgdgdesocf = "", ingrdfdgdgdesocf1 = "", pueblo = "", pueblo1 = "", pensiones = "";
-        long valor3mk, valor3demk;
-        string valtpsta = "", valtpsth = "";
-        long conyugem, conyugemp, conyugemps, conyugempp;
+        int _Cantidadmenoresde17Nde, _Cantidadmenoresde17NdeCompartido, _Cantidaddependientenocompatido, _CantidaddedependienteCompartido;
+        string _limiteHypotecIEsinH = "", _CanIEparachekearajustegradualtotexensionbContry = "", _CanIEparachekearajustegradualtotexensionbConyu = "", _totalcontribbasicaaltIEcontry = "", _totalcontribbasicaaltIEconyu = "", _totalIEparte3Alinea1IE = "", _totalIEparte3Alinea1IEContry = "", _totalIEparte3Alinea1IEConyu = "";
+        long _IEingresospensionadosbajos, _IEingresospensionadosbajos2, _IEingresospensionadosbajos3, _totalIESSA1099, _totalIESSA1099C;
+        double _extrade40porjobenesleyW2, _extrade40porjobenesleyW2C;
+        long _extrade40porjobenesleyK, _extrade40porjobenesleyL, _extrade40porjobenesleyM, _extrade40porjobenesleyN, _extrade40porjobenesleyKC, _extrade40porjobenesleyLC, _extrade40porjobenesleyMC, _extrade40porjobenesleyNC, _extrade40porjobenesleyJ, _extrade40porjobenesleyJC;
+        long _ingresosumarrcreditotrab, _ingresosumarrcreditotrabc, _ingresosumarrcreditotrabsinrebolsos, _ingresosumarrcreditotrabsinrebolsosc, _ingresodenegosiosyexentosparacredtrab, _ingresodenegosiosyexentosparacredtrabc;
+        long _calculadoralineaporcientodescuento, _calculadoralineaporcientodescuentoC, _COContribucretenidosal;
+        string _CoIngresoBrutoajust = "", _CoIngresoBrutoajustConyu = "", _ContriDeterminadaInd = "", _ContriDeterminadaIndconyu = "", pensiones = "";
+        long _Ingresopension, _IngresopensuionYu;
+        string _ingresoCOparaAnejoX = "", _ingresoCOparaAnejoXyuge = "";
+        long _PensionesExentasIE, _PensionesExentasIECony, _ingreexejobenes, _ingreexejobenesc;
         #endregion
     }
 }

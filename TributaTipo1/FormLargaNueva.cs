@@ -8,12 +8,12 @@ namespace TributaTipo1
 {
     public partial class FormLargaNueva : System.Windows.Forms.Form
     {
-        public Int64 anualparaIcreditotrabajo7AnejoHc { get { return hk45testmah1x; } set { hk45testmah1x = value; } }
-        public Int64 anualparaIcreditotrabajo7AnejoHcy { get { return hk45testmah11; } set { hk45testmah11 = value; } }
-        public bool DesconjelaranejoBPorEmienda { get { return stidvd; } set { stidvd = value; } }
-        public bool apagarredonlyencomprobantes { get { return valffme320; } set { valffme320 = value; } }
-        public bool Medicoa142017Cont { get { return autocl79e; } set { autocl79e = value; } }
-        public bool Medicoa142017Yuge { get { return autocl79ee; } set { autocl79ee = value; } }
+        public Int64 anualparaIcreditotrabajo7AnejoHc { get { return _anualparaIcreditotrabajo7AnejoHc; } set { _anualparaIcreditotrabajo7AnejoHc = value; } }
+        public Int64 anualparaIcreditotrabajo7AnejoHcy { get { return _anualparaIcreditotrabajo7AnejoHcy; } set { _anualparaIcreditotrabajo7AnejoHcy = value; } }
+        public bool DesconjelaranejoBPorEmienda { get { return _DesconjelaranejoBPorEmienda; } set { _DesconjelaranejoBPorEmienda = value; } }
+        public bool apagarredonlyencomprobantes { get { return _apagarredonlyencomprobantes; } set { _apagarredonlyencomprobantes = value; } }
+        public bool Medicoa142017Cont { get { return _Medicoa142017Cont; } set { _Medicoa142017Cont = value; } }
+        public bool Medicoa142017Yuge { get { return _Medicoa142017Yuge; } set { _Medicoa142017Yuge = value; } }
 
         /// <summary>
         /// Runs once when the form opens. The order matters: the header is checked before carga()
