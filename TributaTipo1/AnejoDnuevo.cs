@@ -9,7 +9,7 @@ namespace TributaTipo1
     /// losses; its result (textBox63) is the return's textBox5, where a net loss counts only up
     /// to $1,000. Part II is the sale of business assets, open only when schedule K, L, M, N or
     /// J reported one (VentaActivos); its gain (salidaaD) is the return's textBox9.
-    /// FormLargaNueva (anejoDd) shows it as a dialog and reads both after it closes. The lines
+    /// FormLargaNueva (anejoDllamar) shows it as a dialog and reads both after it closes. The lines
     /// are kept in the client's record Clientid + "Anejo_D", one per slot in screen order
     /// (textBox1 to textBox7, then textBox63).
     /// </summary>

@@ -153,7 +153,7 @@ namespace TributaTipo1
                 anejoieautomatico(true);
                 suma();
                 suma();
-                anejjOP(false);
+                anejoPautomatico(false);
                 suma();
                 CREDITOPORTRABAJO(true);
                 // Set after CREDITOPORTRABAJO so later code can tell the work credit has been run
@@ -311,8 +311,8 @@ namespace TributaTipo1
                     anejoieautomatico(false);
                     suma();
                     suma();
-                    anejjOP(false);
-                    anejjOO(false);
+                    anejoPautomatico(false);
+                    anejoOautomatico(false);
                     suma();
                     forme.parar();
                 }

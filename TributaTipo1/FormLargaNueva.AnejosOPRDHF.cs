@@ -14,7 +14,7 @@ namespace TributaTipo1
         /// results into textBox49 and textBox57. Returns false only when an exception was caught
         /// and reported through herramientas.trampa; callers shown here ignore the result.
         /// </summary>
-        private bool anejjOO(bool sylentetrue)
+        private bool anejoOautomatico(bool sylentetrue)
         {
             try
             {
@@ -253,8 +253,8 @@ namespace TributaTipo1
         {
             if (estadopersonalfinalano != "")
             {
-                anejjOP(true);
-                anejjOO(false);
+                anejoPautomatico(true);
+                anejoOautomatico(false);
                 suma();
             }
             else
@@ -268,7 +268,7 @@ namespace TributaTipo1
         /// Runs schedule P and writes its result into textBox45. Nothing at all happens when UsarCO
         /// is true.
         /// </summary>
-        private void anejjOP(bool sylentetrue)
+        private void anejoPautomatico(bool sylentetrue)
         {
             try
             {
@@ -557,7 +557,7 @@ namespace TributaTipo1
                             // Order matters: schedule D fills textBox5 and textBox9, then suma
                             // runs before A2 and B are computed, so each step sees the totals from
                             // the one before it.
-                            anejoDd("");
+                            anejoDllamar("");
                         suma();
                         anejoA2auto(true);
                         suma();
@@ -572,7 +572,7 @@ namespace TributaTipo1
         /// Opens schedule D and copies its results into textBox5 and textBox9. The porlinea
         /// argument is not used.
         /// </summary>
-        private void anejoDd(string porlinea)
+        private void anejoDllamar(string porlinea)
         {
             AnejoDnuevo AnejoDframe = new AnejoDnuevo();
             AnejoDframe.Ano = Ano;
@@ -638,7 +638,7 @@ namespace TributaTipo1
 
                 if (calcularybloquesn != 0)
                 {
-                    anejoHHHH(true);
+                    anejoHautomatico(true);
                     suma();
                     anejoaautomatico(true);
                     anejoieautomatico(true);
@@ -648,8 +648,8 @@ namespace TributaTipo1
                     suma();
                     // P must come before O: schedule O's silent test reads textBox45, which
                     // schedule P writes.
-                    anejjOP(false);
-                    anejjOO(false);
+                    anejoPautomatico(false);
+                    anejoOautomatico(false);
                 }
                 else
                 {
@@ -703,7 +703,7 @@ namespace TributaTipo1
             }
         }
         // Anejo h parte II
-        private void anejoHHHH(bool sylentetru)
+        private void anejoHautomatico(bool sylentetru)
         {
             try
             {
@@ -833,8 +833,8 @@ namespace TributaTipo1
                 anejoieautomatico(false);
                 anejoaautomatico(true);
                 suma();
-                anejjOP(false);
-                anejjOO(false);
+                anejoPautomatico(false);
+                anejoOautomatico(false);
                 label151.Text = "";
                 CREDITOPORTRABAJO(true);
                 Flagdecreditotrabajo = true;

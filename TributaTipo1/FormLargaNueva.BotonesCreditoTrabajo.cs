@@ -65,7 +65,7 @@ namespace TributaTipo1
 				informativa487c(esenasy: true);
 				if (inf487creoHAnual)
 				{
-					anejoHHHH(sylentetru: false);
+					anejoHautomatico(sylentetru: false);
 				}
 				suma();
 				AnejoBautomat(silentetrue: false);
@@ -74,7 +74,7 @@ namespace TributaTipo1
 				suma();
 				if (nesesitaDDDD)
 				{
-					anejoDd("");
+					anejoDllamar("");
 				}
 				if (nesesitaf)
 				{
@@ -216,7 +216,7 @@ namespace TributaTipo1
 				form.ShowDialog(MdiParent);
 				if (!UsarCO)
 				{
-					anejjOO(sylentetrue: true);
+					anejoOautomatico(sylentetrue: true);
 				}
 				AnejoBautomat(silentetrue: false);
 				suma();
@@ -252,8 +252,8 @@ namespace TributaTipo1
 				anejoieautomatico(sylentetrue: false);
 				suma();
 				suma();
-				anejjOP(sylentetrue: false);
-				anejjOO(sylentetrue: false);
+				anejoPautomatico(sylentetrue: false);
+				anejoOautomatico(sylentetrue: false);
 				suma();
 			}
 			else if (!SOysilente)
@@ -601,7 +601,7 @@ namespace TributaTipo1
 		{
 			if (estadopersonalfinalano != "")
 			{
-				anejojjjj(silentetrue: false);
+				anejoJautomatico(silentetrue: false);
 				FormFavorEsperer formFavorEsperer = new FormFavorEsperer();
 				formFavorEsperer.MdiParent = MdiParent;
 				formFavorEsperer.Show();
@@ -611,8 +611,8 @@ namespace TributaTipo1
 				anejoieautomatico(sylentetrue: true);
 				suma();
 				suma();
-				anejjOP(sylentetrue: false);
-				anejjOO(sylentetrue: false);
+				anejoPautomatico(sylentetrue: false);
+				anejoOautomatico(sylentetrue: false);
 				suma();
 				// The wait form is stopped only after every recomputation finishes; an exception
 				// above would leave it shown.
@@ -751,7 +751,7 @@ namespace TributaTipo1
 			{
 				if (estadopersonalfinalano != "")
 				{
-					ELbuferDElB2 = anejoB222(sylentetru: false);
+					ELbuferDElB2 = anejoB2automatico(sylentetru: false);
 					suma();
 				}
 				else
@@ -761,7 +761,7 @@ namespace TributaTipo1
 			}
 		}
 
-		private string anejoB222(bool sylentetru)
+		private string anejoB2automatico(bool sylentetru)
 		{
 			try
 			{
@@ -1046,10 +1046,10 @@ namespace TributaTipo1
 
 		private void linkLabel33_LinkClicked(object sender, LinkLabelLinkClickedEventArgs e)
 		{
-			ELbuferDElB3 = anejob3333(silentetrue: false);
+			ELbuferDElB3 = anejoB3automatico(silentetrue: false);
 		}
 
-		private string anejob3333(bool silentetrue)
+		private string anejoB3automatico(bool silentetrue)
 		{
 			try
 			{
@@ -1170,7 +1170,7 @@ namespace TributaTipo1
 		private void linkLabel35_LinkClicked(object sender, LinkLabelLinkClickedEventArgs e)
 		{
 			anejoMcontrol(silentetrue: true);
-			anejoKKKK(silentetrue: true);
+			anejoKcontrol(silentetrue: true);
 			prosesaw2controlremotp(silentetrue: false);
 			usaradependientes(syletetru: true);
 			anejoieautomatico(sylentetrue: true);

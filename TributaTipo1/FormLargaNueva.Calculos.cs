@@ -228,8 +228,8 @@ namespace TributaTipo1
             try
             {
                 if (EfileConfirmado != 0 && !DesconjelaranejoBPorEmienda) return;
-                if (!checkBox9.Checked) { ELbuferDElB2 = anejoB222(silentetrue); }
-                ELbuferDElB3 = anejob3333(true);
+                if (!checkBox9.Checked) { ELbuferDElB2 = anejoB2automatico(silentetrue); }
+                ELbuferDElB3 = anejoB3automatico(true);
                 suma();
             }
             catch (Exception ex)
@@ -266,7 +266,7 @@ namespace TributaTipo1
         /// Schedules J, K and M keep their deduction detail under clientid + "1" + the schedule's
         /// record name: DSP entries with +1 description, +2 regular amount, +3 amount for the
         /// alternate basic tax, as the long-form writer reads them. The two totals go to schedule O
-        /// and to its test in anejjOO.
+        /// and to its test in anejoOautomatico.
         /// </summary>
         private void deducionesanejo(string anejo, out string regular, out string alterna)
         {
@@ -283,7 +283,7 @@ namespace TributaTipo1
         }
 
         /// <summary>Schedule K's deductions (Deducionesk, DeducioneskT). There is no schedule K window here.</summary>
-        private void anejoKKKK(bool silentetrue)
+        private void anejoKcontrol(bool silentetrue)
         {
             try { deducionesanejo(dt.AnejoK, out Deducionesk, out DeducioneskT); }
             catch (Exception ex) { c.trampa(1, ex.Message + " K"); }
@@ -297,7 +297,7 @@ namespace TributaTipo1
         }
 
         /// <summary>Schedule J: anejoJ is shown (silentetrue false), then its deductions are totalled (DeducionesJ, DeducionesJT).</summary>
-        private void anejojjjj(bool silentetrue)
+        private void anejoJautomatico(bool silentetrue)
         {
             try
             {

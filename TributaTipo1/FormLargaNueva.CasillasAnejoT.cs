@@ -1339,11 +1339,11 @@ namespace TributaTipo1
                     anejoieautomatico(false);
                     suma();
                     suma();
-                    anejjOP(false);
-                    anejjOO(false);
+                    anejoPautomatico(false);
+                    anejoOautomatico(false);
                     if (terminodecargar == true)
                     {
-                        // Schedule HHHH is run only after loading has finished and when at least
+                        // Schedule H is run only after loading has finished and when at least
                         // one pension source or the 480.7C annual flag is present. Example: only
                         // PENSIONESconyug set gives encontrarhh = 1, so it runs.
                         int encontrarhh = 0;
@@ -1369,7 +1369,7 @@ namespace TributaTipo1
                         }
                         if (encontrarhh > 0)
                         {
-                            anejoHHHH(false);
+                            anejoHautomatico(false);
                         }
                     }
                 }

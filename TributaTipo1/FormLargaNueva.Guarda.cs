@@ -1105,10 +1105,10 @@ namespace TributaTipo1
 			suma();
 			juiciofinal(true);
 			// rononeceO makes this step happen once per form instance. The first close attempt
-			// opens anejjOO and cancels. A later attempt skips it and can close.
+			// opens anejoOautomatico and cancels. A later attempt skips it and can close.
 			if (!UsarCO && !rononeceO)
 			{
-				anejjOO(true);
+				anejoOautomatico(true);
 				rononeceO = true;
 				e.Cancel = true;
 			}

@@ -92,11 +92,11 @@ namespace TributaTipo1
                     // changes the results that get loaded.
                     suma();
                     anejoieautomatico(true);
-                    anejjOO(false);
+                    anejoOautomatico(false);
                     suma();
                     anejoaautomatico(true);
                     suma();
-                    anejjOP(false);
+                    anejoPautomatico(false);
                     suma();
                     // Must follow the schedule steps so the seasonal unlock is not overridden by
                     // anything they set.
@@ -117,7 +117,7 @@ namespace TributaTipo1
                 }
                 // Schedule B3 is rebuilt here, so the value carga() loaded into this buffer is
                 // replaced.
-                ELbuferDElB3 = anejob3333(true);
+                ELbuferDElB3 = anejoB3automatico(true);
                 suma();
             }
             catch (System.Exception ce)

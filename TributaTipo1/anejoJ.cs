@@ -7,7 +7,7 @@ using automlib;
 namespace TributaTipo1
 {
     /// <summary>
-    /// Schedule J ("ANEJO J"). FormLargaNueva (anejojjjj) opens it as a dialog with the client's
+    /// Schedule J ("ANEJO J"). FormLargaNueva (anejoJautomatico) opens it as a dialog with the client's
     /// id, data folder and e-filing status, then totals its deductions. The amounts are boxes 41,
     /// 43 and 47, the boxes that add up a sum typed into them; the screen has a single amount
     /// column, so each amount feeds both the regular column and the alternate basic tax (ABT)

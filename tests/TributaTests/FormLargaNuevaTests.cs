@@ -285,10 +285,10 @@ namespace TributaTests
                     Entrar(f, 16, "20,000");
                     Entrar(f, 6, "40,000");
                     // The exempt property value is schedule O's other income: 1% of 40,000.
-                    Llamar(f, "anejjOO", false);
+                    Llamar(f, "anejoOautomatico", false);
                     Assert.Equal("400", Caja(f, 49).Text);
 
-                    Llamar(f, "anejoHHHH", true);
+                    Llamar(f, "anejoHautomatico", true);
                     Assert.Equal("5000", Campo<string[]>(f, "singresoscontryparaTrabajo")[22]);
                     Assert.Equal("2000", Campo<string[]>(f, "singresosconyuParacredit")[22]);
 
@@ -329,7 +329,7 @@ namespace TributaTests
         }
 
         /// <summary>
-        /// Runs anejojjjj(false), as the schedule J link does; while its dialog is shown a timer
+        /// Runs anejoJautomatico(false), as the schedule J link does; while its dialog is shown a timer
         /// does what the user would with it, then closes it.
         /// </summary>
         static void ConElAnejoJ(FormLargaNueva f, Action<anejoJ> accion)
@@ -348,7 +348,7 @@ namespace TributaTests
                     }
                 };
                 reloj.Start();
-                Llamar(f, "anejojjjj", false);
+                Llamar(f, "anejoJautomatico", false);
             }
         }
 
