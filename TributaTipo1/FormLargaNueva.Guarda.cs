@@ -1,6 +1,4 @@
 using System;
-using System.Drawing.Printing;
-using System.Net.Mail;
 using System.Windows.Forms;
 using automlib;
 

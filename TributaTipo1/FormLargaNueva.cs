@@ -1,7 +1,5 @@
 using System;
 using System.Windows.Forms;
-using System.Media;
-using Microsoft.Win32.SafeHandles;
 using automlib;
 
 namespace TributaTipo1
