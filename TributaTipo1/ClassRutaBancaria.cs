@@ -1,7 +1,7 @@
 namespace TributaTipo1
 {
     /// <summary>
-    /// The bank routing-number check behind FormLargaNueva's field patcim (textBox83, the
+    /// The bank routing-number check behind FormLargaNueva's field rutaBancaria (textBox83, the
     /// refund's direct deposit): a routing (ABA) number has nine digits whose sum weighted
     /// 3, 7, 1, 3, 7, 1, 3, 7, 1 is a multiple of 10.
     /// </summary>

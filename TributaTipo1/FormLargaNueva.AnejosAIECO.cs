@@ -36,8 +36,7 @@ namespace TributaTipo1
             if (sender == textBox83)
             {
 
-                string nujus1j2 = patcim.numeroruta(textBox83.Text);
-                textBox83.Text = nujus1j2;
+                textBox83.Text = rutaBancaria.numeroruta(textBox83.Text);
             }
             if (sender == textBox30)
             {
@@ -123,9 +122,9 @@ namespace TributaTipo1
                 // The year in textBox95 is checked against Ano plus one rather than Ano, unlike
                 // the other year fields; if Ano does not convert, tranformacadeainte's result
                 // decides the bound.
-                int hhu = c.tranformacadeainte(Ano);
-                hhu++;
-                textBox95.Text = fc.verifAno(textBox95.Text, hhu.ToString());
+                int anoSiguiente = c.tranformacadeainte(Ano);
+                anoSiguiente++;
+                textBox95.Text = fc.verifAno(textBox95.Text, anoSiguiente.ToString());
             }
             if (sender == textBox268 || unosrnderdostodo == 2)
             {
@@ -338,7 +337,7 @@ namespace TributaTipo1
                 // With UsarCO set, schedule A is skipped and textBox37 keeps its value.
                 if (!UsarCO)
                 {
-                    long doloresdepnascadespecial = 0;
+                    long total = 0;
                     var a = new fa();
                     a.datasalidasyactivado = datasalidasyactivado;
                     a.Registradotrue = Registradotrue;
@@ -364,49 +363,49 @@ namespace TributaTipo1
 
                     // Contributor income for schedule A is textBox32 less each income kind listed
                     // below. Example: 50000 in textBox32, 2000 rent and 1000 pensions gives 47000.
-                    doloresdepnascadespecial = c.tranformacadealong(textBox32.Text);
-                    doloresdepnascadespecial = doloresdepnascadespecial -
+                    total = c.tranformacadealong(textBox32.Text);
+                    total = total -
                                                c.tranformacadealong(textBox5.Text); //Gain(loss) from sale of property
-                    doloresdepnascadespecial = doloresdepnascadespecial -
+                    total = total -
                                                c.tranformacadealong(textBox9.Text); //interest of state 1099 interm
-                    doloresdepnascadespecial = doloresdepnascadespecial -
+                    total = total -
                                                c.tranformacadealong(textBox10.Text); //dividends of state 1099 dividend
-                    doloresdepnascadespecial = doloresdepnascadespecial -
+                    total = total -
                                                c.tranformacadealong(textBox12.Text); //dividends of state 1099 inter exempt
-                    doloresdepnascadespecial = doloresdepnascadespecial -
+                    total = total -
                                                c.tranformacadealong(textBox13.Text); //interest of state 1099 interm exempt
-                    doloresdepnascadespecial = doloresdepnascadespecial -
+                    total = total -
                                                c.tranformacadealong(textBox14.Text); //ganancia 1099 state
-                    doloresdepnascadespecial = doloresdepnascadespecial -
+                    total = total -
                                                c.tranformacadealong(textBox21.Text); //rent
-                    doloresdepnascadespecial = doloresdepnascadespecial -
+                    total = total -
                                                c.tranformacadealong(textBox22.Text); //regalias
-                    doloresdepnascadespecial = doloresdepnascadespecial -
+                    total = total -
                                                c.tranformacadealong(textBox27.Text); //ir.es
-                    doloresdepnascadespecial = doloresdepnascadespecial -
+                    total = total -
                                                c.tranformacadealong(textBox28.Text); //ir.es1
-                    doloresdepnascadespecial = doloresdepnascadespecial -
+                    total = total -
                                                c.tranformacadealong(textBox31.Text); //pensions
                     // IRA distributions are subtracted unless AnejoNcomoprincipalUnosyIRA is "1".
                     if (AnejoNcomoprincipalUnosyIRA != "1")
-                        doloresdepnascadespecial = doloresdepnascadespecial -
+                        total = total -
                                                    c.tranformacadealong(textBox290.Text); //IRA DISTROBUTIONS
 
-                    a.IngresobrutoajustadoContryb = doloresdepnascadespecial.ToString();
+                    a.IngresobrutoajustadoContryb = total.ToString();
                     // Spouse income is the salary text plus the federal salary amount, e.g.
                     // "30000" plus 5000 gives "35000".
-                    doloresdepnascadespecial =
+                    total =
                         c.tranformacadealong(IngresoSalariosConyuge); //sueldo y salari
-                    doloresdepnascadespecial = doloresdepnascadespecial + IngresoSalariosConyugeFED;
-                    a.IngresobrutoajustadoConyug = doloresdepnascadespecial.ToString();
+                    total = total + IngresoSalariosConyugeFED;
+                    a.IngresobrutoajustadoConyug = total.ToString();
                     a.limiteHypotecIEsinH = limiteHypotecIEsinH;
                     // Income from outside Puerto Rico is the two out-of-PR amounts added together,
                     // the same fields that set checkBox39 and checkBox40.
-                    doloresdepnascadespecial = c.tranformacadealong(textBox91.Text);
-                    doloresdepnascadespecial =
-                        doloresdepnascadespecial + c.tranformacadealong(textBox92.Text);
+                    total = c.tranformacadealong(textBox91.Text);
+                    total =
+                        total + c.tranformacadealong(textBox92.Text);
 
-                    a.IngresofueradePR = doloresdepnascadespecial.ToString();
+                    a.IngresofueradePR = total.ToString();
                     a.EfileConfirmado = EfileConfirmado;
 
                     a.w2decontrybuyente = w2decontrybuyente;
@@ -417,10 +416,10 @@ namespace TributaTipo1
                         AportacionesSistemasgubernamentalesPensionesORretiro;
                     // Both the contributor's and the spouse's retirement contributions are added
                     // and passed in the spouse field, so the form receives their total there.
-                    doloresdepnascadespecial = c.tranformacadealong(AportacionesSistemasgubernamentalesPensionesORretiro7);
-                    doloresdepnascadespecial = 
-                        doloresdepnascadespecial + c.tranformacadealong(AportacionesSistemasgubernamentalesPensionesORretiro7C);
-                    a.AportacionesSistemasgubernamentalesPensionesORretiro7C = doloresdepnascadespecial.ToString();
+                    total = c.tranformacadealong(AportacionesSistemasgubernamentalesPensionesORretiro7);
+                    total = 
+                        total + c.tranformacadealong(AportacionesSistemasgubernamentalesPensionesORretiro7C);
+                    a.AportacionesSistemasgubernamentalesPensionesORretiro7C = total.ToString();
                     // Silent mode loads, recalculates and saves schedule A without showing it; the
                     // 1099 mortgage step runs only when l1099sola is set.
                     if (sylenteSy)

@@ -34,23 +34,23 @@ namespace TributaTipo1
                     // The counter turns one or more flags into a single true. With only
                     // Medicoa142017Cont feeding it, the effect is a plain copy, and the target
                     // property is left unset when the flag is false.
-                    int tarackytotal = 0;
+                    int cuantos = 0;
                     if (Medicoa142017Cont == true)
                     {
-                        tarackytotal += 1;
+                        cuantos += 1;
 
                     }
-                    if (tarackytotal > 0)
+                    if (cuantos > 0)
                     {
                         framemanjeocarga.Medicoa142017Cont = true;
                     }
-                    tarackytotal = 0;
+                    cuantos = 0;
                     if (Medicoa142017Yuge == true)
                     {
-                        tarackytotal += 1;
+                        cuantos += 1;
 
                     }
-                    if (tarackytotal > 0)
+                    if (cuantos > 0)
                     {
                         framemanjeocarga.Medicoa142017Yuge = true;
                     }
@@ -317,34 +317,34 @@ namespace TributaTipo1
                         Ingresoanco += herramientas.tranformacadealong(textBox41.Text);
                         marquitos.EXENCIONesvarias = Ingresoanco.ToString();
                         marquitos.estadopersonalfinalano = estadopersonalfinalano;
-                        int tarackytotal = 0;
+                        int cuantos = 0;
                         if (Medicoa142017Cont == true)
                         {
-                            tarackytotal += 1;
+                            cuantos += 1;
 
                         }
                         // Either the stored flag or checkBox279 marks the first taxpayer's medical
                         // condition; the counter makes that an OR of the two.
                         if (checkBox279.Checked)
                         {
-                            tarackytotal += 1;
+                            cuantos += 1;
                         }
-                        if (tarackytotal > 0)
+                        if (cuantos > 0)
                         {
                             marquitos.Medicoa142017Cont = true;
                         }
-                        tarackytotal = 0;
+                        cuantos = 0;
                         if (Medicoa142017Yuge == true)
                         {
-                            tarackytotal += 1;
+                            cuantos += 1;
 
                         }
                         if (checkBox280.Checked)
                         {
-                            tarackytotal += 1;
+                            cuantos += 1;
 
                         }
-                        if (tarackytotal > 0)
+                        if (cuantos > 0)
                         {
                             marquitos.Medicoa142017Yuge = true;
                         }
@@ -366,33 +366,33 @@ namespace TributaTipo1
                             marquitos.formalarga = true;
                             marquitos.Servidor = Servidor;
                             marquitos.soydiag = true;
-                            int tarackytotal = 0;
+                            int cuantos = 0;
                             if (Medicoa142017Cont == true)
                             {
-                                tarackytotal += 1;
+                                cuantos += 1;
 
                             }
                             if (checkBox279.Checked)
                             {
-                                tarackytotal += 1;
+                                cuantos += 1;
 
                             }
-                            if (tarackytotal > 0)
+                            if (cuantos > 0)
                             {
                                 marquitos.Medicoa142017Cont = true;
                             }
-                            tarackytotal = 0;
+                            cuantos = 0;
                             if (Medicoa142017Yuge == true)
                             {
-                                tarackytotal += 1;
+                                cuantos += 1;
 
                             }
                             if (checkBox280.Checked)
                             {
-                                tarackytotal += 1;
+                                cuantos += 1;
 
                             }
-                            if (tarackytotal > 0)
+                            if (cuantos > 0)
                             {
                                 marquitos.Medicoa142017Yuge = true;
                             }
@@ -747,20 +747,18 @@ namespace TributaTipo1
                     pasarelaH.Close();
                 }
 
-                Int64 salidaexpor = pasarelaH.ParaCoAnejoHIndividuoParteIIlínea12Contrib;
                 // Slot 22 of the credit arrays holds the line 12 amounts from schedule H: the
                 // taxpayer's in singresoscontryparaTrabajo, the spouse's in singresosconyuParacredit.
                 // The arrays must have at least 23 elements, or the catch will report an exception
                 // here.
                 singresoscontryparaTrabajo[22] = pasarelaH.ParaCoAnejoHIndividuoParteIIlínea12Contrib.ToString();
 
-                salidaexpor = pasarelaH.ParaCoAnejoHIndividuoParteIIlínea12Conyuge;
                 singresosconyuParacredit[22] = pasarelaH.ParaCoAnejoHIndividuoParteIIlínea12Conyuge.ToString();
 
             }
-            catch (Exception funtex)
+            catch (Exception ex)
             {
-                herramientas.trampa(1, funtex.Message);
+                herramientas.trampa(1, ex.Message);
             }
 
         }
@@ -882,10 +880,10 @@ namespace TributaTipo1
                 // group boxes are in nested Controls collections and stay as they were.
                 foreach (var control in this.Controls)
                 {
-                    TextBox doctor = control as TextBox;
-                    if (doctor != null)
+                    TextBox caja = control as TextBox;
+                    if (caja != null)
                     {
-                        doctor.ReadOnly = false;
+                        caja.ReadOnly = false;
                     }
                 }
             }
@@ -1145,9 +1143,9 @@ namespace TributaTipo1
                     informartiva4806A.Close();
                 }
             }
-            catch (Exception onemilaexcep)
+            catch (Exception ex)
             {
-                herramientas.trampa(1, onemilaexcep.Message);
+                herramientas.trampa(1, ex.Message);
             }
         }
         public void informativaB(bool esenasy)
@@ -1182,9 +1180,9 @@ namespace TributaTipo1
                     informartiva4806B.Close();
                 }
             }
-            catch (Exception onemilaexcep)
+            catch (Exception ex)
             {
-                herramientas.trampa(1, onemilaexcep.Message);
+                herramientas.trampa(1, ex.Message);
             }
         }
         /// <summary>
@@ -1195,38 +1193,38 @@ namespace TributaTipo1
         {
             try
             {
-                automlib.Form4806Sp informartiva4806B = new automlib.Form4806Sp();
-                informartiva4806B.datasalidasyactivado = datasalidasyactivado;
-                informartiva4806B.Registradotrue = Registradotrue;
+                automlib.Form4806Sp informativa4806Sp = new automlib.Form4806Sp();
+                informativa4806Sp.datasalidasyactivado = datasalidasyactivado;
+                informativa4806Sp.Registradotrue = Registradotrue;
                
                 if (apagarredonlyencomprobantes == false)
                 {
 
-                    informartiva4806B.EfileConfirmado = EfileConfirmado;
+                    informativa4806Sp.EfileConfirmado = EfileConfirmado;
                 }
-                informartiva4806B.Servidor = Servidor;
-                informartiva4806B.Clientid = Clientid;
-                informartiva4806B.Ano = Ano;
-                informartiva4806B.Heading = Heading;
-                informartiva4806B.estadopersonalfinalano = estadopersonalfinalano;
+                informativa4806Sp.Servidor = Servidor;
+                informativa4806Sp.Clientid = Clientid;
+                informativa4806Sp.Ano = Ano;
+                informativa4806Sp.Heading = Heading;
+                informativa4806Sp.estadopersonalfinalano = estadopersonalfinalano;
                 if (esenasy == true)
                 {
-                    informartiva4806B.ShowDialog(this);
-                    hay480b = informartiva4806B.hay480b;
-                    UsaFIniciob = informartiva4806B.UsaFInicio;
+                    informativa4806Sp.ShowDialog(this);
+                    hay480b = informativa4806Sp.hay480b;
+                    UsaFIniciob = informativa4806Sp.UsaFInicio;
                 }
                 else
                 {
-                    informartiva4806B.carga();
-                    informartiva4806B.sumaparaexpo();
-                    UsaFIniciob = informartiva4806B.UsaFInicio;
-                    hay480b = informartiva4806B.hay480b;
-                    informartiva4806B.Close();
+                    informativa4806Sp.carga();
+                    informativa4806Sp.sumaparaexpo();
+                    UsaFIniciob = informativa4806Sp.UsaFInicio;
+                    hay480b = informativa4806Sp.hay480b;
+                    informativa4806Sp.Close();
                 }
             }
-            catch (Exception onemilaexcep)
+            catch (Exception ex)
             {
-                herramientas.trampa(1, onemilaexcep.Message);
+                herramientas.trampa(1, ex.Message);
             }
         }
         #endregion

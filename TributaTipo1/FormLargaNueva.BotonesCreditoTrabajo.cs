@@ -112,8 +112,7 @@ namespace TributaTipo1
 				anejoQ.ShowDialog(this);
 				// The schedule's total is shown with eight as the format width, and its second
 				// amount is read straight from the schedule's box.
-				long num = anejoQ.salidaparlarga1;
-				textBox27.Text = c.FormatNumeroComayCent(num.ToString(), 8);
+				textBox27.Text = c.FormatNumeroComayCent(anejoQ.salidaparlarga1.ToString(), 8);
 				textBox28.Text = c.FormatNumeroComayCent(anejoQ.textBox65.Text, 8);
 				anejoQ.Dispose();
 			}

@@ -75,7 +75,7 @@ namespace TributaTipo1
             {
                 // Any failure is routed to c.trampa with code 1 and the message, and the exception
                 // is not rethrown. The caller cannot tell whether the members above were updated.
-                c.trampa(1, ex.Message.ToString());
+                c.trampa(1, ex.Message);
             }
         }
 
@@ -116,7 +116,7 @@ namespace TributaTipo1
             }
             catch (Exception ex)
             {
-                c.trampa(1, ex.Message.ToString());
+                c.trampa(1, ex.Message);
             }
         }
         /// <summary>
@@ -152,7 +152,7 @@ namespace TributaTipo1
             }
             catch (Exception ex)
             {
-                c.trampa(1, ex.Message.ToString());
+                c.trampa(1, ex.Message);
             }
         }
 
@@ -757,7 +757,7 @@ namespace TributaTipo1
             {
                 // An exception in any branch stops the remaining branches. Boxes already changed
                 // keep their new state, and the error is only passed to c.trampa.
-                c.trampa(1, ex.Message.ToString());
+                c.trampa(1, ex.Message);
             }
         }
         private void checkBox16_CheckedChanged(object sender, EventArgs e)
@@ -869,29 +869,29 @@ namespace TributaTipo1
 
                 if (UsarCO == false)
                 {
-                    Form2668 dylsf = new Form2668();
-                    dylsf.Ano = Ano;
-                    dylsf.Heading = this.Heading;
-                    dylsf.Clientid = this.Clientid;
-                    dylsf.estadopersonalfinalano = this.Estadopersonalfinalano;
-                    dylsf.UsarCO = this.UsarCO;
-                    dylsf.datasalidasyactivado = this.datasalidasyactivado;
-                    dylsf.Servidor = this.Servidor;
-                    dylsf.EfileConfirmado = this.EfileConfirmado;
+                    Form2668 forma2668 = new Form2668();
+                    forma2668.Ano = Ano;
+                    forma2668.Heading = this.Heading;
+                    forma2668.Clientid = this.Clientid;
+                    forma2668.estadopersonalfinalano = this.Estadopersonalfinalano;
+                    forma2668.UsarCO = this.UsarCO;
+                    forma2668.datasalidasyactivado = this.datasalidasyactivado;
+                    forma2668.Servidor = this.Servidor;
+                    forma2668.EfileConfirmado = this.EfileConfirmado;
                     if (sylentetrue == true)
                     {
-                        dylsf.carga();
+                        forma2668.carga();
                         suma();
                     }
                     else
                     {
-                        dylsf.ShowDialog(this);
+                        forma2668.ShowDialog(this);
                         // After the dialog closes, checkBox30 is checked, which through
                         // cambiacambia clears checkBox8, 20, 21 and 22. The Top/Left assignments
                         // act on a form that is no longer shown.
                         checkBox30.Checked = true;
-                        dylsf.Top = 0;
-                        dylsf.Left = 0;
+                        forma2668.Top = 0;
+                        forma2668.Left = 0;
                     }
 
                     // Personal status "1" takes salida1a; every other status, including an empty
@@ -900,11 +900,11 @@ namespace TributaTipo1
                     {
                         if (estadopersonalfinalano == "1")
                         {
-                            textBox44.Text = c.FormatNumeroComayCent(dylsf.salida1a.ToString(), 8);
+                            textBox44.Text = c.FormatNumeroComayCent(forma2668.salida1a.ToString(), 8);
                         }
                         else
                         {
-                            textBox44.Text = c.FormatNumeroComayCent(dylsf.salida1.ToString(), 8);
+                            textBox44.Text = c.FormatNumeroComayCent(forma2668.salida1.ToString(), 8);
                         }
                     }
 
@@ -913,7 +913,7 @@ namespace TributaTipo1
                     // already been closed by the preparer.
                     if (sylentetrue == true)
                     {
-                        dylsf.Close();
+                        forma2668.Close();
                     }
 
                 }
@@ -987,7 +987,7 @@ namespace TributaTipo1
             }
             catch (Exception ex)
             {
-                c.trampa("13" + ex.Message.ToString());
+                c.trampa("13" + ex.Message);
             }
         }
         private void linkLabel22_LinkClicked(object sender, LinkLabelLinkClickedEventArgs e)

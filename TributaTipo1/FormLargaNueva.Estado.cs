@@ -47,7 +47,7 @@ namespace TributaTipo1
         automlib.Clasedata dt = new automlib.Clasedata();
         Efiledataextra efas;
         /// <summary>The routing-number check on leaving textBox83.</summary>
-        ClassRutaBancaria patcim = new ClassRutaBancaria();
+        ClassRutaBancaria rutaBancaria = new ClassRutaBancaria();
         #endregion
 
         #region banderas del proceso
