@@ -10,9 +10,9 @@ namespace TributaTipo1
         /// <summary>
         /// Runs after the user leaves a field: each block normally acts only when sender is that
         /// field, but the date, month, year and out-of-Puerto-Rico income blocks also run when
-        /// unosrnderdostodo is 2, so a value of 2 re-checks all of them whatever the sender.
+        /// modo is 2, so a value of 2 re-checks all of them whatever the sender.
         /// </summary>
-        private void salir(object sender, int unosrnderdostodo)
+        private void salir(object sender, int modo)
         {
             textBox281.Text = c.quitacaracteresEspeciales(textBox281.Text);
             textBox282.Text = c.quitacaracteresEspeciales(textBox282.Text);
@@ -46,22 +46,22 @@ namespace TributaTipo1
             // An empty textBox30 always empties textBox31, which anejoaautomatico later subtracts
             // as pensions.
             if (textBox30.Text == "") textBox31.Text = "";
-            if(sender==textBox60 || unosrnderdostodo==2)
+            if(sender==textBox60 || modo==2)
             {
                 textBox60.Text = c.quitaletras(textBox60.Text);
             }
-            if (sender == textBox61 || unosrnderdostodo == 2)
+            if (sender == textBox61 || modo == 2)
             {
                 // Month first, then day in textBox60, so the day is validated against the
                 // corrected month; the same pairing holds for textBox87 with textBox68.
                 textBox61.Text = fc.verifMes(textBox61.Text);
                 textBox60.Text = fc.verifDia(textBox60.Text,textBox61.Text);
             }
-            if (sender == textBox62 || unosrnderdostodo == 2)
+            if (sender == textBox62 || modo == 2)
             {
                 textBox62.Text = fc.verifAno(textBox62.Text,Ano);
             }
-            if (sender == textBox68 || unosrnderdostodo == 2)
+            if (sender == textBox68 || modo == 2)
             {
                 textBox68.Text = c.quitaletras(textBox68.Text);
             }
@@ -90,26 +90,26 @@ namespace TributaTipo1
                 textBox64.Text = c.quitaletras(textBox64.Text);
                 textBox64.Text = textBox64.Text.Replace(" ", "");
             }
-            if (sender == textBox87 || unosrnderdostodo == 2)
+            if (sender == textBox87 || modo == 2)
             {
                 textBox87.Text = fc.verifMes(textBox87.Text);
                 textBox68.Text = fc.verifDia(textBox68.Text, textBox87.Text);
             }
-            if (sender == textBox90 || unosrnderdostodo == 2)
+            if (sender == textBox90 || modo == 2)
             {
                 textBox90.Text = fc.verifAno(textBox90.Text , Ano);
             }
-            if (sender == textBox91 || unosrnderdostodo == 2)
+            if (sender == textBox91 || modo == 2)
             {
                 // These only ever check the boxes when the amount is above zero; an amount of zero
                 // or blank leaves the box as it was, never unchecking it.
                 if (c.tranformacadealong(textBox91.Text) > 0) checkBox39.Checked = true;
             }
-            if (sender == textBox92 || unosrnderdostodo == 2)
+            if (sender == textBox92 || modo == 2)
             {
                 if (c.tranformacadealong(textBox92.Text) > 0) checkBox40.Checked = true;
             }
-            if (sender == textBox94 || unosrnderdostodo == 2)
+            if (sender == textBox94 || modo == 2)
             {
                 // The month is normalised before the day is checked, because verifDia takes the
                 // month as its second argument; reversing the two calls would test the day against
@@ -117,7 +117,7 @@ namespace TributaTipo1
                 textBox94.Text = fc.verifMes(textBox94.Text);
                 textBox263.Text = fc.verifDia(textBox263.Text, textBox94.Text);
             }
-            if (sender == textBox95 || unosrnderdostodo == 2)
+            if (sender == textBox95 || modo == 2)
             {
                 // The year in textBox95 is checked against Ano plus one rather than Ano, unlike
                 // the other year fields; if Ano does not convert, tranformacadeainte's result
@@ -126,7 +126,7 @@ namespace TributaTipo1
                 anoSiguiente++;
                 textBox95.Text = fc.verifAno(textBox95.Text, anoSiguiente.ToString());
             }
-            if (sender == textBox268 || unosrnderdostodo == 2)
+            if (sender == textBox268 || modo == 2)
             {
                 textBox268.Text = fc.verifAno(textBox268.Text, Ano);
             }

@@ -1010,13 +1010,13 @@ namespace TributaTipo1
             }
             if (sevio == false)
             {
-                AnejoD1nuevo ffe = new AnejoD1nuevo();
-                ffe.UsarCO = this.UsarCO;
-                ffe.Ano = this.Ano;
-                ffe.EstadoPersonalfinalAno = estadopersonalfinalano;
-                ffe.Clientid = this.Clientid;
-                ffe.Servidor = this.Servidor;
-                ffe.ShowDialog(this.Owner);
+                AnejoD1nuevo anejoD1 = new AnejoD1nuevo();
+                anejoD1.UsarCO = this.UsarCO;
+                anejoD1.Ano = this.Ano;
+                anejoD1.EstadoPersonalfinalAno = estadopersonalfinalano;
+                anejoD1.Clientid = this.Clientid;
+                anejoD1.Servidor = this.Servidor;
+                anejoD1.ShowDialog(this.Owner);
                 anejoieautomatico(true);
             }
         }
