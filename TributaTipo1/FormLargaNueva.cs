@@ -1,19 +1,17 @@
 using System;
 using System.Windows.Forms;
-using System.Media;
-using Microsoft.Win32.SafeHandles;
 using automlib;
 
 namespace TributaTipo1
 {
     public partial class FormLargaNueva : System.Windows.Forms.Form
     {
-        public Int64 anualparaIcreditotrabajo7AnejoHc { get { return hk45testmah1x; } set { hk45testmah1x = value; } }
-        public Int64 anualparaIcreditotrabajo7AnejoHcy { get { return hk45testmah11; } set { hk45testmah11 = value; } }
-        public bool DesconjelaranejoBPorEmienda { get { return stidvd; } set { stidvd = value; } }
-        public bool apagarredonlyencomprobantes { get { return valffme320; } set { valffme320 = value; } }
-        public bool Medicoa142017Cont { get { return autocl79e; } set { autocl79e = value; } }
-        public bool Medicoa142017Yuge { get { return autocl79ee; } set { autocl79ee = value; } }
+        public Int64 anualparaIcreditotrabajo7AnejoHc { get { return _anualparaIcreditotrabajo7AnejoHc; } set { _anualparaIcreditotrabajo7AnejoHc = value; } }
+        public Int64 anualparaIcreditotrabajo7AnejoHcy { get { return _anualparaIcreditotrabajo7AnejoHcy; } set { _anualparaIcreditotrabajo7AnejoHcy = value; } }
+        public bool DesconjelaranejoBPorEmienda { get { return _DesconjelaranejoBPorEmienda; } set { _DesconjelaranejoBPorEmienda = value; } }
+        public bool apagarredonlyencomprobantes { get { return _apagarredonlyencomprobantes; } set { _apagarredonlyencomprobantes = value; } }
+        public bool Medicoa142017Cont { get { return _Medicoa142017Cont; } set { _Medicoa142017Cont = value; } }
+        public bool Medicoa142017Yuge { get { return _Medicoa142017Yuge; } set { _Medicoa142017Yuge = value; } }
 
         /// <summary>
         /// Runs once when the form opens. The order matters: the header is checked before carga()
@@ -92,11 +90,11 @@ namespace TributaTipo1
                     // changes the results that get loaded.
                     suma();
                     anejoieautomatico(true);
-                    anejjOO(false);
+                    anejoOautomatico(false);
                     suma();
                     anejoaautomatico(true);
                     suma();
-                    anejjOP(false);
+                    anejoPautomatico(false);
                     suma();
                     // Must follow the schedule steps so the seasonal unlock is not overridden by
                     // anything they set.
@@ -117,7 +115,7 @@ namespace TributaTipo1
                 }
                 // Schedule B3 is rebuilt here, so the value carga() loaded into this buffer is
                 // replaced.
-                ELbuferDElB3 = anejob3333(true);
+                ELbuferDElB3 = anejoB3automatico(true);
                 suma();
             }
             catch (System.Exception ce)
@@ -394,9 +392,9 @@ namespace TributaTipo1
                     AnejoNcomoprincipalUnosyIRA = russ[175];
                     ingresonetodelA2 = russ[176];
                     variabledebp3apararestab = russ[178];
-                    nuevamierrdaK = russ[179];
-                    nuevamierrdaL = russ[180];
-                    nuevamierrdaM = russ[181];
+                    DeducioneskAmbos = russ[179];
+                    DeducionesLAmbos = russ[180];
+                    DeducionesMAmbos = russ[181];
                     ingrescreditopensionadosInform = c.tranformacadealong(russ[182]);
                     ingrescreditopensionadosInformconyu = c.tranformacadealong(russ[183]);
                     if (russ[184] == "1") { hay480a = true; }
@@ -510,10 +508,10 @@ namespace TributaTipo1
                     // Fields like this one are filled from the record only while still empty, so
                     // values already supplied by another schedule take priority over the saved
                     // ones.
-                    if (igrsocoparaxxxx == "")
-                    { igrsocoparaxxxx = russ[316]; }
-                    if (igrsocoparaxxxxyuge == "")
-                    { igrsocoparaxxxxyuge = russ[317]; }
+                    if (ingresoCOparaAnejoX == "")
+                    { ingresoCOparaAnejoX = russ[316]; }
+                    if (ingresoCOparaAnejoXyuge == "")
+                    { ingresoCOparaAnejoXyuge = russ[317]; }
                     // These flags are read from the record only when they are currently false. A
                     // flag that is already true is never cleared here.
                     if (contribquierecoX == false)
@@ -678,12 +676,12 @@ namespace TributaTipo1
                     textBox87.Text = russ2[87];
                     // These schedule values are taken from the record only if carga() left them
                     // empty.
-                    if (nuevamierrdaK == "")
-                    { nuevamierrdaK = russ2[179]; }
-                    if (nuevamierrdaL == "")
-                    { nuevamierrdaL = russ2[180]; }
-                    if (nuevamierrdaM == "")
-                    { nuevamierrdaM = russ2[181]; }
+                    if (DeducioneskAmbos == "")
+                    { DeducioneskAmbos = russ2[179]; }
+                    if (DeducionesLAmbos == "")
+                    { DeducionesLAmbos = russ2[180]; }
+                    if (DeducionesMAmbos == "")
+                    { DeducionesMAmbos = russ2[181]; }
                     textBox290.Text = russ2[290];
                 }
                 // Returns true even when there is no record or an error was logged.

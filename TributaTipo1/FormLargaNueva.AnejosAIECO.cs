@@ -10,9 +10,9 @@ namespace TributaTipo1
         /// <summary>
         /// Runs after the user leaves a field: each block normally acts only when sender is that
         /// field, but the date, month, year and out-of-Puerto-Rico income blocks also run when
-        /// unosrnderdostodo is 2, so a value of 2 re-checks all of them whatever the sender.
+        /// modo is 2, so a value of 2 re-checks all of them whatever the sender.
         /// </summary>
-        private void salir(object sender, int unosrnderdostodo)
+        private void salir(object sender, int modo)
         {
             textBox281.Text = c.quitacaracteresEspeciales(textBox281.Text);
             textBox282.Text = c.quitacaracteresEspeciales(textBox282.Text);
@@ -36,8 +36,7 @@ namespace TributaTipo1
             if (sender == textBox83)
             {
 
-                string nujus1j2 = patcim.numeroruta(textBox83.Text);
-                textBox83.Text = nujus1j2;
+                textBox83.Text = rutaBancaria.numeroruta(textBox83.Text);
             }
             if (sender == textBox30)
             {
@@ -47,22 +46,22 @@ namespace TributaTipo1
             // An empty textBox30 always empties textBox31, which anejoaautomatico later subtracts
             // as pensions.
             if (textBox30.Text == "") textBox31.Text = "";
-            if(sender==textBox60 || unosrnderdostodo==2)
+            if(sender==textBox60 || modo==2)
             {
                 textBox60.Text = c.quitaletras(textBox60.Text);
             }
-            if (sender == textBox61 || unosrnderdostodo == 2)
+            if (sender == textBox61 || modo == 2)
             {
                 // Month first, then day in textBox60, so the day is validated against the
                 // corrected month; the same pairing holds for textBox87 with textBox68.
                 textBox61.Text = fc.verifMes(textBox61.Text);
                 textBox60.Text = fc.verifDia(textBox60.Text,textBox61.Text);
             }
-            if (sender == textBox62 || unosrnderdostodo == 2)
+            if (sender == textBox62 || modo == 2)
             {
                 textBox62.Text = fc.verifAno(textBox62.Text,Ano);
             }
-            if (sender == textBox68 || unosrnderdostodo == 2)
+            if (sender == textBox68 || modo == 2)
             {
                 textBox68.Text = c.quitaletras(textBox68.Text);
             }
@@ -91,26 +90,26 @@ namespace TributaTipo1
                 textBox64.Text = c.quitaletras(textBox64.Text);
                 textBox64.Text = textBox64.Text.Replace(" ", "");
             }
-            if (sender == textBox87 || unosrnderdostodo == 2)
+            if (sender == textBox87 || modo == 2)
             {
                 textBox87.Text = fc.verifMes(textBox87.Text);
                 textBox68.Text = fc.verifDia(textBox68.Text, textBox87.Text);
             }
-            if (sender == textBox90 || unosrnderdostodo == 2)
+            if (sender == textBox90 || modo == 2)
             {
                 textBox90.Text = fc.verifAno(textBox90.Text , Ano);
             }
-            if (sender == textBox91 || unosrnderdostodo == 2)
+            if (sender == textBox91 || modo == 2)
             {
                 // These only ever check the boxes when the amount is above zero; an amount of zero
                 // or blank leaves the box as it was, never unchecking it.
                 if (c.tranformacadealong(textBox91.Text) > 0) checkBox39.Checked = true;
             }
-            if (sender == textBox92 || unosrnderdostodo == 2)
+            if (sender == textBox92 || modo == 2)
             {
                 if (c.tranformacadealong(textBox92.Text) > 0) checkBox40.Checked = true;
             }
-            if (sender == textBox94 || unosrnderdostodo == 2)
+            if (sender == textBox94 || modo == 2)
             {
                 // The month is normalised before the day is checked, because verifDia takes the
                 // month as its second argument; reversing the two calls would test the day against
@@ -118,16 +117,16 @@ namespace TributaTipo1
                 textBox94.Text = fc.verifMes(textBox94.Text);
                 textBox263.Text = fc.verifDia(textBox263.Text, textBox94.Text);
             }
-            if (sender == textBox95 || unosrnderdostodo == 2)
+            if (sender == textBox95 || modo == 2)
             {
                 // The year in textBox95 is checked against Ano plus one rather than Ano, unlike
                 // the other year fields; if Ano does not convert, tranformacadeainte's result
                 // decides the bound.
-                int hhu = c.tranformacadeainte(Ano);
-                hhu++;
-                textBox95.Text = fc.verifAno(textBox95.Text, hhu.ToString());
+                int anoSiguiente = c.tranformacadeainte(Ano);
+                anoSiguiente++;
+                textBox95.Text = fc.verifAno(textBox95.Text, anoSiguiente.ToString());
             }
-            if (sender == textBox268 || unosrnderdostodo == 2)
+            if (sender == textBox268 || modo == 2)
             {
                 textBox268.Text = fc.verifAno(textBox268.Text, Ano);
             }
@@ -153,7 +152,7 @@ namespace TributaTipo1
                 anejoieautomatico(true);
                 suma();
                 suma();
-                anejjOP(false);
+                anejoPautomatico(false);
                 suma();
                 CREDITOPORTRABAJO(true);
                 // Set after CREDITOPORTRABAJO so later code can tell the work credit has been run
@@ -166,26 +165,26 @@ namespace TributaTipo1
 
         public int Cantidadmenoresde17Nde
         {
-            get { return carlingwerwerwer; }
-            set { carlingwerwerwer = value; }
+            get { return _Cantidadmenoresde17Nde; }
+            set { _Cantidadmenoresde17Nde = value; }
         }
 
         public int Cantidadmenoresde17NdeCompartido
         {
-            get { return carlingwerwerwerwf; }
-            set { carlingwerwerwerwf = value; }
+            get { return _Cantidadmenoresde17NdeCompartido; }
+            set { _Cantidadmenoresde17NdeCompartido = value; }
         }
 
         public int Cantidaddependientenocompatido
         {
-            get { return carlingwerwerwer1; }
-            set { carlingwerwerwer1 = value; }
+            get { return _Cantidaddependientenocompatido; }
+            set { _Cantidaddependientenocompatido = value; }
         }
 
         public int CantidaddedependienteCompartido
         {
-            get { return carlingwerwerwer2; }
-            set { carlingwerwerwer2 = value; }
+            get { return _CantidaddedependienteCompartido; }
+            set { _CantidaddedependienteCompartido = value; }
         }
 
         /// <summary>
@@ -311,8 +310,8 @@ namespace TributaTipo1
                     anejoieautomatico(false);
                     suma();
                     suma();
-                    anejjOP(false);
-                    anejjOO(false);
+                    anejoPautomatico(false);
+                    anejoOautomatico(false);
                     suma();
                     forme.parar();
                 }
@@ -323,8 +322,8 @@ namespace TributaTipo1
 
         public string limiteHypotecIEsinH
         {
-            get { return noscx2ts; }
-            set { noscx2ts = value; }
+            get { return _limiteHypotecIEsinH; }
+            set { _limiteHypotecIEsinH = value; }
         }
 
         /// <summary>
@@ -338,7 +337,7 @@ namespace TributaTipo1
                 // With UsarCO set, schedule A is skipped and textBox37 keeps its value.
                 if (!UsarCO)
                 {
-                    long doloresdepnascadespecial = 0;
+                    long total = 0;
                     var a = new fa();
                     a.datasalidasyactivado = datasalidasyactivado;
                     a.Registradotrue = Registradotrue;
@@ -364,49 +363,49 @@ namespace TributaTipo1
 
                     // Contributor income for schedule A is textBox32 less each income kind listed
                     // below. Example: 50000 in textBox32, 2000 rent and 1000 pensions gives 47000.
-                    doloresdepnascadespecial = c.tranformacadealong(textBox32.Text);
-                    doloresdepnascadespecial = doloresdepnascadespecial -
+                    total = c.tranformacadealong(textBox32.Text);
+                    total = total -
                                                c.tranformacadealong(textBox5.Text); //Gain(loss) from sale of property
-                    doloresdepnascadespecial = doloresdepnascadespecial -
+                    total = total -
                                                c.tranformacadealong(textBox9.Text); //interest of state 1099 interm
-                    doloresdepnascadespecial = doloresdepnascadespecial -
+                    total = total -
                                                c.tranformacadealong(textBox10.Text); //dividends of state 1099 dividend
-                    doloresdepnascadespecial = doloresdepnascadespecial -
+                    total = total -
                                                c.tranformacadealong(textBox12.Text); //dividends of state 1099 inter exempt
-                    doloresdepnascadespecial = doloresdepnascadespecial -
+                    total = total -
                                                c.tranformacadealong(textBox13.Text); //interest of state 1099 interm exempt
-                    doloresdepnascadespecial = doloresdepnascadespecial -
+                    total = total -
                                                c.tranformacadealong(textBox14.Text); //ganancia 1099 state
-                    doloresdepnascadespecial = doloresdepnascadespecial -
+                    total = total -
                                                c.tranformacadealong(textBox21.Text); //rent
-                    doloresdepnascadespecial = doloresdepnascadespecial -
+                    total = total -
                                                c.tranformacadealong(textBox22.Text); //regalias
-                    doloresdepnascadespecial = doloresdepnascadespecial -
+                    total = total -
                                                c.tranformacadealong(textBox27.Text); //ir.es
-                    doloresdepnascadespecial = doloresdepnascadespecial -
+                    total = total -
                                                c.tranformacadealong(textBox28.Text); //ir.es1
-                    doloresdepnascadespecial = doloresdepnascadespecial -
+                    total = total -
                                                c.tranformacadealong(textBox31.Text); //pensions
                     // IRA distributions are subtracted unless AnejoNcomoprincipalUnosyIRA is "1".
                     if (AnejoNcomoprincipalUnosyIRA != "1")
-                        doloresdepnascadespecial = doloresdepnascadespecial -
+                        total = total -
                                                    c.tranformacadealong(textBox290.Text); //IRA DISTROBUTIONS
 
-                    a.IngresobrutoajustadoContryb = doloresdepnascadespecial.ToString();
+                    a.IngresobrutoajustadoContryb = total.ToString();
                     // Spouse income is the salary text plus the federal salary amount, e.g.
                     // "30000" plus 5000 gives "35000".
-                    doloresdepnascadespecial =
+                    total =
                         c.tranformacadealong(IngresoSalariosConyuge); //sueldo y salari
-                    doloresdepnascadespecial = doloresdepnascadespecial + IngresoSalariosConyugeFED;
-                    a.IngresobrutoajustadoConyug = doloresdepnascadespecial.ToString();
+                    total = total + IngresoSalariosConyugeFED;
+                    a.IngresobrutoajustadoConyug = total.ToString();
                     a.limiteHypotecIEsinH = limiteHypotecIEsinH;
                     // Income from outside Puerto Rico is the two out-of-PR amounts added together,
                     // the same fields that set checkBox39 and checkBox40.
-                    doloresdepnascadespecial = c.tranformacadealong(textBox91.Text);
-                    doloresdepnascadespecial =
-                        doloresdepnascadespecial + c.tranformacadealong(textBox92.Text);
+                    total = c.tranformacadealong(textBox91.Text);
+                    total =
+                        total + c.tranformacadealong(textBox92.Text);
 
-                    a.IngresofueradePR = doloresdepnascadespecial.ToString();
+                    a.IngresofueradePR = total.ToString();
                     a.EfileConfirmado = EfileConfirmado;
 
                     a.w2decontrybuyente = w2decontrybuyente;
@@ -417,10 +416,10 @@ namespace TributaTipo1
                         AportacionesSistemasgubernamentalesPensionesORretiro;
                     // Both the contributor's and the spouse's retirement contributions are added
                     // and passed in the spouse field, so the form receives their total there.
-                    doloresdepnascadespecial = c.tranformacadealong(AportacionesSistemasgubernamentalesPensionesORretiro7);
-                    doloresdepnascadespecial = 
-                        doloresdepnascadespecial + c.tranformacadealong(AportacionesSistemasgubernamentalesPensionesORretiro7C);
-                    a.AportacionesSistemasgubernamentalesPensionesORretiro7C = doloresdepnascadespecial.ToString();
+                    total = c.tranformacadealong(AportacionesSistemasgubernamentalesPensionesORretiro7);
+                    total = 
+                        total + c.tranformacadealong(AportacionesSistemasgubernamentalesPensionesORretiro7C);
+                    a.AportacionesSistemasgubernamentalesPensionesORretiro7C = total.ToString();
                     // Silent mode loads, recalculates and saves schedule A without showing it; the
                     // 1099 mortgage step runs only when l1099sola is set.
                     if (sylenteSy)
@@ -458,199 +457,199 @@ namespace TributaTipo1
 
         public string CanIEparachekearajustegradualtotexensionbContry
         {
-            get { return pxxxlo1; }
-            set { pxxxlo1 = value; }
+            get { return _CanIEparachekearajustegradualtotexensionbContry; }
+            set { _CanIEparachekearajustegradualtotexensionbContry = value; }
         }
 
         public string CanIEparachekearajustegradualtotexensionbConyu
         {
-            get { return pxxxlo2; }
-            set { pxxxlo2 = value; }
+            get { return _CanIEparachekearajustegradualtotexensionbConyu; }
+            set { _CanIEparachekearajustegradualtotexensionbConyu = value; }
         }
 
         public string totalcontribbasicaaltIEcontry
         {
-            get { return pxxexlo2c; }
-            set { pxxexlo2c = value; }
+            get { return _totalcontribbasicaaltIEcontry; }
+            set { _totalcontribbasicaaltIEcontry = value; }
         }
 
         public string totalcontribbasicaaltIEconyu
         {
-            get { return pito; }
-            set { pito = value; }
+            get { return _totalcontribbasicaaltIEconyu; }
+            set { _totalcontribbasicaaltIEconyu = value; }
         }
 
         public string totalIEparte3Alinea1IE
         {
-            get { return pito1; }
-            set { pito1 = value; }
+            get { return _totalIEparte3Alinea1IE; }
+            set { _totalIEparte3Alinea1IE = value; }
         }
 
         public string totalIEparte3Alinea1IEContry
         {
-            get { return pito2; }
-            set { pito2 = value; }
+            get { return _totalIEparte3Alinea1IEContry; }
+            set { _totalIEparte3Alinea1IEContry = value; }
         }
 
         public string totalIEparte3Alinea1IEConyu
         {
-            get { return pito3; }
-            set { pito3 = value; }
+            get { return _totalIEparte3Alinea1IEConyu; }
+            set { _totalIEparte3Alinea1IEConyu = value; }
         }
 
         public long IEingresospensionadosbajos
         {
-            get { return sashagray; }
-            set { sashagray = value; }
+            get { return _IEingresospensionadosbajos; }
+            set { _IEingresospensionadosbajos = value; }
         }
 
         public long IEingresospensionadosbajos2
         {
-            get { return sashagray2; }
-            set { sashagray2 = value; }
+            get { return _IEingresospensionadosbajos2; }
+            set { _IEingresospensionadosbajos2 = value; }
         }
 
         public long IEingresospensionadosbajos3
         {
-            get { return sashagray3; }
-            set { sashagray3 = value; }
+            get { return _IEingresospensionadosbajos3; }
+            set { _IEingresospensionadosbajos3 = value; }
         }
 
         public bool AbiertoInicio
         {
-            get { return dfgfkkk; }
-            set { dfgfkkk = value; }
+            get { return _AbiertoInicio; }
+            set { _AbiertoInicio = value; }
         }
 
         public long totalIESSA1099
         {
-            get { return tot0fmgtlccx; }
-            set { tot0fmgtlccx = value; }
+            get { return _totalIESSA1099; }
+            set { _totalIESSA1099 = value; }
         }
 
         public long totalIESSA1099C
         {
-            get { return tot0fmgtlccxx; }
-            set { tot0fmgtlccxx = value; }
+            get { return _totalIESSA1099C; }
+            set { _totalIESSA1099C = value; }
         }
 
         public double extrade40porjobenesleyW2
         {
-            get { return tot0fmgtlccxx1; }
-            set { tot0fmgtlccxx1 = value; }
+            get { return _extrade40porjobenesleyW2; }
+            set { _extrade40porjobenesleyW2 = value; }
         }
 
         public long extrade40porjobenesleyK
         {
-            get { return tot0fmgtlccxx1k; }
-            set { tot0fmgtlccxx1k = value; }
+            get { return _extrade40porjobenesleyK; }
+            set { _extrade40porjobenesleyK = value; }
         }
 
         public long extrade40porjobenesleyL
         {
-            get { return tot0fmgtlccxx1l; }
-            set { tot0fmgtlccxx1l = value; }
+            get { return _extrade40porjobenesleyL; }
+            set { _extrade40porjobenesleyL = value; }
         }
 
         public long extrade40porjobenesleyM
         {
-            get { return tot0fmgtlccxx1m; }
-            set { tot0fmgtlccxx1m = value; }
+            get { return _extrade40porjobenesleyM; }
+            set { _extrade40porjobenesleyM = value; }
         }
 
         public long extrade40porjobenesleyN
         {
-            get { return tot0fmgtlccxx1n; }
-            set { tot0fmgtlccxx1n = value; }
+            get { return _extrade40porjobenesleyN; }
+            set { _extrade40porjobenesleyN = value; }
         }
 
         public long extrade40porjobenesleyJ
         {
-            get { return tot0fmgtlccxx1kj; }
-            set { tot0fmgtlccxx1kj = value; }
+            get { return _extrade40porjobenesleyJ; }
+            set { _extrade40porjobenesleyJ = value; }
         }
 
         public long extrade40porjobenesleyJC
         {
-            get { return tot0fmgtlccxx11kj; }
-            set { tot0fmgtlccxx11kj = value; }
+            get { return _extrade40porjobenesleyJC; }
+            set { _extrade40porjobenesleyJC = value; }
         }
 
         public double extrade40porjobenesleyW2C
         {
-            get { return tot0fmgtlccxx11; }
-            set { tot0fmgtlccxx11 = value; }
+            get { return _extrade40porjobenesleyW2C; }
+            set { _extrade40porjobenesleyW2C = value; }
         }
 
         public long extrade40porjobenesleyKC
         {
-            get { return tot0fmgtlccxx11k; }
-            set { tot0fmgtlccxx11k = value; }
+            get { return _extrade40porjobenesleyKC; }
+            set { _extrade40porjobenesleyKC = value; }
         }
 
         public long extrade40porjobenesleyLC
         {
-            get { return tot0fmgtlccxx11l; }
-            set { tot0fmgtlccxx11l = value; }
+            get { return _extrade40porjobenesleyLC; }
+            set { _extrade40porjobenesleyLC = value; }
         }
 
         public long extrade40porjobenesleyMC
         {
-            get { return tot0fmgtlccxx11m; }
-            set { tot0fmgtlccxx11m = value; }
+            get { return _extrade40porjobenesleyMC; }
+            set { _extrade40porjobenesleyMC = value; }
         }
 
         public long extrade40porjobenesleyNC
         {
-            get { return tot0fmgtlccxx11n; }
-            set { tot0fmgtlccxx11n = value; }
+            get { return _extrade40porjobenesleyNC; }
+            set { _extrade40porjobenesleyNC = value; }
         }
 
         public long ingresosumarrcreditotrab
         {
-            get { return itsikitcahkk; }
-            set { itsikitcahkk = value; }
+            get { return _ingresosumarrcreditotrab; }
+            set { _ingresosumarrcreditotrab = value; }
         }
 
         public long ingresosumarrcreditotrabc
         {
-            get { return itsikitcahkkf; }
-            set { itsikitcahkkf = value; }
+            get { return _ingresosumarrcreditotrabc; }
+            set { _ingresosumarrcreditotrabc = value; }
         }
         public long ingresosumarrcreditotrabsinrebolsos
         {
-            get { return itsikitcahkkf226; }
-            set { itsikitcahkkf226 = value; }
+            get { return _ingresosumarrcreditotrabsinrebolsos; }
+            set { _ingresosumarrcreditotrabsinrebolsos = value; }
         }
 
         public long ingresosumarrcreditotrabsinrebolsosc
         {
-            get { return itsikitcahkkf226s; }
-            set { itsikitcahkkf226s = value; }
+            get { return _ingresosumarrcreditotrabsinrebolsosc; }
+            set { _ingresosumarrcreditotrabsinrebolsosc = value; }
         }
 
         public long ingresodenegosiosyexentosparacredtrab
         {
-            get { return itsikitcahkkfusp; }
-            set { itsikitcahkkfusp = value; }
+            get { return _ingresodenegosiosyexentosparacredtrab; }
+            set { _ingresodenegosiosyexentosparacredtrab = value; }
         }
 
         public long ingresodenegosiosyexentosparacredtrabc
         {
-            get { return itsikitcahkkfuspc; }
-            set { itsikitcahkkfuspc = value; }
+            get { return _ingresodenegosiosyexentosparacredtrabc; }
+            set { _ingresodenegosiosyexentosparacredtrabc = value; }
         }
 
         public long calculadoralineaporcientodescuento
         {
-            get { return tot0fmgtlccxx1defiori; }
-            set { tot0fmgtlccxx1defiori = value; }
+            get { return _calculadoralineaporcientodescuento; }
+            set { _calculadoralineaporcientodescuento = value; }
         }
 
         public long calculadoralineaporcientodescuentoC
         {
-            get { return tot0fmgtlccxx1deac; }
-            set { tot0fmgtlccxx1deac = value; }
+            get { return _calculadoralineaporcientodescuentoC; }
+            set { _calculadoralineaporcientodescuentoC = value; }
         }
 
         /// <summary>
@@ -794,37 +793,37 @@ namespace TributaTipo1
 
         public long COContribucretenidosal
         {
-            get { return ingrdfdgdgdesocfx; }
-            set { ingrdfdgdgdesocfx = value; }
+            get { return _COContribucretenidosal; }
+            set { _COContribucretenidosal = value; }
         }
 
         public string CoIngresoBrutoajust
         {
-            get { return ingrdfdgdgdesocf; }
-            set { ingrdfdgdgdesocf = value; }
+            get { return _CoIngresoBrutoajust; }
+            set { _CoIngresoBrutoajust = value; }
         }
 
         public string CoIngresoBrutoajustConyu
         {
-            get { return ingrdfdgdgdesocf1; }
-            set { ingrdfdgdgdesocf1 = value; }
+            get { return _CoIngresoBrutoajustConyu; }
+            set { _CoIngresoBrutoajustConyu = value; }
         }
 
         public string ContriDeterminadaInd
         {
             get
             {
-                return pueblo;
+                return _ContriDeterminadaInd;
             }
             set
             {
-                pueblo = value;
+                _ContriDeterminadaInd = value;
             }
         }
         public string ContriDeterminadaIndconyu
         {
-            get { return pueblo1; }
-            set { pueblo1 = value; }
+            get { return _ContriDeterminadaIndconyu; }
+            set { _ContriDeterminadaIndconyu = value; }
         }
         public string PENSIONES
         {
@@ -958,9 +957,9 @@ namespace TributaTipo1
                     // These are read in both modes, including after this form has been closed in
                     // the visible case.
                     IngresoexentoJobenesfedco = esp_AnejoCO.textBox120.Text;
-                    nuevamierrdaM = esp_AnejoCO.nuevamierrdaM;
-                    nuevamierrdaL = esp_AnejoCO.nuevamierrdaL;
-                    nuevamierrdaK = esp_AnejoCO.nuevamierrdaK;
+                    DeducionesMAmbos = esp_AnejoCO.DeducionesMAmbos;
+                    DeducionesLAmbos = esp_AnejoCO.DeducionesLAmbos;
+                    DeducioneskAmbos = esp_AnejoCO.DeducioneskAmbos;
                     if (sylentetrue)
                     {
                         esp_AnejoCO.Close();

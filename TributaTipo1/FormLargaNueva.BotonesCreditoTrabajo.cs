@@ -65,7 +65,7 @@ namespace TributaTipo1
 				informativa487c(esenasy: true);
 				if (inf487creoHAnual)
 				{
-					anejoHHHH(sylentetru: false);
+					anejoHautomatico(sylentetru: false);
 				}
 				suma();
 				AnejoBautomat(silentetrue: false);
@@ -74,7 +74,7 @@ namespace TributaTipo1
 				suma();
 				if (nesesitaDDDD)
 				{
-					anejoDd("");
+					anejoDllamar("");
 				}
 				if (nesesitaf)
 				{
@@ -112,8 +112,7 @@ namespace TributaTipo1
 				anejoQ.ShowDialog(this);
 				// The schedule's total is shown with eight as the format width, and its second
 				// amount is read straight from the schedule's box.
-				long num = anejoQ.salidaparlarga1;
-				textBox27.Text = c.FormatNumeroComayCent(num.ToString(), 8);
+				textBox27.Text = c.FormatNumeroComayCent(anejoQ.salidaparlarga1.ToString(), 8);
 				textBox28.Text = c.FormatNumeroComayCent(anejoQ.textBox65.Text, 8);
 				anejoQ.Dispose();
 			}
@@ -216,7 +215,7 @@ namespace TributaTipo1
 				form.ShowDialog(MdiParent);
 				if (!UsarCO)
 				{
-					anejjOO(sylentetrue: true);
+					anejoOautomatico(sylentetrue: true);
 				}
 				AnejoBautomat(silentetrue: false);
 				suma();
@@ -252,8 +251,8 @@ namespace TributaTipo1
 				anejoieautomatico(sylentetrue: false);
 				suma();
 				suma();
-				anejjOP(sylentetrue: false);
-				anejjOO(sylentetrue: false);
+				anejoPautomatico(sylentetrue: false);
+				anejoOautomatico(sylentetrue: false);
 				suma();
 			}
 			else if (!SOysilente)
@@ -601,7 +600,7 @@ namespace TributaTipo1
 		{
 			if (estadopersonalfinalano != "")
 			{
-				anejojjjj(silentetrue: false);
+				anejoJautomatico(silentetrue: false);
 				FormFavorEsperer formFavorEsperer = new FormFavorEsperer();
 				formFavorEsperer.MdiParent = MdiParent;
 				formFavorEsperer.Show();
@@ -611,8 +610,8 @@ namespace TributaTipo1
 				anejoieautomatico(sylentetrue: true);
 				suma();
 				suma();
-				anejjOP(sylentetrue: false);
-				anejjOO(sylentetrue: false);
+				anejoPautomatico(sylentetrue: false);
+				anejoOautomatico(sylentetrue: false);
 				suma();
 				// The wait form is stopped only after every recomputation finishes; an exception
 				// above would leave it shown.
@@ -639,27 +638,27 @@ namespace TributaTipo1
 			}
 		}
 
-		public string igrsocoparaxxxx
+		public string ingresoCOparaAnejoX
 		{
 			get
 			{
-				return valtpsta;
+				return _ingresoCOparaAnejoX;
 			}
 			set
 			{
-				valtpsta = value;
+				_ingresoCOparaAnejoX = value;
 			}
 		}
 
-		public string igrsocoparaxxxxyuge
+		public string ingresoCOparaAnejoXyuge
 		{
 			get
 			{
-				return valtpsth;
+				return _ingresoCOparaAnejoXyuge;
 			}
 			set
 			{
-				valtpsth = value;
+				_ingresoCOparaAnejoXyuge = value;
 			}
 		}
 
@@ -711,8 +710,8 @@ namespace TributaTipo1
 				anejoX.CanIEparachekearajustegradualtotexensionbConyu = c.tranformacadealong(CanIEparachekearajustegradualtotexensionbConyu);
 				anejoX.formalarga = true;
 				anejoX.soydiag = true;
-				anejoX.igrsocoparaxxxx = igrsocoparaxxxx;
-				anejoX.igrsocoparaxxxxyuge = igrsocoparaxxxxyuge;
+				anejoX.ingresoCOparaAnejoX = ingresoCOparaAnejoX;
+				anejoX.ingresoCOparaAnejoXyuge = ingresoCOparaAnejoXyuge;
 				anejoX.Servidor = Servidor;
 				anejoX.linea2 = num;
 				anejoX.ShowDialog(this);
@@ -751,7 +750,7 @@ namespace TributaTipo1
 			{
 				if (estadopersonalfinalano != "")
 				{
-					ELbuferDElB2 = anejoB222(sylentetru: false);
+					ELbuferDElB2 = anejoB2automatico(sylentetru: false);
 					suma();
 				}
 				else
@@ -761,7 +760,7 @@ namespace TributaTipo1
 			}
 		}
 
-		private string anejoB222(bool sylentetru)
+		private string anejoB2automatico(bool sylentetru)
 		{
 			try
 			{
@@ -811,11 +810,11 @@ namespace TributaTipo1
 		{
 			get
 			{
-				return conyugem;
+				return _PensionesExentasIE;
 			}
 			set
 			{
-				conyugem = value;
+				_PensionesExentasIE = value;
 			}
 		}
 
@@ -823,11 +822,11 @@ namespace TributaTipo1
 		{
 			get
 			{
-				return conyugemp;
+				return _PensionesExentasIECony;
 			}
 			set
 			{
-				conyugemp = value;
+				_PensionesExentasIECony = value;
 			}
 		}
 
@@ -835,11 +834,11 @@ namespace TributaTipo1
 		{
 			get
 			{
-				return conyugemps;
+				return _ingreexejobenes;
 			}
 			set
 			{
-				conyugemps = value;
+				_ingreexejobenes = value;
 			}
 		}
 
@@ -847,11 +846,11 @@ namespace TributaTipo1
 		{
 			get
 			{
-				return conyugempp;
+				return _ingreexejobenesc;
 			}
 			set
 			{
-				conyugempp = value;
+				_ingreexejobenesc = value;
 			}
 		}
 
@@ -1046,10 +1045,10 @@ namespace TributaTipo1
 
 		private void linkLabel33_LinkClicked(object sender, LinkLabelLinkClickedEventArgs e)
 		{
-			ELbuferDElB3 = anejob3333(silentetrue: false);
+			ELbuferDElB3 = anejoB3automatico(silentetrue: false);
 		}
 
-		private string anejob3333(bool silentetrue)
+		private string anejoB3automatico(bool silentetrue)
 		{
 			try
 			{
@@ -1170,7 +1169,7 @@ namespace TributaTipo1
 		private void linkLabel35_LinkClicked(object sender, LinkLabelLinkClickedEventArgs e)
 		{
 			anejoMcontrol(silentetrue: true);
-			anejoKKKK(silentetrue: true);
+			anejoKcontrol(silentetrue: true);
 			prosesaw2controlremotp(silentetrue: false);
 			usaradependientes(syletetru: true);
 			anejoieautomatico(sylentetrue: true);
