@@ -265,7 +265,7 @@ namespace Garmebex
         /// number (offset 11) and anejo (offset 13) all equal the arguments. Returns true only when
         /// ScheduleE1 was written; any exception is logged and thrown on to the caller.
         /// </summary>
-        protected internal bool e1e1e1(XmlWriter wlm, string contribullente, string numeroderecordenjklm, string anejoqueletocajklm, string clienteid)
+        protected internal bool e1e1e1(XmlWriter wlm, string contribullente, string numeroderecord, string anejoqueletoca, string clienteid)
         {
             try
             {
@@ -300,8 +300,8 @@ namespace Garmebex
 
                             int vCodicionintanejoE = 0;
                             if (contribullente == vFormula[i1 + 12]) { vCodicionintanejoE++; }
-                            if (numeroderecordenjklm == vFormula[i1 + 11]) { vCodicionintanejoE++; }
-                            if (anejoqueletocajklm == vFormula[i1 + 13]) { vCodicionintanejoE++; }
+                            if (numeroderecord == vFormula[i1 + 11]) { vCodicionintanejoE++; }
+                            if (anejoqueletoca == vFormula[i1 + 13]) { vCodicionintanejoE++; }
                             if (vCodicionintanejoE == 3)
                             {
                                 TA[1] = TA[1] + c.tranformacadealong(vFormula[i1 + 4]);
@@ -327,8 +327,8 @@ namespace Garmebex
 
                             int vCodicionintanejoE = 0;
                             if (contribullente == vFormula4[i1 + 12]) { vCodicionintanejoE++; }
-                            if (numeroderecordenjklm == vFormula4[i1 + 11]) { vCodicionintanejoE++; }
-                            if (anejoqueletocajklm == vFormula4[i1 + 13]) { vCodicionintanejoE++; }
+                            if (numeroderecord == vFormula4[i1 + 11]) { vCodicionintanejoE++; }
+                            if (anejoqueletoca == vFormula4[i1 + 13]) { vCodicionintanejoE++; }
                             if (vCodicionintanejoE == 3)
                             {
                                 TA[2] = TA[2] + c.tranformacadealong(vFormula4[i1 + 4]);
@@ -352,8 +352,8 @@ namespace Garmebex
 
                             int vCodicionintanejoE = 0;
                             if (contribullente == vFormula6[i1 + 12]) { vCodicionintanejoE++; }
-                            if (numeroderecordenjklm == vFormula6[i1 + 11]) { vCodicionintanejoE++; }
-                            if (anejoqueletocajklm == vFormula6[i1 + 13]) { vCodicionintanejoE++; }
+                            if (numeroderecord == vFormula6[i1 + 11]) { vCodicionintanejoE++; }
+                            if (anejoqueletoca == vFormula6[i1 + 13]) { vCodicionintanejoE++; }
                             if (vCodicionintanejoE == 3)
                             {
                                 TA[3] = TA[3] + c.tranformacadealong(vFormula6[i1 + 4]);
@@ -417,7 +417,7 @@ namespace Garmebex
         /// (anejo), offset 6 goes to Column4 and offset 8 goes to Column6. Returns true only when
         /// ScheduleE was written; any exception is logged and thrown on to the caller.
         /// </summary>
-        protected internal bool eee(XmlWriter wlm, string contribullente, string numeroderecordenjklm, string anejoqueletocajklm, string clienteid, string secuensia)
+        protected internal bool eee(XmlWriter wlm, string contribullente, string numeroderecord, string anejoqueletoca, string clienteid, string secuensia)
         {
 
             try
@@ -453,8 +453,8 @@ namespace Garmebex
 
                             int vCodicionintanejoE = 0;
                             if (contribullente == vFormula[i1 + 12]) { vCodicionintanejoE++; }
-                            if (numeroderecordenjklm == vFormula[i1 + 11]) { vCodicionintanejoE++; }
-                            if (anejoqueletocajklm == vFormula[i1 + 13]) { vCodicionintanejoE++; }
+                            if (numeroderecord == vFormula[i1 + 11]) { vCodicionintanejoE++; }
+                            if (anejoqueletoca == vFormula[i1 + 13]) { vCodicionintanejoE++; }
                             if (vCodicionintanejoE == 3)
                             {
                                 TA[1] = TA[1] + c.tranformacadealong(vFormula[i1 + 6]);
@@ -473,8 +473,8 @@ namespace Garmebex
 
                             int vCodicionintanejoE = 0;
                             if (contribullente == vFormula4[i1 + 12]) { vCodicionintanejoE++; }
-                            if (numeroderecordenjklm == vFormula4[i1 + 11]) { vCodicionintanejoE++; }
-                            if (anejoqueletocajklm == vFormula4[i1 + 13]) { vCodicionintanejoE++; }
+                            if (numeroderecord == vFormula4[i1 + 11]) { vCodicionintanejoE++; }
+                            if (anejoqueletoca == vFormula4[i1 + 13]) { vCodicionintanejoE++; }
                             if (vCodicionintanejoE == 3)
                             {
                                 TA[2] = TA[2] + c.tranformacadealong(vFormula4[i1 + 6]);
@@ -492,8 +492,8 @@ namespace Garmebex
 
                             int vCodicionintanejoE = 0;
                             if (contribullente == vFormula6[i1 + 12]) { vCodicionintanejoE++; }
-                            if (numeroderecordenjklm == vFormula6[i1 + 11]) { vCodicionintanejoE++; }
-                            if (anejoqueletocajklm == vFormula6[i1 + 13]) { vCodicionintanejoE++; }
+                            if (numeroderecord == vFormula6[i1 + 11]) { vCodicionintanejoE++; }
+                            if (anejoqueletoca == vFormula6[i1 + 13]) { vCodicionintanejoE++; }
                             if (vCodicionintanejoE == 3)
                             {
                                 TA[3] = TA[3] + c.tranformacadealong(vFormula6[i1 + 6]);
@@ -513,8 +513,8 @@ namespace Garmebex
 
                             int vCodicionintanejoE = 0;
                             if (contribullente == vFormula8[i1 + 12]) { vCodicionintanejoE++; }
-                            if (numeroderecordenjklm == vFormula8[i1 + 11]) { vCodicionintanejoE++; }
-                            if (anejoqueletocajklm == vFormula8[i1 + 13]) { vCodicionintanejoE++; }
+                            if (numeroderecord == vFormula8[i1 + 11]) { vCodicionintanejoE++; }
+                            if (anejoqueletoca == vFormula8[i1 + 13]) { vCodicionintanejoE++; }
                             if (vCodicionintanejoE == 3)
                             {
                                 TA[4] = TA[4] + c.tranformacadealong(vFormula8[i1 + 6]);
@@ -536,8 +536,8 @@ namespace Garmebex
 
                             int vCodicionintanejoE = 0;
                             if (contribullente == vFormula10[i1 + 12]) { vCodicionintanejoE++; }
-                            if (numeroderecordenjklm == vFormula10[i1 + 11]) { vCodicionintanejoE++; }
-                            if (anejoqueletocajklm == vFormula10[i1 + 13]) { vCodicionintanejoE++; }
+                            if (numeroderecord == vFormula10[i1 + 11]) { vCodicionintanejoE++; }
+                            if (anejoqueletoca == vFormula10[i1 + 13]) { vCodicionintanejoE++; }
                             if (vCodicionintanejoE == 3)
                             {
                                 TA[5] = TA[5] + c.tranformacadealong(vFormula10[i1 + 6]);
@@ -565,8 +565,8 @@ namespace Garmebex
                             // feeds E_VehicleLeaseNumber, so a DSP in this array needs only five
                             // entries after it.
                             if (contribullente == vFormula12[i1 + 3]) { vCodicionintanejoE++; }
-                            if (numeroderecordenjklm == vFormula12[i1 + 4]) { vCodicionintanejoE++; }
-                            if (anejoqueletocajklm == vFormula12[i1 + 5]) { vCodicionintanejoE++; }
+                            if (numeroderecord == vFormula12[i1 + 4]) { vCodicionintanejoE++; }
+                            if (anejoqueletoca == vFormula12[i1 + 5]) { vCodicionintanejoE++; }
                             if (vCodicionintanejoE == 3)
                             {
                                 TA1[6] = TA1[6] + c.tranformacadealong(vFormula12[i1 + 1]);
@@ -669,7 +669,7 @@ namespace Garmebex
         /// records, less the assets whose type is two characters or fewer (their Detail has no
         /// amounts).
         /// </summary>
-        protected internal void statement17(XmlWriter wlm, string contribullente, string numeroderecordenjklm, string anejoqueletocajklm, string clienteid, string Anoa)
+        protected internal void statement17(XmlWriter wlm, string contribullente, string numeroderecord, string anejoqueletoca, string clienteid, string Anoa)
         {
 
             try
@@ -706,8 +706,8 @@ namespace Garmebex
 
                             int vCodicionintanejoE = 0;
                             if (contribullente == vFormula[i1 + 12]) { vCodicionintanejoE++; }
-                            if (numeroderecordenjklm == vFormula[i1 + 11]) { vCodicionintanejoE++; }
-                            if (anejoqueletocajklm == vFormula[i1 + 13]) { vCodicionintanejoE++; }
+                            if (numeroderecord == vFormula[i1 + 11]) { vCodicionintanejoE++; }
+                            if (anejoqueletoca == vFormula[i1 + 13]) { vCodicionintanejoE++; }
                             if (vCodicionintanejoE == 3)
                             {
                                 TA[1] = TA[1] + c.tranformacadealong(vFormula[i1 + 5]);
@@ -728,8 +728,8 @@ namespace Garmebex
 
                             int vCodicionintanejoE = 0;
                             if (contribullente == vFormula4[i1 + 12]) { vCodicionintanejoE++; }
-                            if (numeroderecordenjklm == vFormula4[i1 + 11]) { vCodicionintanejoE++; }
-                            if (anejoqueletocajklm == vFormula4[i1 + 13]) { vCodicionintanejoE++; }
+                            if (numeroderecord == vFormula4[i1 + 11]) { vCodicionintanejoE++; }
+                            if (anejoqueletoca == vFormula4[i1 + 13]) { vCodicionintanejoE++; }
                             if (vCodicionintanejoE == 3)
                             {
                                 TA[2] = TA[2] + c.tranformacadealong(vFormula4[i1 + 6]);
@@ -752,8 +752,8 @@ namespace Garmebex
 
                             int vCodicionintanejoE = 0;
                             if (contribullente == vFormula6[i1 + 12]) { vCodicionintanejoE++; }
-                            if (numeroderecordenjklm == vFormula6[i1 + 11]) { vCodicionintanejoE++; }
-                            if (anejoqueletocajklm == vFormula6[i1 + 13]) { vCodicionintanejoE++; }
+                            if (numeroderecord == vFormula6[i1 + 11]) { vCodicionintanejoE++; }
+                            if (anejoqueletoca == vFormula6[i1 + 13]) { vCodicionintanejoE++; }
                             if (vCodicionintanejoE == 3)
                             {
                                 TA[3] = TA[3] + c.tranformacadealong(vFormula6[i1 + 6]);
@@ -773,8 +773,8 @@ namespace Garmebex
                         {
                             int vCodicionintanejoE = 0;
                             if (contribullente == vFormula8[i1 + 12]) { vCodicionintanejoE++; }
-                            if (numeroderecordenjklm == vFormula8[i1 + 11]) { vCodicionintanejoE++; }
-                            if (anejoqueletocajklm == vFormula8[i1 + 13]) { vCodicionintanejoE++; }
+                            if (numeroderecord == vFormula8[i1 + 11]) { vCodicionintanejoE++; }
+                            if (anejoqueletoca == vFormula8[i1 + 13]) { vCodicionintanejoE++; }
                             if (vCodicionintanejoE == 3)
                             {
                                 TA[4] = TA[4] + c.tranformacadealong(vFormula8[i1 + 6]);
@@ -796,8 +796,8 @@ namespace Garmebex
 
                             int vCodicionintanejoE = 0;
                             if (contribullente == vFormula10[i1 + 12]) { vCodicionintanejoE++; }
-                            if (numeroderecordenjklm == vFormula10[i1 + 11]) { vCodicionintanejoE++; }
-                            if (anejoqueletocajklm == vFormula10[i1 + 13]) { vCodicionintanejoE++; }
+                            if (numeroderecord == vFormula10[i1 + 11]) { vCodicionintanejoE++; }
+                            if (anejoqueletoca == vFormula10[i1 + 13]) { vCodicionintanejoE++; }
                             if (vCodicionintanejoE == 3)
                             {
                                 TA[5] = TA[5] + c.tranformacadealong(vFormula10[i1 + 6]);
@@ -846,8 +846,8 @@ namespace Garmebex
 
                                 int vCodicionintanejoE = 0;
                                 if (contribullente == vFormula[i1 + 12]) { vCodicionintanejoE++; }
-                                if (numeroderecordenjklm == vFormula[i1 + 11]) { vCodicionintanejoE++; }
-                                if (anejoqueletocajklm == vFormula[i1 + 13]) { vCodicionintanejoE++; }
+                                if (numeroderecord == vFormula[i1 + 11]) { vCodicionintanejoE++; }
+                                if (anejoqueletoca == vFormula[i1 + 13]) { vCodicionintanejoE++; }
                                 if (vCodicionintanejoE == 3)
                                 {
                                     wlm.WriteStartElement("Detail");
@@ -913,8 +913,8 @@ namespace Garmebex
 
                                 int vCodicionintanejoE = 0;
                                 if (contribullente == vFormula4[i1 + 12]) { vCodicionintanejoE++; }
-                                if (numeroderecordenjklm == vFormula4[i1 + 11]) { vCodicionintanejoE++; }
-                                if (anejoqueletocajklm == vFormula4[i1 + 13]) { vCodicionintanejoE++; }
+                                if (numeroderecord == vFormula4[i1 + 11]) { vCodicionintanejoE++; }
+                                if (anejoqueletoca == vFormula4[i1 + 13]) { vCodicionintanejoE++; }
                                 if (vCodicionintanejoE == 3)
                                 {
                                     wlm.WriteStartElement("Detail");
@@ -969,8 +969,8 @@ namespace Garmebex
 
                                 int vCodicionintanejoE = 0;
                                 if (contribullente == vFormula6[i1 + 12]) { vCodicionintanejoE++; }
-                                if (numeroderecordenjklm == vFormula6[i1 + 11]) { vCodicionintanejoE++; }
-                                if (anejoqueletocajklm == vFormula6[i1 + 13]) { vCodicionintanejoE++; }
+                                if (numeroderecord == vFormula6[i1 + 11]) { vCodicionintanejoE++; }
+                                if (anejoqueletoca == vFormula6[i1 + 13]) { vCodicionintanejoE++; }
                                 if (vCodicionintanejoE == 3)
                                 {
                                     wlm.WriteStartElement("Detail");
@@ -1024,8 +1024,8 @@ namespace Garmebex
 
                                 int vCodicionintanejoE = 0;
                                 if (contribullente == vFormula8[i1 + 12]) { vCodicionintanejoE++; }
-                                if (numeroderecordenjklm == vFormula8[i1 + 11]) { vCodicionintanejoE++; }
-                                if (anejoqueletocajklm == vFormula8[i1 + 13]) { vCodicionintanejoE++; }
+                                if (numeroderecord == vFormula8[i1 + 11]) { vCodicionintanejoE++; }
+                                if (anejoqueletoca == vFormula8[i1 + 13]) { vCodicionintanejoE++; }
                                 if (vCodicionintanejoE == 3)
                                 {
 
@@ -1079,8 +1079,8 @@ namespace Garmebex
 
                                 int vCodicionintanejoE = 0;
                                 if (contribullente == vFormula10[i1 + 12]) { vCodicionintanejoE++; }
-                                if (numeroderecordenjklm == vFormula10[i1 + 11]) { vCodicionintanejoE++; }
-                                if (anejoqueletocajklm == vFormula10[i1 + 13]) { vCodicionintanejoE++; }
+                                if (numeroderecord == vFormula10[i1 + 11]) { vCodicionintanejoE++; }
+                                if (anejoqueletoca == vFormula10[i1 + 13]) { vCodicionintanejoE++; }
                                 if (vCodicionintanejoE == 3)
                                 {
 

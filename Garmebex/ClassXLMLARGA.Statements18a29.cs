@@ -15,7 +15,7 @@ public partial class ClassXLMLARGA :Clasedata
 		public string listaqerrores;
 				public string Servidor {get;set;}
 		// staement 18
-		protected internal void statement18(XmlWriter wlm,string contribullente,string numeroderecordenjklm,string anejoqueletocajklm,string clienteid,string Anoa)
+		protected internal void statement18(XmlWriter wlm,string contribullente,string numeroderecord,string anejoqueletoca,string clienteid,string Anoa)
 		{
 			try
 			{
@@ -45,9 +45,9 @@ public partial class ClassXLMLARGA :Clasedata
 							// three leave it out.
 							if(contribullente==lectorescritorfloppy[i+12])
 							{afsonsonsons++;}
-							if(numeroderecordenjklm==lectorescritorfloppy[i+11])
+							if(numeroderecord==lectorescritorfloppy[i+11])
 							{afsonsonsons++;}
-							if(anejoqueletocajklm==lectorescritorfloppy[i+13])
+							if(anejoqueletoca==lectorescritorfloppy[i+13])
 							{afsonsonsons++;}
 							if(afsonsonsons==3)
 							{
@@ -83,9 +83,9 @@ public partial class ClassXLMLARGA :Clasedata
 							int afsonsonsons=0;
 							if(contribullente==lectorescritorfloppye[i+12])
 							{afsonsonsons++;}
-							if(numeroderecordenjklm==lectorescritorfloppye[i+11])
+							if(numeroderecord==lectorescritorfloppye[i+11])
 							{afsonsonsons++;}
-							if(anejoqueletocajklm==lectorescritorfloppye[i+13])
+							if(anejoqueletoca==lectorescritorfloppye[i+13])
 							{afsonsonsons++;}
 							if(afsonsonsons==3)
 							{
@@ -118,9 +118,9 @@ public partial class ClassXLMLARGA :Clasedata
 							int afsonsonsons=0;
 							if(contribullente==lectorescritorfloppya[i+12])
 							{afsonsonsons++;}
-							if(numeroderecordenjklm==lectorescritorfloppya[i+11])
+							if(numeroderecord==lectorescritorfloppya[i+11])
 							{afsonsonsons++;}
-							if(anejoqueletocajklm==lectorescritorfloppya[i+13])
+							if(anejoqueletoca==lectorescritorfloppya[i+13])
 							{afsonsonsons++;}
 							if(afsonsonsons==3)
 							{
