@@ -154,7 +154,7 @@ public partial class ClassXLMLARGA :Clasedata
 			}catch (System.Exception ex) { c.trampa(1, ex.Message); throw; }
 		}
 		// staement 25
-		protected internal void statement25(XmlWriter wlm,string clien,string Servidor,string anejoquellama,string numeroderecord,string aquienletoca,string singlestnicssdsd,string singlepercent)
+		protected internal void statement25(XmlWriter wlm,string clien,string Servidor,string anejoquellama,string numeroderecord,string aquienletoca,string codigonaics,string singlepercent)
 		{
 			try
 			{
@@ -199,7 +199,7 @@ public partial class ClassXLMLARGA :Clasedata
 					}
 				}
 				// A non-empty NAICS code forces output even when no stored record matched.
-				if(singlestnicssdsd!="")
+				if(codigonaics!="")
 				{
 					singlalgeontoda=true;
 				}
@@ -209,7 +209,7 @@ public partial class ClassXLMLARGA :Clasedata
 					// from the matched records. At most one Detail is ever written.
 					wlm.WriteStartElement("Statement25");
 					wlm.WriteStartElement("Detail");
-					wlm.WriteElementString("Stm25_NAICS",singlestnicssdsd );
+					wlm.WriteElementString("Stm25_NAICS",codigonaics );
 					wlm.WriteElementString("Stm25_PctIncome", c.FormatDeci2(singlepercent) );
 					wlm.WriteEndElement();
 					wlm.WriteEndElement();
