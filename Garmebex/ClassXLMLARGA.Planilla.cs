@@ -159,7 +159,7 @@ namespace Garmebex
             foreach (string clave in claves)
             {
                 string[] p = clave.Split('\t');
-                if (eee(wlm, p[0], p[1], p[2], clienteid, (secuencia + 1).ToString())) { secuencia++; }
+                if (anejoE(wlm, p[0], p[1], p[2], clienteid, (secuencia + 1).ToString())) { secuencia++; }
                 statement17(wlm, p[0], p[1], p[2], clienteid, anoplanilla);
             }
 
@@ -170,7 +170,7 @@ namespace Garmebex
             foreach (string clave in claves)
             {
                 string[] p = clave.Split('\t');
-                if (e1e1e1(wlm, p[0], p[1], p[2], clienteid)) { statement18(wlm, p[0], p[1], p[2], clienteid, anoplanilla); }
+                if (anejoE1(wlm, p[0], p[1], p[2], clienteid)) { statement18(wlm, p[0], p[1], p[2], clienteid, anoplanilla); }
             }
 
             // Statement 4: the key at +3 is contributor + "13" (anejo 1) or "14" (anejo 3) + "x" +

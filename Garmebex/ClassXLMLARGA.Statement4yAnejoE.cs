@@ -265,7 +265,7 @@ namespace Garmebex
         /// number (offset 11) and anejo (offset 13) all equal the arguments. Returns true only when
         /// ScheduleE1 was written; any exception is logged and thrown on to the caller.
         /// </summary>
-        protected internal bool e1e1e1(XmlWriter wlm, string contribullente, string numeroderecord, string anejoqueletoca, string clienteid)
+        protected internal bool anejoE1(XmlWriter wlm, string contribullente, string numeroderecord, string anejoqueletoca, string clienteid)
         {
             try
             {
@@ -417,7 +417,7 @@ namespace Garmebex
         /// (anejo), offset 6 goes to Column4 and offset 8 goes to Column6. Returns true only when
         /// ScheduleE was written; any exception is logged and thrown on to the caller.
         /// </summary>
-        protected internal bool eee(XmlWriter wlm, string contribullente, string numeroderecord, string anejoqueletoca, string clienteid, string secuensia)
+        protected internal bool anejoE(XmlWriter wlm, string contribullente, string numeroderecord, string anejoqueletoca, string clienteid, string secuensia)
         {
 
             try
@@ -665,7 +665,7 @@ namespace Garmebex
         /// clienteid + "1" through "5" + AnejoE. The arrays are read twice: the first pass only
         /// decides whether any offset-8 sum is positive, and the second writes the Details and
         /// rebuilds the totals. For the same arguments, its column totals equal the E_Col4 and
-        /// E_Col6 items A to E that eee writes, because both read offsets 6 and 8 from the same
+        /// E_Col6 items A to E that anejoE writes, because both read offsets 6 and 8 from the same
         /// records, less the assets whose type is two characters or fewer (their Detail has no
         /// amounts).
         /// </summary>
