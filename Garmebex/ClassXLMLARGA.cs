@@ -8,7 +8,7 @@ namespace Garmebex
         /// Any exception, such as a record shorter than the fixed offsets, is logged and thrown on
         /// to Guarda_FormaLargaxlm, which returns false with the message in listaqerrores.
         /// </summary>
-        protected internal void AnejoH(System.Xml.XmlWriter wlm, string[] datadeanejoh, string clienteid, string qeee,string[] heding)  
+        protected internal void AnejoH(System.Xml.XmlWriter wlm, string[] datadeanejoh, string clienteid, string origen,string[] heding)  
         {
             //Graba dato de anejo hhhhhhhhhhh
             try
@@ -29,18 +29,18 @@ namespace Garmebex
                         tl = false;
                         string ccr = "";
 
-                        if (qeee == "h")
+                        if (origen == "h")
                         {
                             // For "h" the selection flag is at offset 77. For "w" it is at offset
                             // 62.
                             ccr = datadeanejoh[77 + i];
                         }
-                        if (qeee == "w")
+                        if (origen == "w")
                         {
                             ccr = datadeanejoh[62 + i];
                         }
                        
-                        // Only a flag of exactly "1" writes the record. For any qeee other than
+                        // Only a flag of exactly "1" writes the record. For any origen other than
                         // "h" or "w", ccr stays "" and nothing is written.
                         if (ccr == "1")
                         {
@@ -58,19 +58,19 @@ namespace Garmebex
 
 
 
-                            if ((qeee == "h") && ((datadeanejoh[74 + i]) == "2")) { ccr = "Spouse"; }
-                            if ((qeee == "w") && ((datadeanejoh[55 + i]) == "2")) { ccr = "Spouse"; }
+                            if ((origen == "h") && ((datadeanejoh[74 + i]) == "2")) { ccr = "Spouse"; }
+                            if ((origen == "w") && ((datadeanejoh[55 + i]) == "2")) { ccr = "Spouse"; }
                             
                             wlm.WriteElementString("H_RecipientOfPension",ccr);
                             // For "h", either flag at 65 or 70 gives "Annuity". For "w" the flag
                             // at 160 is tested last, so it wins when both 160 and 168 are "1".
                             ccr = "Pension";
-                            if (qeee == "h")
+                            if (origen == "h")
                             {
                                 if ((datadeanejoh[65 + i]) == "1") { ccr = "Annuity"; }
                                 if ((datadeanejoh[70 + i]) == "1") { ccr = "Annuity"; }
                             }
-                            if (qeee == "w")
+                            if (origen == "w")
                             {
                                 if ((datadeanejoh[168 + i]) == "1") { ccr = "Pension"; }
                                 if ((datadeanejoh[160 + i]) == "1") { ccr = "Annuity"; }
@@ -78,7 +78,7 @@ namespace Garmebex
                             wlm.WriteElementString("H_TypeOfIncome", ccr);
                             ccr = "";
                             
-                            if (qeee == "h")
+                            if (origen == "h")
                             {
                                 // The default is "ELA". The flag at 158 is tested after 157, so
                                 // "PVT" wins when both are "1". "w" records are always "FED".
@@ -86,7 +86,7 @@ namespace Garmebex
                                 if ((datadeanejoh[157 + i]) == "1") { ccr = "FED"; }
                                 if ((datadeanejoh[158 + i]) == "1") { ccr = "PVT"; }
                             }
-                            if (qeee == "w")
+                            if (origen == "w")
                             {
                                 ccr = "FED";
                             }
@@ -96,13 +96,13 @@ namespace Garmebex
 
                             // Both statement types read offsets 169 and 170. "NQP" wins when both
                             // are "1", and the element is written empty when neither is.
-                            if (qeee == "h")
+                            if (origen == "h")
                             {
                                 if ((datadeanejoh[169 + i]) == "1") { ccr = "ELA"; }
                                 if ((datadeanejoh[170 + i]) == "1") { ccr = "NQP"; }
 
                             }
-                            if (qeee == "w")
+                            if (origen == "w")
                             {
                                 if ((datadeanejoh[169 + i]) == "1") { ccr = "ELA"; }
                                 if ((datadeanejoh[170 + i]) == "1") { ccr = "NQP"; }
@@ -115,7 +115,7 @@ namespace Garmebex
                             // non-empty, whichever place flag is set.
                             wlm.WriteStartElement("H_PlaceServicePerformed");
                             ccr = "";
-                            if (qeee == "h")
+                            if (origen == "h")
                             {
                                 if ((datadeanejoh[104 + i]) != "") { wlm.WriteAttributeString("H_OtherDesc", c.iso3contryE(datadeanejoh[104 + i])); }
                                 // The flags are tested in order, so a later one wins: with 153 and
@@ -127,7 +127,7 @@ namespace Garmebex
                                 wlm.WriteValue(ccr);
                             }
 
-                            if (qeee == "w")
+                            if (origen == "w")
                             {
                                 if ((datadeanejoh[104 + i]) != "") { wlm.WriteAttributeString("H_OtherDesc", c.iso3contryE(datadeanejoh[104 + i])); }
                                 
@@ -138,14 +138,14 @@ namespace Garmebex
                                 wlm.WriteValue(ccr);
                             }
                             wlm.WriteEndElement();
-                            if (qeee == "w")
+                            if (origen == "w")
                             {
                                 // The three fields are joined day-position first with hyphens:
                                 // "15", "06", "98" give "15-06-98", passed together with Ano. The
                                 // "h" and "w" branches build the same string.
                                 ccr = fc.fConviertedd_mm_YYaCCYY_MM_DDE(datadeanejoh[103 + i] + "-" + datadeanejoh[102 + i] + "-" + datadeanejoh[101 + i], Ano);
                             }
-                            if (qeee == "h")
+                            if (origen == "h")
                             {
                                 ccr = fc.fConviertedd_mm_YYaCCYY_MM_DDE(datadeanejoh[103 + i] + "-" + datadeanejoh[102 + i] + "-" + datadeanejoh[101 + i], Ano);
                             }
@@ -153,13 +153,13 @@ namespace Garmebex
                             wlm.WriteElementString("H_DateStartedPension", ccr);
                             ccr = "";
                           
-                            if (qeee == "w")
+                            if (origen == "w")
                             {
                                 // The payer name comes from offset 24 for "w" and offset 150 for
                                 // "h".
                                 ccr = (datadeanejoh[24 + i]);
                             }
-                            if (qeee == "h")
+                            if (origen == "h")
                             { 
                                 ccr =(datadeanejoh[150 + i]);
                            }
@@ -168,20 +168,20 @@ namespace Garmebex
                             wlm.WriteElementString("H_PensionerPayerName",ccr);
                             // The ID type is the same fixed value for both statement types.
                             wlm.WriteElementString("H_PensionPayerIDType","FEIN");
-                            if (qeee == "h")
+                            if (origen == "h")
                             {
                                 // Hyphens are stripped, so "66-0123456" becomes "660123456". The
                                 // field is at 12 for "h" and 32 for "w".
                                 ccr = (datadeanejoh[12 + i]).Replace("-", "");
                             }
-                            if (qeee == "w")
+                            if (origen == "w")
                             {
                                  ccr = (datadeanejoh[32 + i]).Replace("-", "");
 
                             }
                             wlm.WriteElementString("H_PensionerID",ccr);
                             wlm.WriteStartElement("H_PensionReportedForm");
-                            if (qeee == "h")
+                            if (origen == "h")
                             {
 
                                 // Each control or confirmation attribute is written only when its
@@ -195,7 +195,7 @@ namespace Garmebex
 
                             wlm.WriteValue(ccr);
                             }
-                            if (qeee == "w")
+                            if (origen == "w")
                             {
                                  ccr = "1099";
 
@@ -206,11 +206,11 @@ namespace Garmebex
                             wlm.WriteEndElement();
                             // Part1 holds Items 1 to 6 and is closed at 457.
                             wlm.WriteStartElement("Part1");
-                            if (qeee == "w")
+                            if (origen == "w")
                             {
                                  ccr = (datadeanejoh[105 + i]);
                             }
-                            if (qeee == "h")
+                            if (origen == "h")
                             {
                                 ccr = (datadeanejoh[105 + i]);
                             }
@@ -224,10 +224,10 @@ namespace Garmebex
                             // only when its year field is non-empty, so an amount with no year is
                             // dropped.
                             wlm.WriteStartElement("H_Item2");
-                            if (qeee == "w")
+                            if (origen == "w")
                             { 
                                 ccr = (datadeanejoh[119 + i]);
-                          }if(qeee=="h")
+                          }if(origen=="h")
                           {
                                 ccr = (datadeanejoh[119 + i]);
                             }
@@ -238,11 +238,11 @@ namespace Garmebex
                                 wlm.WriteAttributeString("H_Year1",c.Formatintb(datadeanejoh[119 + i]));
                                 wlm.WriteAttributeString("H_Amount1",c.Formatint(datadeanejoh[123 + i]));
                             }
-                            if (qeee == "h")
+                            if (origen == "h")
                             { 
                                 ccr = (datadeanejoh[120 + i]);
                        }
-                            if (qeee == "w")
+                            if (origen == "w")
                             { 
                                 ccr = (datadeanejoh[120 + i]);
                             }
@@ -251,11 +251,11 @@ namespace Garmebex
                                 wlm.WriteAttributeString("H_Year2",c.Formatintb(datadeanejoh[120 + i]));
                                 wlm.WriteAttributeString("H_Amount2",c.Formatint(datadeanejoh[124 + i]));
                             }
-                            if (qeee == "h")
+                            if (origen == "h")
                             {
                                 ccr = (datadeanejoh[121 + i]);
                             }
-                            if (qeee == "w")
+                            if (origen == "w")
                             {
                                 ccr = (datadeanejoh[121 + i]);
                             }
@@ -264,11 +264,11 @@ namespace Garmebex
                                 wlm.WriteAttributeString("H_Year3",c.Formatintb(datadeanejoh[121 + i]));
                                 wlm.WriteAttributeString("H_Amount3",c.Formatint(datadeanejoh[125 + i]));
                             }
-                            if (qeee == "h")
+                            if (origen == "h")
                             {
                                 ccr = (datadeanejoh[122 + i]);
                             }
-                            if (qeee == "w")
+                            if (origen == "w")
                             {
                                 ccr = (datadeanejoh[122 + i]);
                             }
@@ -277,11 +277,11 @@ namespace Garmebex
                                 wlm.WriteAttributeString("H_Year4",c.Formatintb(datadeanejoh[122 + i]));
                                 wlm.WriteAttributeString("H_Amount4",c.Formatint(datadeanejoh[126 + i]));
                             }
-                            if (qeee == "h")
+                            if (origen == "h")
                             {
                                 ccr = (datadeanejoh[144 + i]);
                             }
-                            if (qeee == "w")
+                            if (origen == "w")
                             {
                                 ccr = (datadeanejoh[144 + i]);
                             }
@@ -293,11 +293,11 @@ namespace Garmebex
                             }
 
 
-                            if (qeee == "w")
+                            if (origen == "w")
                             {
                                 ccr = (datadeanejoh[106 + i]);
                             }
-                            if (qeee == "h")
+                            if (origen == "h")
                             {
                                 ccr = (datadeanejoh[106 + i]);
                             }
@@ -307,11 +307,11 @@ namespace Garmebex
                             // Years 127-130 pair with amounts 131-134, and the fifth pair is year
                             // 146 with amount 145. Each pair depends only on its year field.
                             wlm.WriteStartElement("H_Item3A");
-                            if (qeee == "w")
+                            if (origen == "w")
                             {
                                 ccr = (datadeanejoh[127 + i]);
                             }
-                            if (qeee == "h")
+                            if (origen == "h")
                             {
                                 ccr = (datadeanejoh[127 + i]);
                             }
@@ -321,11 +321,11 @@ namespace Garmebex
                                 wlm.WriteAttributeString("H_Year1",c.Formatintb(datadeanejoh[127 + i]));
                                 wlm.WriteAttributeString("H_Amount1",c.Formatint(datadeanejoh[131 + i]));
                             }
-                            if (qeee == "h")
+                            if (origen == "h")
                             {
                                 ccr = (datadeanejoh[128 + i]);
                             }
-                            if (qeee == "w")
+                            if (origen == "w")
                             {
                                 ccr = (datadeanejoh[128 + i]);
                             }
@@ -335,11 +335,11 @@ namespace Garmebex
                                 wlm.WriteAttributeString("H_Year2",c.Formatintb(datadeanejoh[128 + i]));
                                 wlm.WriteAttributeString("H_Amount2",c.Formatint(datadeanejoh[132 + i]));
                             }
-                            if (qeee == "w")
+                            if (origen == "w")
                             {
                                 ccr = (datadeanejoh[129 + i]);
                             }
-                            if (qeee == "h")
+                            if (origen == "h")
                             {
                                 ccr = (datadeanejoh[129 + i]);
                             }
@@ -349,11 +349,11 @@ namespace Garmebex
                                 wlm.WriteAttributeString("H_Year3",c.Formatintb(datadeanejoh[129 + i]));
                                 wlm.WriteAttributeString("H_Amount3",c.Formatint(datadeanejoh[133 + i]));
                             }
-                            if (qeee == "w")
+                            if (origen == "w")
                             {
                                 ccr = (datadeanejoh[130 + i]);
                             }
-                            if (qeee == "h")
+                            if (origen == "h")
                             {
                                 ccr = (datadeanejoh[130 + i]);
                             }
@@ -363,11 +363,11 @@ namespace Garmebex
                                 wlm.WriteAttributeString("H_Year4",c.Formatintb(datadeanejoh[130 + i]));
                                 wlm.WriteAttributeString("H_Amount4",c.Formatint(datadeanejoh[134 + i]));
                             }
-                            if (qeee == "w")
+                            if (origen == "w")
                             {
                                 ccr = (datadeanejoh[146 + i]);
                             }
-                            if (qeee == "h")
+                            if (origen == "h")
                             {
                                 ccr = (datadeanejoh[146 + i]);
                             }
@@ -377,11 +377,11 @@ namespace Garmebex
                                 wlm.WriteAttributeString("H_Year5",c.Formatintb(datadeanejoh[146 + i]));
                                 wlm.WriteAttributeString("H_Amount5",c.Formatint(datadeanejoh[145 + i]));
                             }
-                            if (qeee == "w")
+                            if (origen == "w")
                             {
                                 ccr = (datadeanejoh[107 + i]);
                             }
-                            if (qeee == "h")
+                            if (origen == "h")
                             {
                                 ccr = (datadeanejoh[107 + i]);
                             }
@@ -391,11 +391,11 @@ namespace Garmebex
                             // Years 135-138 pair with amounts 139-142, and the fifth pair is year
                             // 148 with amount 147. Each pair depends only on its year field.
                             wlm.WriteStartElement("H_Item3B");
-                            if (qeee == "w")
+                            if (origen == "w")
                             {
                                 ccr = (datadeanejoh[135 + i]);
                             }
-                            if (qeee == "h")
+                            if (origen == "h")
                             {
                                 ccr = (datadeanejoh[135 + i]);
                             }
@@ -405,11 +405,11 @@ namespace Garmebex
                                 wlm.WriteAttributeString("H_Year1",c.Formatintb(datadeanejoh[135 + i]));
                                 wlm.WriteAttributeString("H_Amount1",c.Formatint(datadeanejoh[139 + i]));
                             }
-                            if (qeee == "w")
+                            if (origen == "w")
                             {
                                 ccr = (datadeanejoh[136 + i]);
                             }
-                            if (qeee == "h")
+                            if (origen == "h")
                             {
                                 ccr = (datadeanejoh[136 + i]);
                             }
@@ -419,11 +419,11 @@ namespace Garmebex
                                 wlm.WriteAttributeString("H_Year2",c.Formatintb(datadeanejoh[136 + i]));
                                 wlm.WriteAttributeString("H_Amount2",c.Formatint(datadeanejoh[140 + i]));
                             }
-                            if (qeee == "w")
+                            if (origen == "w")
                             {
                                 ccr = (datadeanejoh[137 + i]);
                             }
-                            if (qeee == "h")
+                            if (origen == "h")
                             {
                                 ccr = (datadeanejoh[137 + i]);
                             }
@@ -433,11 +433,11 @@ namespace Garmebex
                                 wlm.WriteAttributeString("H_Year3",c.Formatintb(datadeanejoh[137 + i]));
                                 wlm.WriteAttributeString("H_Amount3",c.Formatint(datadeanejoh[141 + i]));
                             }
-                            if (qeee == "h")
+                            if (origen == "h")
                             {
                                 ccr = (datadeanejoh[138 + i]);
                             }
-                            if (qeee == "w")
+                            if (origen == "w")
                             {
                                 ccr = (datadeanejoh[138 + i]);
                             }
@@ -447,11 +447,11 @@ namespace Garmebex
                                 wlm.WriteAttributeString("H_Year4",c.Formatintb(datadeanejoh[138 + i]));
                                 wlm.WriteAttributeString("H_Amount4",c.Formatint(datadeanejoh[142 + i]));
                             }
-                            if (qeee == "h")
+                            if (origen == "h")
                             {
                                 ccr = (datadeanejoh[148 + i]);
                             }
-                            if (qeee == "w")
+                            if (origen == "w")
                             {
                                 ccr = (datadeanejoh[148 + i]);
                             }
@@ -462,11 +462,11 @@ namespace Garmebex
                                 wlm.WriteAttributeString("H_Amount5",c.Formatint(datadeanejoh[147 + i]));
                             }
                             
-                            if (qeee == "w")
+                            if (origen == "w")
                             {
                                 ccr = (datadeanejoh[108 + i]);
                             }
-                            if (qeee == "h")
+                            if (origen == "h")
                             {
                                 ccr = (datadeanejoh[108 + i]);
                             }
@@ -474,30 +474,30 @@ namespace Garmebex
                             wlm.WriteValue(c.Formatint(ccr));
                             wlm.WriteEndElement();
                             
-                            if (qeee == "w")
+                            if (origen == "w")
                             {
                                 ccr = (datadeanejoh[109 + i]);
                             }
-                            if (qeee == "h")
+                            if (origen == "h")
                             {
                                 ccr = (datadeanejoh[109 + i]);
                             }
                             wlm.WriteElementString("H_Item4",c.Formatint(ccr));
-                            if (qeee == "h")
+                            if (origen == "h")
                             {
                                 ccr = (datadeanejoh[110 + i]);
                             }
-                            if (qeee == "w")
+                            if (origen == "w")
                             {
                                 ccr = (datadeanejoh[110 + i]);
                             }
                             wlm.WriteElementString("H_Item5",c.Formatint(ccr));
                             
-                            if (qeee == "h")
+                            if (origen == "h")
                             {
                                 ccr = (datadeanejoh[111 + i]);
                             }
-                            if (qeee == "w")
+                            if (origen == "w")
                             {
                                 ccr = (datadeanejoh[111 + i]);
                             }
@@ -506,62 +506,62 @@ namespace Garmebex
                             // and 519 closes the ScheduleH opened at 42.
                             wlm.WriteEndElement();
                             wlm.WriteStartElement("Part2");
-                            if (qeee == "w")
+                            if (origen == "w")
                             {
                                 ccr = (datadeanejoh[112 + i]);
                             }
-                            if (qeee == "h")
+                            if (origen == "h")
                             {
                                 ccr = (datadeanejoh[112 + i]);
                             }
                             wlm.WriteElementString("H_Item7",c.Formatint(ccr));
-                             // Item 8 reads offset 113 without checking qeee.
+                             // Item 8 reads offset 113 without checking origen.
                              ccr = (datadeanejoh[113 + i]);
                             
                             
                             wlm.WriteElementString("H_Item8",c.Formatint(ccr));
                             
-                            if (qeee == "h")
+                            if (origen == "h")
                             {
                                 ccr = (datadeanejoh[114 + i]);
                             }
-                            if (qeee == "w")
+                            if (origen == "w")
                             {
                                 ccr = (datadeanejoh[114 + i]);
                             }
                             wlm.WriteElementString("H_Item9",c.Formatint(ccr));
-                            if (qeee == "h")
+                            if (origen == "h")
                             {
                                 ccr = (datadeanejoh[115 + i]);
                             }
-                            if (qeee == "w")
+                            if (origen == "w")
                             {
                                 ccr = (datadeanejoh[115 + i]);
                             }
                             wlm.WriteElementString("H_Item10",c.Formatint(ccr));
-                            if (qeee == "w")
+                            if (origen == "w")
                             {
                                 ccr = (datadeanejoh[116 + i]);
                             }
-                            if (qeee == "h")
+                            if (origen == "h")
                             {
                                 ccr = (datadeanejoh[116 + i]);
                             }
                             wlm.WriteElementString("H_Item11",c.Formatint(ccr));
-                            if (qeee == "w")
+                            if (origen == "w")
                             {
                                 ccr = (datadeanejoh[117 + i]);
                             }
-                            if (qeee == "h")
+                            if (origen == "h")
                             {
                                 ccr = (datadeanejoh[117 + i]);
                             }
                             wlm.WriteElementString("H_Item12",c.Formatint(ccr));
-                            if (qeee == "w")
+                            if (origen == "w")
                             {
                                 ccr = (datadeanejoh[118 + i]);
                             }
-                            if (qeee == "h")
+                            if (origen == "h")
                             {
                                 ccr = (datadeanejoh[118 + i]);
                             }
