@@ -2,7 +2,6 @@ using System;
 using System.Xml.Schema;
 using System.Windows.Forms;
 using System.Xml;
-using System.IO;
 
 
 
@@ -41,7 +40,7 @@ namespace Garmebex
         string urlpath = "RTN.IITPRM.xsd";
 
         /// <summary>
-        /// Not wired to the reader settings; validarXlm uses booksSettingsValidationEventHandler
+        /// Not wired to the reader settings; validarXlm uses settingsValidationEventHandler
         /// instead.
         /// </summary>
         public void ValidationHandler(object sender, ValidationEventArgs args)
@@ -59,7 +58,7 @@ namespace Garmebex
         {
             try
             {
-                Boolean xxx = true;
+                Boolean valido = true;
            
 
 
@@ -73,7 +72,7 @@ namespace Garmebex
               
                 settings.ValidationFlags = System.Xml.Schema.XmlSchemaValidationFlags.ReportValidationWarnings;
                 settings.ValidationType = ValidationType.Schema;
-                settings.ValidationEventHandler += new ValidationEventHandler(booksSettingsValidationEventHandler);
+                settings.ValidationEventHandler += new ValidationEventHandler(settingsValidationEventHandler);
 
                 using (XmlReader reader = XmlReader.Create(strXMLDoc, settings))
                     while (reader.Read()) ;
@@ -82,16 +81,15 @@ namespace Garmebex
                 // Any collected error fails validation; an empty list means the file passed.
                 if (listaqerrores != "")
                 {
-                    string xyz = listaqerrores;
-                    ErrorMessage = xyz;
-                    xxx = false;
+                    ErrorMessage = listaqerrores;
+                    valido = false;
                 }
 
 
 
                 // Returns false on schema errors or on any exception, such as a missing file or
                 // unreadable schema.
-                return xxx;
+                return valido;
             }
             catch (Exception e)
             {
@@ -106,7 +104,7 @@ namespace Garmebex
         /// Collects only Error severity; warnings reach this handler but are dropped, so they never
         /// make validarXlm return false.
         /// </summary>
-        private static void booksSettingsValidationEventHandler(object sender, System.Xml.Schema.ValidationEventArgs e)
+        private static void settingsValidationEventHandler(object sender, System.Xml.Schema.ValidationEventArgs e)
         {
             // Each entry carries the line number of the failing node.
             if (e.Severity == XmlSeverityType.Error)
