@@ -12,23 +12,23 @@ namespace Garmebex
     {
 
         int tipoplanilla;
-        bool lla18pru = false;
+        bool prueva = false;
 
-         string servr = "";
+         string servidor = "";
         automlib.Classfechas1 fc = new automlib.Classfechas1();
         automlib.Cautom c = new automlib.Cautom();
         string mmm = "", mmm1 = "Yes";
-        string marbcolp = "", macolp = "", macolpx = "";
+        string tsoftwareidm = "", tformversion = "", tsoftwareversion = "";
 
         public int TipoPlanilla { get => tipoplanilla; set => tipoplanilla = value; }
-        public string Servidor { get => servr; set => servr = value; }
+        public string Servidor { get => servidor; set => servidor = value; }
         public string CantidadaReintNeto { get => mmm; set => mmm = value; }
         public string Verciongratis { get => mmm1; set => mmm1 = value; }
 
-        public string TSoftwareIdm { get => marbcolp; set => marbcolp = value; }
-        public string TFormVersion { get => macolp; set => macolp = value; }
-        public string TSoftwareVersion { get => macolpx; set => macolpx = value; }
-        public bool Prueva { get => lla18pru; set => lla18pru = value; }
+        public string TSoftwareIdm { get => tsoftwareidm; set => tsoftwareidm = value; }
+        public string TFormVersion { get => tformversion; set => tformversion = value; }
+        public string TSoftwareVersion { get => tsoftwareversion; set => tsoftwareversion = value; }
+        public bool Prueva { get => prueva; set => prueva = value; }
         /// <summary>
         /// Static, so the error list is shared by every instance; validarXlm clears it before each
         /// run.
