@@ -1,7 +1,5 @@
 using automlib;
 using System;
-using System.Linq;
-using System.Windows.Forms;
 using System.Xml;
 
 

@@ -1,4 +1,3 @@
-using System.Windows.Forms;
 using System.Collections;
 using System.Xml;
 using automlib;

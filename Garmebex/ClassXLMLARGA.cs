@@ -1,5 +1,4 @@
 using System;
-using System.Xml;
 namespace Garmebex
 {
     public partial class ClassXLMLARGA : automlib.Clasedata
