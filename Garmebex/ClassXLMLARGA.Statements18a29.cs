@@ -38,17 +38,17 @@ public partial class ClassXLMLARGA :Clasedata
 					{
 						if (lectorescritorfloppy[i]==DSP)
 						{
-							int afsonsonsons=0;
+							int coincidencias=0;
 							// A record is written only when all three fields match: taxpayer at
 							// +12, record number at +11 and schedule at +13. Two matches out of
 							// three leave it out.
 							if(contribullente==lectorescritorfloppy[i+12])
-							{afsonsonsons++;}
+							{coincidencias++;}
 							if(numeroderecord==lectorescritorfloppy[i+11])
-							{afsonsonsons++;}
+							{coincidencias++;}
 							if(anejoqueletoca==lectorescritorfloppy[i+13])
-							{afsonsonsons++;}
-							if(afsonsonsons==3)
+							{coincidencias++;}
+							if(coincidencias==3)
 							{
 							wlm.WriteStartElement("Detail");
 							wlm.WriteElementString("Stm18_Item1","1");
@@ -79,14 +79,14 @@ public partial class ClassXLMLARGA :Clasedata
 					{
 						if (lectorescritorfloppye[i]==DSP)
 						{
-							int afsonsonsons=0;
+							int coincidencias=0;
 							if(contribullente==lectorescritorfloppye[i+12])
-							{afsonsonsons++;}
+							{coincidencias++;}
 							if(numeroderecord==lectorescritorfloppye[i+11])
-							{afsonsonsons++;}
+							{coincidencias++;}
 							if(anejoqueletoca==lectorescritorfloppye[i+13])
-							{afsonsonsons++;}
-							if(afsonsonsons==3)
+							{coincidencias++;}
+							if(coincidencias==3)
 							{
 							wlm.WriteStartElement("Detail");
 							wlm.WriteElementString("Stm18_Item1","2");
@@ -114,14 +114,14 @@ public partial class ClassXLMLARGA :Clasedata
 						if (lectorescritorfloppya[i]==DSP)
 
 						{
-							int afsonsonsons=0;
+							int coincidencias=0;
 							if(contribullente==lectorescritorfloppya[i+12])
-							{afsonsonsons++;}
+							{coincidencias++;}
 							if(numeroderecord==lectorescritorfloppya[i+11])
-							{afsonsonsons++;}
+							{coincidencias++;}
 							if(anejoqueletoca==lectorescritorfloppya[i+13])
-							{afsonsonsons++;}
-							if(afsonsonsons==3)
+							{coincidencias++;}
+							if(coincidencias==3)
 							{
 							wlm.WriteStartElement("Detail");
 							wlm.WriteElementString("Stm18_Item1","3");
