@@ -386,7 +386,7 @@ public partial class ClassXLMLARGA :Clasedata
 				string singleclave="";
 				string singleclave2="";
 				string singlealphaclave="";
-				string nonewCommend="";
+				string clavecontribuyente="";
                 long[] addonalpha = new long[14];
                 long[] addoregular = new long[14];
                 string []allthelinesonthedoc=new string[10];
@@ -418,11 +418,11 @@ public partial class ClassXLMLARGA :Clasedata
 				if (anejoquellama=="n"){singlealphaclave="13";}
                 //---- PEGO EL ANEJO Y SE HACE COMPLETO.
 
-				nonewCommend=singleclave;
+				clavecontribuyente=singleclave;
 				// Codes are joined as text. Taxpayer "1" with schedule "j" gives "14" for regular
 				// and "15" for ABT. Taxpayer "2" with "m" gives "210" and "211".
 				singleclave=singleclave+singleclave2;
-				singlealphaclave=nonewCommend+singlealphaclave;
+				singlealphaclave=clavecontribuyente+singlealphaclave;
 
 
                 //----- LEE EL ANEJO QUE LE DIGO.
@@ -644,35 +644,35 @@ public partial class ClassXLMLARGA :Clasedata
 						if(newArray[i].ToString()==DSP)
 						{
 							wlm.WriteStartElement("Detail");
-							string singSongstring="";
-							singSongstring="ABT";
+							string etiqueta="";
+							etiqueta="ABT";
 							// Only a flag of "1" is labelled Regular. Any other value, empty
 							// included, is treated as ABT.
-							if (newArray[i+1].ToString()=="1") {singSongstring="Regular";}
-							wlm.WriteElementString("Stm29_Tax", singSongstring );
+							if (newArray[i+1].ToString()=="1") {etiqueta="Regular";}
+							wlm.WriteElementString("Stm29_Tax", etiqueta );
 							// Category numbers follow the group order in the record, so group 1 is
 							// SalEmp and group 16 is Other. An unknown number keeps the tax label
 							// written just above.
-							if (newArray[i+2].ToString()=="1") {singSongstring="SalEmp";}
-							if (newArray[i+2].ToString()=="2") {singSongstring="SalUni";}
-							if (newArray[i+2].ToString()=="3") {singSongstring="ServicesPR";}
-							if (newArray[i+2].ToString()=="4") {singSongstring="ServicesOth";}
-							if (newArray[i+2].ToString()=="5") {singSongstring="Rent";}
-							if (newArray[i+2].ToString()=="6") {singSongstring="Insurance";}
-							if (newArray[i+2].ToString()=="7") {singSongstring="Telecom";}
-							if (newArray[i+2].ToString()=="8") {singSongstring="Internet";}
-							if (newArray[i+2].ToString()=="9") {singSongstring="Bundle";}
-							if (newArray[i+2].ToString()=="10") {singSongstring="Ads";}
-							if (newArray[i+2].ToString()=="11") {singSongstring="Royalties";}
-							if (newArray[i+2].ToString()=="12") {singSongstring="Virtual";}
-							if (newArray[i+2].ToString()=="13") {singSongstring="Prof";}// professional fee
-							if (newArray[i+2].ToString()=="14") {singSongstring="Homeown";}// homeowers
-							if (newArray[i+2].ToString()=="15") {singSongstring="CompPayment";}// computer payroll
-							if (newArray[i+2].ToString()=="16") {singSongstring="Other";}// other
+							if (newArray[i+2].ToString()=="1") {etiqueta="SalEmp";}
+							if (newArray[i+2].ToString()=="2") {etiqueta="SalUni";}
+							if (newArray[i+2].ToString()=="3") {etiqueta="ServicesPR";}
+							if (newArray[i+2].ToString()=="4") {etiqueta="ServicesOth";}
+							if (newArray[i+2].ToString()=="5") {etiqueta="Rent";}
+							if (newArray[i+2].ToString()=="6") {etiqueta="Insurance";}
+							if (newArray[i+2].ToString()=="7") {etiqueta="Telecom";}
+							if (newArray[i+2].ToString()=="8") {etiqueta="Internet";}
+							if (newArray[i+2].ToString()=="9") {etiqueta="Bundle";}
+							if (newArray[i+2].ToString()=="10") {etiqueta="Ads";}
+							if (newArray[i+2].ToString()=="11") {etiqueta="Royalties";}
+							if (newArray[i+2].ToString()=="12") {etiqueta="Virtual";}
+							if (newArray[i+2].ToString()=="13") {etiqueta="Prof";}// professional fee
+							if (newArray[i+2].ToString()=="14") {etiqueta="Homeown";}// homeowers
+							if (newArray[i+2].ToString()=="15") {etiqueta="CompPayment";}// computer payroll
+							if (newArray[i+2].ToString()=="16") {etiqueta="Other";}// other
 
-							wlm.WriteElementString("Stm29_Deduction",  singSongstring);
+							wlm.WriteElementString("Stm29_Deduction",  etiqueta);
 
-							singSongstring="";
+							etiqueta="";
 							wlm.WriteElementString("Stm29_ColumnA",c.Formatint(newArray[i+3].ToString()));
 							wlm.WriteElementString("Stm29_ColumnB",c.Formatint(newArray[i+4].ToString()));
 							wlm.WriteElementString("Stm29_ColumnC",c.Formatint(newArray[i+5].ToString()));
