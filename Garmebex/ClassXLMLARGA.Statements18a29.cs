@@ -171,7 +171,7 @@ public partial class ClassXLMLARGA :Clasedata
 				string singleextradta=aquienletoca+anejoquellama;
 				string[] allthelinesonthedoc;
 				allthelinesonthedoc=c.BinRecordLectorI(clien+AnejDETA25,Servidor);
-				bool singlalgeontoda=false;
+				bool haydatos=false;
 				if( allthelinesonthedoc!=null)
 				{
 					for (int i=0;i<allthelinesonthedoc.Length;i++)
@@ -190,7 +190,7 @@ public partial class ClassXLMLARGA :Clasedata
 									newArray.Add(allthelinesonthedoc[i+2]);
 									newArray.Add(allthelinesonthedoc[i+3]);
 									newArray.Add(allthelinesonthedoc[i+4]);
-									singlalgeontoda=true;
+									haydatos=true;
 								}
 							}
 
@@ -200,9 +200,9 @@ public partial class ClassXLMLARGA :Clasedata
 				// A non-empty NAICS code forces output even when no stored record matched.
 				if(codigonaics!="")
 				{
-					singlalgeontoda=true;
+					haydatos=true;
 				}
-				if(singlalgeontoda==true)
+				if(haydatos==true)
 				{
 					// The Detail holds only the NAICS code and percentage passed in, not values
 					// from the matched records. At most one Detail is ever written.
@@ -238,7 +238,7 @@ public partial class ClassXLMLARGA :Clasedata
 				if(anejoquellama=="n")
 				{allthelinesonthedoc=c.BinRecordLectorI(clien+"1"+AnejoN,Servidor);}
 
-				bool thesinglaestoda=false;
+				bool haydatos=false;
 				for(int i=0;i<allthelinesonthedoc.Length;i++)
 				{
 					if(allthelinesonthedoc[i]==DSP)
@@ -255,14 +255,14 @@ public partial class ClassXLMLARGA :Clasedata
 								newArray.Add(allthelinesonthedoc[i+3]);
 								newArray.Add(allthelinesonthedoc[i+4]);
 								newArray.Add(allthelinesonthedoc[i+5]);
-								thesinglaestoda=true;
+								haydatos=true;
 							}
 						}
 					}
 
 				}// Ach forloop
 
-				if (thesinglaestoda==true ) {
+				if (haydatos==true ) {
 					wlm.WriteStartElement("Statement26");
 					// Each DSP marker in newArray starts a group. In that group, +1 is the
 					// description, +2 the regular amount and +3 the ABT amount.
@@ -312,7 +312,7 @@ public partial class ClassXLMLARGA :Clasedata
 				if(anejoquellama=="n")
 				{allthelinesonthedoc=c.BinRecordLectorI(clien+"2"+AnejoN,Servidor);}
 
-				bool thesinglaestoda=false;
+				bool haydatos=false;
 				for(int i=0;i<allthelinesonthedoc.Length;i++)
 				{
 					if(allthelinesonthedoc[i]==DSP)
@@ -332,14 +332,14 @@ public partial class ClassXLMLARGA :Clasedata
 								newArray.Add(allthelinesonthedoc[i+7]);
 								newArray.Add(allthelinesonthedoc[i+8]);
 								newArray.Add(allthelinesonthedoc[i+9]);
-								thesinglaestoda=true;
+								haydatos=true;
 							}
 						}
 					}
 
 				}// Ach forloop
 
-				if (thesinglaestoda==true ) {
+				if (haydatos==true ) {
 					wlm.WriteStartElement("Statement27");
 					for (int i=0;i<newArray.Count;i++)
 					{
@@ -390,7 +390,7 @@ public partial class ClassXLMLARGA :Clasedata
                 long[] addonalpha = new long[14];
                 long[] addoregular = new long[14];
                 string []allthelinesonthedoc=new string[10];
-                bool singlalgeontoda=false;
+                bool haydatos=false;
 
                 // ------ CHEKAR EL ANEJO.
 				if (aquienletoca=="1"){singleclave="1";}
@@ -459,7 +459,7 @@ public partial class ClassXLMLARGA :Clasedata
 										newArray.Add(allthelinesonthedoc[i+2]);
 										newArray.Add(allthelinesonthedoc[i+3]);
 										newArray.Add(allthelinesonthedoc[i+4]);
-										singlalgeontoda=true;
+										haydatos=true;
 									}
 									if(allthelinesonthedoc[i+5]!="")
 									{
@@ -470,7 +470,7 @@ public partial class ClassXLMLARGA :Clasedata
 										newArray.Add(allthelinesonthedoc[i+6]);
 										newArray.Add(allthelinesonthedoc[i+7]);
 										newArray.Add(allthelinesonthedoc[i+8]);
-										singlalgeontoda=true;
+										haydatos=true;
 									}
 									//aqui va 3
 									if(allthelinesonthedoc[i+9]!="")
@@ -482,7 +482,7 @@ public partial class ClassXLMLARGA :Clasedata
 										newArray.Add(allthelinesonthedoc[i+10]);
 										newArray.Add(allthelinesonthedoc[i+11]);
 										newArray.Add(allthelinesonthedoc[i+12]);
-										singlalgeontoda=true;
+										haydatos=true;
 									}
 									if(allthelinesonthedoc[i+13]!="")
 									{
@@ -493,7 +493,7 @@ public partial class ClassXLMLARGA :Clasedata
 										newArray.Add(allthelinesonthedoc[i+14]);
 										newArray.Add(allthelinesonthedoc[i+15]);
 										newArray.Add(allthelinesonthedoc[i+16]);
-										singlalgeontoda=true;
+										haydatos=true;
 									}
 									if(allthelinesonthedoc[i+17]!="")
 									{
@@ -504,7 +504,7 @@ public partial class ClassXLMLARGA :Clasedata
 										newArray.Add(allthelinesonthedoc[i+18]);
 										newArray.Add(allthelinesonthedoc[i+19]);
 										newArray.Add(allthelinesonthedoc[i+20]);
-										singlalgeontoda=true;
+										haydatos=true;
 									}
 									if(allthelinesonthedoc[i+21]!="")
 									{
@@ -515,7 +515,7 @@ public partial class ClassXLMLARGA :Clasedata
 										newArray.Add(allthelinesonthedoc[i+22]);
 										newArray.Add(allthelinesonthedoc[i+23]);
 										newArray.Add(allthelinesonthedoc[i+24]);
-										singlalgeontoda=true;
+										haydatos=true;
 									}
 									if(allthelinesonthedoc[i+25]!="")
 									{
@@ -526,7 +526,7 @@ public partial class ClassXLMLARGA :Clasedata
 										newArray.Add(allthelinesonthedoc[i+26]);
 										newArray.Add(allthelinesonthedoc[i+27]);
 										newArray.Add(allthelinesonthedoc[i+28]);
-										singlalgeontoda=true;
+										haydatos=true;
 									}
 									if(allthelinesonthedoc[i+29]!="")
 									{
@@ -537,7 +537,7 @@ public partial class ClassXLMLARGA :Clasedata
 										newArray.Add(allthelinesonthedoc[i+30]);
 										newArray.Add(allthelinesonthedoc[i+31]);
 										newArray.Add(allthelinesonthedoc[i+32]);
-										singlalgeontoda=true;
+										haydatos=true;
 									}
 									if(allthelinesonthedoc[i+33]!="")
 									{
@@ -548,7 +548,7 @@ public partial class ClassXLMLARGA :Clasedata
 										newArray.Add(allthelinesonthedoc[i+34]);
 										newArray.Add(allthelinesonthedoc[i+35]);
 										newArray.Add(allthelinesonthedoc[i+36]);
-										singlalgeontoda=true;
+										haydatos=true;
 									}
 									if(allthelinesonthedoc[i+37]!="")
 									{
@@ -559,7 +559,7 @@ public partial class ClassXLMLARGA :Clasedata
 										newArray.Add(allthelinesonthedoc[i+38]);
 										newArray.Add(allthelinesonthedoc[i+39]);
 										newArray.Add(allthelinesonthedoc[i+40]);
-										singlalgeontoda=true;
+										haydatos=true;
 									}
 									if(allthelinesonthedoc[i+41]!="")
 									{
@@ -570,7 +570,7 @@ public partial class ClassXLMLARGA :Clasedata
 										newArray.Add(allthelinesonthedoc[i+42]);
 										newArray.Add(allthelinesonthedoc[i+43]);
 										newArray.Add(allthelinesonthedoc[i+44]);
-										singlalgeontoda=true;
+										haydatos=true;
 									}
 									if(allthelinesonthedoc[i+45]!="")
 									{
@@ -581,7 +581,7 @@ public partial class ClassXLMLARGA :Clasedata
 										newArray.Add(allthelinesonthedoc[i+46]);
 										newArray.Add(allthelinesonthedoc[i+47]);
 										newArray.Add(allthelinesonthedoc[i+48]);
-										singlalgeontoda=true;
+										haydatos=true;
 									}
 									if(allthelinesonthedoc[i+49]!="")
 									{
@@ -592,7 +592,7 @@ public partial class ClassXLMLARGA :Clasedata
 										newArray.Add(allthelinesonthedoc[i+50]);
 										newArray.Add(allthelinesonthedoc[i+51]);
 										newArray.Add(allthelinesonthedoc[i+52]);
-										singlalgeontoda=true;
+										haydatos=true;
 									}
 									if(allthelinesonthedoc[i+53]!="")
 									{
@@ -603,7 +603,7 @@ public partial class ClassXLMLARGA :Clasedata
 										newArray.Add(allthelinesonthedoc[i+54]);
 										newArray.Add(allthelinesonthedoc[i+55]);
 										newArray.Add(allthelinesonthedoc[i+56]);
-										singlalgeontoda=true;
+										haydatos=true;
 									}
 									if(allthelinesonthedoc[i+57]!="")
 									{
@@ -614,7 +614,7 @@ public partial class ClassXLMLARGA :Clasedata
 										newArray.Add(allthelinesonthedoc[i+58]);
 										newArray.Add(allthelinesonthedoc[i+59]);
 										newArray.Add(allthelinesonthedoc[i+60]);
-										singlalgeontoda=true;
+										haydatos=true;
 									}
 									if(allthelinesonthedoc[i+61]!="")
 									{
@@ -625,7 +625,7 @@ public partial class ClassXLMLARGA :Clasedata
 										newArray.Add(allthelinesonthedoc[i+62]);
 										newArray.Add(allthelinesonthedoc[i+63]);
 										newArray.Add(allthelinesonthedoc[i+64]);
-										singlalgeontoda=true;
+										haydatos=true;
 									}
 								}
 
@@ -637,7 +637,7 @@ public partial class ClassXLMLARGA :Clasedata
 
 				}
 
-				if (singlalgeontoda==true ) {
+				if (haydatos==true ) {
 					wlm.WriteStartElement("Statement29");
 					for (int i=0;i<newArray.Count;i++)
 					{
