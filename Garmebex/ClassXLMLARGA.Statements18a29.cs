@@ -346,19 +346,19 @@ public partial class ClassXLMLARGA :Clasedata
 						if(newArray[i].ToString()==DSP)
 						{
 							wlm.WriteStartElement("Detail");
-							string timemad="";
-							timemad=newArray[i+1].ToString();
+							string fecha="";
+							fecha=newArray[i+1].ToString();
 							// Both the year and the expiration date are converted with "2040" as
 							// the year reference rather than the return year.
-							timemad=fc.fConviertedd_mm_YYaCCYY_MM_DDE(timemad,"2040");
-							wlm.WriteElementString("Stm27_Year",timemad);
+							fecha=fc.fConviertedd_mm_YYaCCYY_MM_DDE(fecha,"2040");
+							wlm.WriteElementString("Stm27_Year",fecha);
 							wlm.WriteElementString("Stm27_ColumnA", c.Formatint(newArray[i+2].ToString()));
 							wlm.WriteElementString("Stm27_ColumnB", c.Formatint(newArray[i+3].ToString()));
 							wlm.WriteElementString("Stm27_ColumnC", c.Formatint(newArray[i+4].ToString()));
 							wlm.WriteElementString("Stm27_ColumnD", c.Formatint(newArray[i+5].ToString()));
-							timemad=newArray[i+6].ToString();
-							timemad=fc.fConviertedd_mm_YYaCCYY_MM_DDE(timemad,"2040");
-							wlm.WriteElementString("Stm27_Expiration",timemad);
+							fecha=newArray[i+6].ToString();
+							fecha=fc.fConviertedd_mm_YYaCCYY_MM_DDE(fecha,"2040");
+							wlm.WriteElementString("Stm27_Expiration",fecha);
 							// Only column D is totalled. Columns A to C are written per row
 							// without a sum.
 							adds[1]=adds[1]+c.tranformacadealong(newArray[i+5].ToString());
