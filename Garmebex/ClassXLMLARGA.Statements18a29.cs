@@ -19,7 +19,6 @@ public partial class ClassXLMLARGA :Clasedata
 			try
 			{
 				long[] addm=new long[20];
-				addm=new long[20];
 				string []lectorescritorfloppy;
 				// Each client has three record sets, keyed by clienteid plus "1", "2" or "3" and
 				// AnejoE1. Every set is walked the same way, and its number is written as
