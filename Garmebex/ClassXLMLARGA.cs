@@ -203,7 +203,7 @@ namespace Garmebex
 
                             }
                             wlm.WriteEndElement();
-                            // Part1 holds Items 1 to 6 and is closed at 457.
+                            // Part1 holds Items 1 to 6 and is closed after H_Item6.
                             wlm.WriteStartElement("Part1");
                             if (origen == "w")
                             {
@@ -230,7 +230,7 @@ namespace Garmebex
                           {
                                 ccr = (datadeanejoh[119 + i]);
                             }
-                            // All attributes must be written before the element text at 261, or
+                            // All attributes must be written before the element text (WriteValue), or
                             // XmlWriter throws.
                             if (ccr != "")
                             {
@@ -501,8 +501,8 @@ namespace Garmebex
                                 ccr = (datadeanejoh[111 + i]);
                             }
                             wlm.WriteElementString("H_Item6",c.Formatint(ccr));
-                            // The closing order matters. This call closes Part1, 518 closes Part2,
-                            // and 519 closes the ScheduleH opened at 42.
+                            // The closing order matters. This call closes Part1, and the last two
+                            // calls close Part2 and then the ScheduleH opened at the top.
                             wlm.WriteEndElement();
                             wlm.WriteStartElement("Part2");
                             if (origen == "w")
