@@ -1,4 +1,3 @@
-using System.Windows.Forms;
 using System.Collections;
 using System.Xml;
 using automlib;
@@ -15,12 +14,11 @@ public partial class ClassXLMLARGA :Clasedata
 		public string listaqerrores;
 				public string Servidor {get;set;}
 		// staement 18
-		protected internal void statement18(XmlWriter wlm,string contribullente,string numeroderecordenjklm,string anejoqueletocajklm,string clienteid,string Anoa)
+		protected internal void statement18(XmlWriter wlm,string contribullente,string numeroderecord,string anejoqueletoca,string clienteid,string Anoa)
 		{
 			try
 			{
 				long[] addm=new long[20];
-				addm=new long[20];
 				string []lectorescritorfloppy;
 				// Each client has three record sets, keyed by clienteid plus "1", "2" or "3" and
 				// AnejoE1. Every set is walked the same way, and its number is written as
@@ -39,17 +37,17 @@ public partial class ClassXLMLARGA :Clasedata
 					{
 						if (lectorescritorfloppy[i]==DSP)
 						{
-							int afsonsonsons=0;
+							int coincidencias=0;
 							// A record is written only when all three fields match: taxpayer at
 							// +12, record number at +11 and schedule at +13. Two matches out of
 							// three leave it out.
 							if(contribullente==lectorescritorfloppy[i+12])
-							{afsonsonsons++;}
-							if(numeroderecordenjklm==lectorescritorfloppy[i+11])
-							{afsonsonsons++;}
-							if(anejoqueletocajklm==lectorescritorfloppy[i+13])
-							{afsonsonsons++;}
-							if(afsonsonsons==3)
+							{coincidencias++;}
+							if(numeroderecord==lectorescritorfloppy[i+11])
+							{coincidencias++;}
+							if(anejoqueletoca==lectorescritorfloppy[i+13])
+							{coincidencias++;}
+							if(coincidencias==3)
 							{
 							wlm.WriteStartElement("Detail");
 							wlm.WriteElementString("Stm18_Item1","1");
@@ -80,14 +78,14 @@ public partial class ClassXLMLARGA :Clasedata
 					{
 						if (lectorescritorfloppye[i]==DSP)
 						{
-							int afsonsonsons=0;
+							int coincidencias=0;
 							if(contribullente==lectorescritorfloppye[i+12])
-							{afsonsonsons++;}
-							if(numeroderecordenjklm==lectorescritorfloppye[i+11])
-							{afsonsonsons++;}
-							if(anejoqueletocajklm==lectorescritorfloppye[i+13])
-							{afsonsonsons++;}
-							if(afsonsonsons==3)
+							{coincidencias++;}
+							if(numeroderecord==lectorescritorfloppye[i+11])
+							{coincidencias++;}
+							if(anejoqueletoca==lectorescritorfloppye[i+13])
+							{coincidencias++;}
+							if(coincidencias==3)
 							{
 							wlm.WriteStartElement("Detail");
 							wlm.WriteElementString("Stm18_Item1","2");
@@ -115,14 +113,14 @@ public partial class ClassXLMLARGA :Clasedata
 						if (lectorescritorfloppya[i]==DSP)
 
 						{
-							int afsonsonsons=0;
+							int coincidencias=0;
 							if(contribullente==lectorescritorfloppya[i+12])
-							{afsonsonsons++;}
-							if(numeroderecordenjklm==lectorescritorfloppya[i+11])
-							{afsonsonsons++;}
-							if(anejoqueletocajklm==lectorescritorfloppya[i+13])
-							{afsonsonsons++;}
-							if(afsonsonsons==3)
+							{coincidencias++;}
+							if(numeroderecord==lectorescritorfloppya[i+11])
+							{coincidencias++;}
+							if(anejoqueletoca==lectorescritorfloppya[i+13])
+							{coincidencias++;}
+							if(coincidencias==3)
 							{
 							wlm.WriteStartElement("Detail");
 							wlm.WriteElementString("Stm18_Item1","3");
@@ -154,7 +152,7 @@ public partial class ClassXLMLARGA :Clasedata
 			}catch (System.Exception ex) { c.trampa(1, ex.Message); throw; }
 		}
 		// staement 25
-		protected internal void statement25(XmlWriter wlm,string clien,string Servidor,string anejoquellama,string numeroderecord,string aquienletoca,string singlestnicssdsd,string singlepercent)
+		protected internal void statement25(XmlWriter wlm,string clien,string Servidor,string anejoquellama,string numeroderecord,string aquienletoca,string codigonaics,string singlepercent)
 		{
 			try
 			{
@@ -172,7 +170,7 @@ public partial class ClassXLMLARGA :Clasedata
 				string singleextradta=aquienletoca+anejoquellama;
 				string[] allthelinesonthedoc;
 				allthelinesonthedoc=c.BinRecordLectorI(clien+AnejDETA25,Servidor);
-				bool singlalgeontoda=false;
+				bool haydatos=false;
 				if( allthelinesonthedoc!=null)
 				{
 					for (int i=0;i<allthelinesonthedoc.Length;i++)
@@ -191,7 +189,7 @@ public partial class ClassXLMLARGA :Clasedata
 									newArray.Add(allthelinesonthedoc[i+2]);
 									newArray.Add(allthelinesonthedoc[i+3]);
 									newArray.Add(allthelinesonthedoc[i+4]);
-									singlalgeontoda=true;
+									haydatos=true;
 								}
 							}
 
@@ -199,17 +197,17 @@ public partial class ClassXLMLARGA :Clasedata
 					}
 				}
 				// A non-empty NAICS code forces output even when no stored record matched.
-				if(singlestnicssdsd!="")
+				if(codigonaics!="")
 				{
-					singlalgeontoda=true;
+					haydatos=true;
 				}
-				if(singlalgeontoda==true)
+				if(haydatos==true)
 				{
 					// The Detail holds only the NAICS code and percentage passed in, not values
 					// from the matched records. At most one Detail is ever written.
 					wlm.WriteStartElement("Statement25");
 					wlm.WriteStartElement("Detail");
-					wlm.WriteElementString("Stm25_NAICS",singlestnicssdsd );
+					wlm.WriteElementString("Stm25_NAICS",codigonaics );
 					wlm.WriteElementString("Stm25_PctIncome", c.FormatDeci2(singlepercent) );
 					wlm.WriteEndElement();
 					wlm.WriteEndElement();
@@ -239,7 +237,7 @@ public partial class ClassXLMLARGA :Clasedata
 				if(anejoquellama=="n")
 				{allthelinesonthedoc=c.BinRecordLectorI(clien+"1"+AnejoN,Servidor);}
 
-				bool thesinglaestoda=false;
+				bool haydatos=false;
 				for(int i=0;i<allthelinesonthedoc.Length;i++)
 				{
 					if(allthelinesonthedoc[i]==DSP)
@@ -256,14 +254,14 @@ public partial class ClassXLMLARGA :Clasedata
 								newArray.Add(allthelinesonthedoc[i+3]);
 								newArray.Add(allthelinesonthedoc[i+4]);
 								newArray.Add(allthelinesonthedoc[i+5]);
-								thesinglaestoda=true;
+								haydatos=true;
 							}
 						}
 					}
 
 				}// Ach forloop
 
-				if (thesinglaestoda==true ) {
+				if (haydatos==true ) {
 					wlm.WriteStartElement("Statement26");
 					// Each DSP marker in newArray starts a group. In that group, +1 is the
 					// description, +2 the regular amount and +3 the ABT amount.
@@ -313,7 +311,7 @@ public partial class ClassXLMLARGA :Clasedata
 				if(anejoquellama=="n")
 				{allthelinesonthedoc=c.BinRecordLectorI(clien+"2"+AnejoN,Servidor);}
 
-				bool thesinglaestoda=false;
+				bool haydatos=false;
 				for(int i=0;i<allthelinesonthedoc.Length;i++)
 				{
 					if(allthelinesonthedoc[i]==DSP)
@@ -333,33 +331,33 @@ public partial class ClassXLMLARGA :Clasedata
 								newArray.Add(allthelinesonthedoc[i+7]);
 								newArray.Add(allthelinesonthedoc[i+8]);
 								newArray.Add(allthelinesonthedoc[i+9]);
-								thesinglaestoda=true;
+								haydatos=true;
 							}
 						}
 					}
 
 				}// Ach forloop
 
-				if (thesinglaestoda==true ) {
+				if (haydatos==true ) {
 					wlm.WriteStartElement("Statement27");
 					for (int i=0;i<newArray.Count;i++)
 					{
 						if(newArray[i].ToString()==DSP)
 						{
 							wlm.WriteStartElement("Detail");
-							string timemad="";
-							timemad=newArray[i+1].ToString();
+							string fecha="";
+							fecha=newArray[i+1].ToString();
 							// Both the year and the expiration date are converted with "2040" as
 							// the year reference rather than the return year.
-							timemad=fc.fConviertedd_mm_YYaCCYY_MM_DDE(timemad,"2040");
-							wlm.WriteElementString("Stm27_Year",timemad);
+							fecha=fc.fConviertedd_mm_YYaCCYY_MM_DDE(fecha,"2040");
+							wlm.WriteElementString("Stm27_Year",fecha);
 							wlm.WriteElementString("Stm27_ColumnA", c.Formatint(newArray[i+2].ToString()));
 							wlm.WriteElementString("Stm27_ColumnB", c.Formatint(newArray[i+3].ToString()));
 							wlm.WriteElementString("Stm27_ColumnC", c.Formatint(newArray[i+4].ToString()));
 							wlm.WriteElementString("Stm27_ColumnD", c.Formatint(newArray[i+5].ToString()));
-							timemad=newArray[i+6].ToString();
-							timemad=fc.fConviertedd_mm_YYaCCYY_MM_DDE(timemad,"2040");
-							wlm.WriteElementString("Stm27_Expiration",timemad);
+							fecha=newArray[i+6].ToString();
+							fecha=fc.fConviertedd_mm_YYaCCYY_MM_DDE(fecha,"2040");
+							wlm.WriteElementString("Stm27_Expiration",fecha);
 							// Only column D is totalled. Columns A to C are written per row
 							// without a sum.
 							adds[1]=adds[1]+c.tranformacadealong(newArray[i+5].ToString());
@@ -387,11 +385,11 @@ public partial class ClassXLMLARGA :Clasedata
 				string singleclave="";
 				string singleclave2="";
 				string singlealphaclave="";
-				string nonewCommend="";
+				string clavecontribuyente="";
                 long[] addonalpha = new long[14];
                 long[] addoregular = new long[14];
                 string []allthelinesonthedoc=new string[10];
-                bool singlalgeontoda=false;
+                bool haydatos=false;
 
                 // ------ CHEKAR EL ANEJO.
 				if (aquienletoca=="1"){singleclave="1";}
@@ -419,11 +417,11 @@ public partial class ClassXLMLARGA :Clasedata
 				if (anejoquellama=="n"){singlealphaclave="13";}
                 //---- PEGO EL ANEJO Y SE HACE COMPLETO.
 
-				nonewCommend=singleclave;
+				clavecontribuyente=singleclave;
 				// Codes are joined as text. Taxpayer "1" with schedule "j" gives "14" for regular
 				// and "15" for ABT. Taxpayer "2" with "m" gives "210" and "211".
 				singleclave=singleclave+singleclave2;
-				singlealphaclave=nonewCommend+singlealphaclave;
+				singlealphaclave=clavecontribuyente+singlealphaclave;
 
 
                 //----- LEE EL ANEJO QUE LE DIGO.
@@ -460,7 +458,7 @@ public partial class ClassXLMLARGA :Clasedata
 										newArray.Add(allthelinesonthedoc[i+2]);
 										newArray.Add(allthelinesonthedoc[i+3]);
 										newArray.Add(allthelinesonthedoc[i+4]);
-										singlalgeontoda=true;
+										haydatos=true;
 									}
 									if(allthelinesonthedoc[i+5]!="")
 									{
@@ -471,7 +469,7 @@ public partial class ClassXLMLARGA :Clasedata
 										newArray.Add(allthelinesonthedoc[i+6]);
 										newArray.Add(allthelinesonthedoc[i+7]);
 										newArray.Add(allthelinesonthedoc[i+8]);
-										singlalgeontoda=true;
+										haydatos=true;
 									}
 									//aqui va 3
 									if(allthelinesonthedoc[i+9]!="")
@@ -483,7 +481,7 @@ public partial class ClassXLMLARGA :Clasedata
 										newArray.Add(allthelinesonthedoc[i+10]);
 										newArray.Add(allthelinesonthedoc[i+11]);
 										newArray.Add(allthelinesonthedoc[i+12]);
-										singlalgeontoda=true;
+										haydatos=true;
 									}
 									if(allthelinesonthedoc[i+13]!="")
 									{
@@ -494,7 +492,7 @@ public partial class ClassXLMLARGA :Clasedata
 										newArray.Add(allthelinesonthedoc[i+14]);
 										newArray.Add(allthelinesonthedoc[i+15]);
 										newArray.Add(allthelinesonthedoc[i+16]);
-										singlalgeontoda=true;
+										haydatos=true;
 									}
 									if(allthelinesonthedoc[i+17]!="")
 									{
@@ -505,7 +503,7 @@ public partial class ClassXLMLARGA :Clasedata
 										newArray.Add(allthelinesonthedoc[i+18]);
 										newArray.Add(allthelinesonthedoc[i+19]);
 										newArray.Add(allthelinesonthedoc[i+20]);
-										singlalgeontoda=true;
+										haydatos=true;
 									}
 									if(allthelinesonthedoc[i+21]!="")
 									{
@@ -516,7 +514,7 @@ public partial class ClassXLMLARGA :Clasedata
 										newArray.Add(allthelinesonthedoc[i+22]);
 										newArray.Add(allthelinesonthedoc[i+23]);
 										newArray.Add(allthelinesonthedoc[i+24]);
-										singlalgeontoda=true;
+										haydatos=true;
 									}
 									if(allthelinesonthedoc[i+25]!="")
 									{
@@ -527,7 +525,7 @@ public partial class ClassXLMLARGA :Clasedata
 										newArray.Add(allthelinesonthedoc[i+26]);
 										newArray.Add(allthelinesonthedoc[i+27]);
 										newArray.Add(allthelinesonthedoc[i+28]);
-										singlalgeontoda=true;
+										haydatos=true;
 									}
 									if(allthelinesonthedoc[i+29]!="")
 									{
@@ -538,7 +536,7 @@ public partial class ClassXLMLARGA :Clasedata
 										newArray.Add(allthelinesonthedoc[i+30]);
 										newArray.Add(allthelinesonthedoc[i+31]);
 										newArray.Add(allthelinesonthedoc[i+32]);
-										singlalgeontoda=true;
+										haydatos=true;
 									}
 									if(allthelinesonthedoc[i+33]!="")
 									{
@@ -549,7 +547,7 @@ public partial class ClassXLMLARGA :Clasedata
 										newArray.Add(allthelinesonthedoc[i+34]);
 										newArray.Add(allthelinesonthedoc[i+35]);
 										newArray.Add(allthelinesonthedoc[i+36]);
-										singlalgeontoda=true;
+										haydatos=true;
 									}
 									if(allthelinesonthedoc[i+37]!="")
 									{
@@ -560,7 +558,7 @@ public partial class ClassXLMLARGA :Clasedata
 										newArray.Add(allthelinesonthedoc[i+38]);
 										newArray.Add(allthelinesonthedoc[i+39]);
 										newArray.Add(allthelinesonthedoc[i+40]);
-										singlalgeontoda=true;
+										haydatos=true;
 									}
 									if(allthelinesonthedoc[i+41]!="")
 									{
@@ -571,7 +569,7 @@ public partial class ClassXLMLARGA :Clasedata
 										newArray.Add(allthelinesonthedoc[i+42]);
 										newArray.Add(allthelinesonthedoc[i+43]);
 										newArray.Add(allthelinesonthedoc[i+44]);
-										singlalgeontoda=true;
+										haydatos=true;
 									}
 									if(allthelinesonthedoc[i+45]!="")
 									{
@@ -582,7 +580,7 @@ public partial class ClassXLMLARGA :Clasedata
 										newArray.Add(allthelinesonthedoc[i+46]);
 										newArray.Add(allthelinesonthedoc[i+47]);
 										newArray.Add(allthelinesonthedoc[i+48]);
-										singlalgeontoda=true;
+										haydatos=true;
 									}
 									if(allthelinesonthedoc[i+49]!="")
 									{
@@ -593,7 +591,7 @@ public partial class ClassXLMLARGA :Clasedata
 										newArray.Add(allthelinesonthedoc[i+50]);
 										newArray.Add(allthelinesonthedoc[i+51]);
 										newArray.Add(allthelinesonthedoc[i+52]);
-										singlalgeontoda=true;
+										haydatos=true;
 									}
 									if(allthelinesonthedoc[i+53]!="")
 									{
@@ -604,7 +602,7 @@ public partial class ClassXLMLARGA :Clasedata
 										newArray.Add(allthelinesonthedoc[i+54]);
 										newArray.Add(allthelinesonthedoc[i+55]);
 										newArray.Add(allthelinesonthedoc[i+56]);
-										singlalgeontoda=true;
+										haydatos=true;
 									}
 									if(allthelinesonthedoc[i+57]!="")
 									{
@@ -615,7 +613,7 @@ public partial class ClassXLMLARGA :Clasedata
 										newArray.Add(allthelinesonthedoc[i+58]);
 										newArray.Add(allthelinesonthedoc[i+59]);
 										newArray.Add(allthelinesonthedoc[i+60]);
-										singlalgeontoda=true;
+										haydatos=true;
 									}
 									if(allthelinesonthedoc[i+61]!="")
 									{
@@ -626,7 +624,7 @@ public partial class ClassXLMLARGA :Clasedata
 										newArray.Add(allthelinesonthedoc[i+62]);
 										newArray.Add(allthelinesonthedoc[i+63]);
 										newArray.Add(allthelinesonthedoc[i+64]);
-										singlalgeontoda=true;
+										haydatos=true;
 									}
 								}
 
@@ -638,42 +636,42 @@ public partial class ClassXLMLARGA :Clasedata
 
 				}
 
-				if (singlalgeontoda==true ) {
+				if (haydatos==true ) {
 					wlm.WriteStartElement("Statement29");
 					for (int i=0;i<newArray.Count;i++)
 					{
 						if(newArray[i].ToString()==DSP)
 						{
 							wlm.WriteStartElement("Detail");
-							string singSongstring="";
-							singSongstring="ABT";
+							string etiqueta="";
+							etiqueta="ABT";
 							// Only a flag of "1" is labelled Regular. Any other value, empty
 							// included, is treated as ABT.
-							if (newArray[i+1].ToString()=="1") {singSongstring="Regular";}
-							wlm.WriteElementString("Stm29_Tax", singSongstring );
+							if (newArray[i+1].ToString()=="1") {etiqueta="Regular";}
+							wlm.WriteElementString("Stm29_Tax", etiqueta );
 							// Category numbers follow the group order in the record, so group 1 is
 							// SalEmp and group 16 is Other. An unknown number keeps the tax label
 							// written just above.
-							if (newArray[i+2].ToString()=="1") {singSongstring="SalEmp";}
-							if (newArray[i+2].ToString()=="2") {singSongstring="SalUni";}
-							if (newArray[i+2].ToString()=="3") {singSongstring="ServicesPR";}
-							if (newArray[i+2].ToString()=="4") {singSongstring="ServicesOth";}
-							if (newArray[i+2].ToString()=="5") {singSongstring="Rent";}
-							if (newArray[i+2].ToString()=="6") {singSongstring="Insurance";}
-							if (newArray[i+2].ToString()=="7") {singSongstring="Telecom";}
-							if (newArray[i+2].ToString()=="8") {singSongstring="Internet";}
-							if (newArray[i+2].ToString()=="9") {singSongstring="Bundle";}
-							if (newArray[i+2].ToString()=="10") {singSongstring="Ads";}
-							if (newArray[i+2].ToString()=="11") {singSongstring="Royalties";}
-							if (newArray[i+2].ToString()=="12") {singSongstring="Virtual";}
-							if (newArray[i+2].ToString()=="13") {singSongstring="Prof";}// professional fee
-							if (newArray[i+2].ToString()=="14") {singSongstring="Homeown";}// homeowers
-							if (newArray[i+2].ToString()=="15") {singSongstring="CompPayment";}// computer payroll
-							if (newArray[i+2].ToString()=="16") {singSongstring="Other";}// other
+							if (newArray[i+2].ToString()=="1") {etiqueta="SalEmp";}
+							if (newArray[i+2].ToString()=="2") {etiqueta="SalUni";}
+							if (newArray[i+2].ToString()=="3") {etiqueta="ServicesPR";}
+							if (newArray[i+2].ToString()=="4") {etiqueta="ServicesOth";}
+							if (newArray[i+2].ToString()=="5") {etiqueta="Rent";}
+							if (newArray[i+2].ToString()=="6") {etiqueta="Insurance";}
+							if (newArray[i+2].ToString()=="7") {etiqueta="Telecom";}
+							if (newArray[i+2].ToString()=="8") {etiqueta="Internet";}
+							if (newArray[i+2].ToString()=="9") {etiqueta="Bundle";}
+							if (newArray[i+2].ToString()=="10") {etiqueta="Ads";}
+							if (newArray[i+2].ToString()=="11") {etiqueta="Royalties";}
+							if (newArray[i+2].ToString()=="12") {etiqueta="Virtual";}
+							if (newArray[i+2].ToString()=="13") {etiqueta="Prof";}// professional fee
+							if (newArray[i+2].ToString()=="14") {etiqueta="Homeown";}// homeowers
+							if (newArray[i+2].ToString()=="15") {etiqueta="CompPayment";}// computer payroll
+							if (newArray[i+2].ToString()=="16") {etiqueta="Other";}// other
 
-							wlm.WriteElementString("Stm29_Deduction",  singSongstring);
+							wlm.WriteElementString("Stm29_Deduction",  etiqueta);
 
-							singSongstring="";
+							etiqueta="";
 							wlm.WriteElementString("Stm29_ColumnA",c.Formatint(newArray[i+3].ToString()));
 							wlm.WriteElementString("Stm29_ColumnB",c.Formatint(newArray[i+4].ToString()));
 							wlm.WriteElementString("Stm29_ColumnC",c.Formatint(newArray[i+5].ToString()));

@@ -1,7 +1,6 @@
 using System;
 
 
-using System.Linq;
 
 
 
@@ -265,7 +264,7 @@ namespace Garmebex
         /// number (offset 11) and anejo (offset 13) all equal the arguments. Returns true only when
         /// ScheduleE1 was written; any exception is logged and thrown on to the caller.
         /// </summary>
-        protected internal bool e1e1e1(XmlWriter wlm, string contribullente, string numeroderecordenjklm, string anejoqueletocajklm, string clienteid)
+        protected internal bool anejoE1(XmlWriter wlm, string contribullente, string numeroderecord, string anejoqueletoca, string clienteid)
         {
             try
             {
@@ -300,8 +299,8 @@ namespace Garmebex
 
                             int vCodicionintanejoE = 0;
                             if (contribullente == vFormula[i1 + 12]) { vCodicionintanejoE++; }
-                            if (numeroderecordenjklm == vFormula[i1 + 11]) { vCodicionintanejoE++; }
-                            if (anejoqueletocajklm == vFormula[i1 + 13]) { vCodicionintanejoE++; }
+                            if (numeroderecord == vFormula[i1 + 11]) { vCodicionintanejoE++; }
+                            if (anejoqueletoca == vFormula[i1 + 13]) { vCodicionintanejoE++; }
                             if (vCodicionintanejoE == 3)
                             {
                                 TA[1] = TA[1] + c.tranformacadealong(vFormula[i1 + 4]);
@@ -327,8 +326,8 @@ namespace Garmebex
 
                             int vCodicionintanejoE = 0;
                             if (contribullente == vFormula4[i1 + 12]) { vCodicionintanejoE++; }
-                            if (numeroderecordenjklm == vFormula4[i1 + 11]) { vCodicionintanejoE++; }
-                            if (anejoqueletocajklm == vFormula4[i1 + 13]) { vCodicionintanejoE++; }
+                            if (numeroderecord == vFormula4[i1 + 11]) { vCodicionintanejoE++; }
+                            if (anejoqueletoca == vFormula4[i1 + 13]) { vCodicionintanejoE++; }
                             if (vCodicionintanejoE == 3)
                             {
                                 TA[2] = TA[2] + c.tranformacadealong(vFormula4[i1 + 4]);
@@ -352,8 +351,8 @@ namespace Garmebex
 
                             int vCodicionintanejoE = 0;
                             if (contribullente == vFormula6[i1 + 12]) { vCodicionintanejoE++; }
-                            if (numeroderecordenjklm == vFormula6[i1 + 11]) { vCodicionintanejoE++; }
-                            if (anejoqueletocajklm == vFormula6[i1 + 13]) { vCodicionintanejoE++; }
+                            if (numeroderecord == vFormula6[i1 + 11]) { vCodicionintanejoE++; }
+                            if (anejoqueletoca == vFormula6[i1 + 13]) { vCodicionintanejoE++; }
                             if (vCodicionintanejoE == 3)
                             {
                                 TA[3] = TA[3] + c.tranformacadealong(vFormula6[i1 + 4]);
@@ -417,7 +416,7 @@ namespace Garmebex
         /// (anejo), offset 6 goes to Column4 and offset 8 goes to Column6. Returns true only when
         /// ScheduleE was written; any exception is logged and thrown on to the caller.
         /// </summary>
-        protected internal bool eee(XmlWriter wlm, string contribullente, string numeroderecordenjklm, string anejoqueletocajklm, string clienteid, string secuensia)
+        protected internal bool anejoE(XmlWriter wlm, string contribullente, string numeroderecord, string anejoqueletoca, string clienteid, string secuensia)
         {
 
             try
@@ -453,8 +452,8 @@ namespace Garmebex
 
                             int vCodicionintanejoE = 0;
                             if (contribullente == vFormula[i1 + 12]) { vCodicionintanejoE++; }
-                            if (numeroderecordenjklm == vFormula[i1 + 11]) { vCodicionintanejoE++; }
-                            if (anejoqueletocajklm == vFormula[i1 + 13]) { vCodicionintanejoE++; }
+                            if (numeroderecord == vFormula[i1 + 11]) { vCodicionintanejoE++; }
+                            if (anejoqueletoca == vFormula[i1 + 13]) { vCodicionintanejoE++; }
                             if (vCodicionintanejoE == 3)
                             {
                                 TA[1] = TA[1] + c.tranformacadealong(vFormula[i1 + 6]);
@@ -473,8 +472,8 @@ namespace Garmebex
 
                             int vCodicionintanejoE = 0;
                             if (contribullente == vFormula4[i1 + 12]) { vCodicionintanejoE++; }
-                            if (numeroderecordenjklm == vFormula4[i1 + 11]) { vCodicionintanejoE++; }
-                            if (anejoqueletocajklm == vFormula4[i1 + 13]) { vCodicionintanejoE++; }
+                            if (numeroderecord == vFormula4[i1 + 11]) { vCodicionintanejoE++; }
+                            if (anejoqueletoca == vFormula4[i1 + 13]) { vCodicionintanejoE++; }
                             if (vCodicionintanejoE == 3)
                             {
                                 TA[2] = TA[2] + c.tranformacadealong(vFormula4[i1 + 6]);
@@ -492,8 +491,8 @@ namespace Garmebex
 
                             int vCodicionintanejoE = 0;
                             if (contribullente == vFormula6[i1 + 12]) { vCodicionintanejoE++; }
-                            if (numeroderecordenjklm == vFormula6[i1 + 11]) { vCodicionintanejoE++; }
-                            if (anejoqueletocajklm == vFormula6[i1 + 13]) { vCodicionintanejoE++; }
+                            if (numeroderecord == vFormula6[i1 + 11]) { vCodicionintanejoE++; }
+                            if (anejoqueletoca == vFormula6[i1 + 13]) { vCodicionintanejoE++; }
                             if (vCodicionintanejoE == 3)
                             {
                                 TA[3] = TA[3] + c.tranformacadealong(vFormula6[i1 + 6]);
@@ -513,8 +512,8 @@ namespace Garmebex
 
                             int vCodicionintanejoE = 0;
                             if (contribullente == vFormula8[i1 + 12]) { vCodicionintanejoE++; }
-                            if (numeroderecordenjklm == vFormula8[i1 + 11]) { vCodicionintanejoE++; }
-                            if (anejoqueletocajklm == vFormula8[i1 + 13]) { vCodicionintanejoE++; }
+                            if (numeroderecord == vFormula8[i1 + 11]) { vCodicionintanejoE++; }
+                            if (anejoqueletoca == vFormula8[i1 + 13]) { vCodicionintanejoE++; }
                             if (vCodicionintanejoE == 3)
                             {
                                 TA[4] = TA[4] + c.tranformacadealong(vFormula8[i1 + 6]);
@@ -536,8 +535,8 @@ namespace Garmebex
 
                             int vCodicionintanejoE = 0;
                             if (contribullente == vFormula10[i1 + 12]) { vCodicionintanejoE++; }
-                            if (numeroderecordenjklm == vFormula10[i1 + 11]) { vCodicionintanejoE++; }
-                            if (anejoqueletocajklm == vFormula10[i1 + 13]) { vCodicionintanejoE++; }
+                            if (numeroderecord == vFormula10[i1 + 11]) { vCodicionintanejoE++; }
+                            if (anejoqueletoca == vFormula10[i1 + 13]) { vCodicionintanejoE++; }
                             if (vCodicionintanejoE == 3)
                             {
                                 TA[5] = TA[5] + c.tranformacadealong(vFormula10[i1 + 6]);
@@ -565,8 +564,8 @@ namespace Garmebex
                             // feeds E_VehicleLeaseNumber, so a DSP in this array needs only five
                             // entries after it.
                             if (contribullente == vFormula12[i1 + 3]) { vCodicionintanejoE++; }
-                            if (numeroderecordenjklm == vFormula12[i1 + 4]) { vCodicionintanejoE++; }
-                            if (anejoqueletocajklm == vFormula12[i1 + 5]) { vCodicionintanejoE++; }
+                            if (numeroderecord == vFormula12[i1 + 4]) { vCodicionintanejoE++; }
+                            if (anejoqueletoca == vFormula12[i1 + 5]) { vCodicionintanejoE++; }
                             if (vCodicionintanejoE == 3)
                             {
                                 TA1[6] = TA1[6] + c.tranformacadealong(vFormula12[i1 + 1]);
@@ -665,11 +664,11 @@ namespace Garmebex
         /// clienteid + "1" through "5" + AnejoE. The arrays are read twice: the first pass only
         /// decides whether any offset-8 sum is positive, and the second writes the Details and
         /// rebuilds the totals. For the same arguments, its column totals equal the E_Col4 and
-        /// E_Col6 items A to E that eee writes, because both read offsets 6 and 8 from the same
+        /// E_Col6 items A to E that anejoE writes, because both read offsets 6 and 8 from the same
         /// records, less the assets whose type is two characters or fewer (their Detail has no
         /// amounts).
         /// </summary>
-        protected internal void statement17(XmlWriter wlm, string contribullente, string numeroderecordenjklm, string anejoqueletocajklm, string clienteid, string Anoa)
+        protected internal void statement17(XmlWriter wlm, string contribullente, string numeroderecord, string anejoqueletoca, string clienteid, string Anoa)
         {
 
             try
@@ -706,8 +705,8 @@ namespace Garmebex
 
                             int vCodicionintanejoE = 0;
                             if (contribullente == vFormula[i1 + 12]) { vCodicionintanejoE++; }
-                            if (numeroderecordenjklm == vFormula[i1 + 11]) { vCodicionintanejoE++; }
-                            if (anejoqueletocajklm == vFormula[i1 + 13]) { vCodicionintanejoE++; }
+                            if (numeroderecord == vFormula[i1 + 11]) { vCodicionintanejoE++; }
+                            if (anejoqueletoca == vFormula[i1 + 13]) { vCodicionintanejoE++; }
                             if (vCodicionintanejoE == 3)
                             {
                                 TA[1] = TA[1] + c.tranformacadealong(vFormula[i1 + 5]);
@@ -728,8 +727,8 @@ namespace Garmebex
 
                             int vCodicionintanejoE = 0;
                             if (contribullente == vFormula4[i1 + 12]) { vCodicionintanejoE++; }
-                            if (numeroderecordenjklm == vFormula4[i1 + 11]) { vCodicionintanejoE++; }
-                            if (anejoqueletocajklm == vFormula4[i1 + 13]) { vCodicionintanejoE++; }
+                            if (numeroderecord == vFormula4[i1 + 11]) { vCodicionintanejoE++; }
+                            if (anejoqueletoca == vFormula4[i1 + 13]) { vCodicionintanejoE++; }
                             if (vCodicionintanejoE == 3)
                             {
                                 TA[2] = TA[2] + c.tranformacadealong(vFormula4[i1 + 6]);
@@ -752,8 +751,8 @@ namespace Garmebex
 
                             int vCodicionintanejoE = 0;
                             if (contribullente == vFormula6[i1 + 12]) { vCodicionintanejoE++; }
-                            if (numeroderecordenjklm == vFormula6[i1 + 11]) { vCodicionintanejoE++; }
-                            if (anejoqueletocajklm == vFormula6[i1 + 13]) { vCodicionintanejoE++; }
+                            if (numeroderecord == vFormula6[i1 + 11]) { vCodicionintanejoE++; }
+                            if (anejoqueletoca == vFormula6[i1 + 13]) { vCodicionintanejoE++; }
                             if (vCodicionintanejoE == 3)
                             {
                                 TA[3] = TA[3] + c.tranformacadealong(vFormula6[i1 + 6]);
@@ -773,8 +772,8 @@ namespace Garmebex
                         {
                             int vCodicionintanejoE = 0;
                             if (contribullente == vFormula8[i1 + 12]) { vCodicionintanejoE++; }
-                            if (numeroderecordenjklm == vFormula8[i1 + 11]) { vCodicionintanejoE++; }
-                            if (anejoqueletocajklm == vFormula8[i1 + 13]) { vCodicionintanejoE++; }
+                            if (numeroderecord == vFormula8[i1 + 11]) { vCodicionintanejoE++; }
+                            if (anejoqueletoca == vFormula8[i1 + 13]) { vCodicionintanejoE++; }
                             if (vCodicionintanejoE == 3)
                             {
                                 TA[4] = TA[4] + c.tranformacadealong(vFormula8[i1 + 6]);
@@ -796,8 +795,8 @@ namespace Garmebex
 
                             int vCodicionintanejoE = 0;
                             if (contribullente == vFormula10[i1 + 12]) { vCodicionintanejoE++; }
-                            if (numeroderecordenjklm == vFormula10[i1 + 11]) { vCodicionintanejoE++; }
-                            if (anejoqueletocajklm == vFormula10[i1 + 13]) { vCodicionintanejoE++; }
+                            if (numeroderecord == vFormula10[i1 + 11]) { vCodicionintanejoE++; }
+                            if (anejoqueletoca == vFormula10[i1 + 13]) { vCodicionintanejoE++; }
                             if (vCodicionintanejoE == 3)
                             {
                                 TA[5] = TA[5] + c.tranformacadealong(vFormula10[i1 + 6]);
@@ -846,8 +845,8 @@ namespace Garmebex
 
                                 int vCodicionintanejoE = 0;
                                 if (contribullente == vFormula[i1 + 12]) { vCodicionintanejoE++; }
-                                if (numeroderecordenjklm == vFormula[i1 + 11]) { vCodicionintanejoE++; }
-                                if (anejoqueletocajklm == vFormula[i1 + 13]) { vCodicionintanejoE++; }
+                                if (numeroderecord == vFormula[i1 + 11]) { vCodicionintanejoE++; }
+                                if (anejoqueletoca == vFormula[i1 + 13]) { vCodicionintanejoE++; }
                                 if (vCodicionintanejoE == 3)
                                 {
                                     wlm.WriteStartElement("Detail");
@@ -913,8 +912,8 @@ namespace Garmebex
 
                                 int vCodicionintanejoE = 0;
                                 if (contribullente == vFormula4[i1 + 12]) { vCodicionintanejoE++; }
-                                if (numeroderecordenjklm == vFormula4[i1 + 11]) { vCodicionintanejoE++; }
-                                if (anejoqueletocajklm == vFormula4[i1 + 13]) { vCodicionintanejoE++; }
+                                if (numeroderecord == vFormula4[i1 + 11]) { vCodicionintanejoE++; }
+                                if (anejoqueletoca == vFormula4[i1 + 13]) { vCodicionintanejoE++; }
                                 if (vCodicionintanejoE == 3)
                                 {
                                     wlm.WriteStartElement("Detail");
@@ -969,8 +968,8 @@ namespace Garmebex
 
                                 int vCodicionintanejoE = 0;
                                 if (contribullente == vFormula6[i1 + 12]) { vCodicionintanejoE++; }
-                                if (numeroderecordenjklm == vFormula6[i1 + 11]) { vCodicionintanejoE++; }
-                                if (anejoqueletocajklm == vFormula6[i1 + 13]) { vCodicionintanejoE++; }
+                                if (numeroderecord == vFormula6[i1 + 11]) { vCodicionintanejoE++; }
+                                if (anejoqueletoca == vFormula6[i1 + 13]) { vCodicionintanejoE++; }
                                 if (vCodicionintanejoE == 3)
                                 {
                                     wlm.WriteStartElement("Detail");
@@ -1024,8 +1023,8 @@ namespace Garmebex
 
                                 int vCodicionintanejoE = 0;
                                 if (contribullente == vFormula8[i1 + 12]) { vCodicionintanejoE++; }
-                                if (numeroderecordenjklm == vFormula8[i1 + 11]) { vCodicionintanejoE++; }
-                                if (anejoqueletocajklm == vFormula8[i1 + 13]) { vCodicionintanejoE++; }
+                                if (numeroderecord == vFormula8[i1 + 11]) { vCodicionintanejoE++; }
+                                if (anejoqueletoca == vFormula8[i1 + 13]) { vCodicionintanejoE++; }
                                 if (vCodicionintanejoE == 3)
                                 {
 
@@ -1079,8 +1078,8 @@ namespace Garmebex
 
                                 int vCodicionintanejoE = 0;
                                 if (contribullente == vFormula10[i1 + 12]) { vCodicionintanejoE++; }
-                                if (numeroderecordenjklm == vFormula10[i1 + 11]) { vCodicionintanejoE++; }
-                                if (anejoqueletocajklm == vFormula10[i1 + 13]) { vCodicionintanejoE++; }
+                                if (numeroderecord == vFormula10[i1 + 11]) { vCodicionintanejoE++; }
+                                if (anejoqueletoca == vFormula10[i1 + 13]) { vCodicionintanejoE++; }
                                 if (vCodicionintanejoE == 3)
                                 {
 
