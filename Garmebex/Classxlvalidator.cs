@@ -17,13 +17,13 @@ namespace Garmebex
          string servidor = "";
         automlib.Classfechas1 fc = new automlib.Classfechas1();
         automlib.Cautom c = new automlib.Cautom();
-        string mmm = "", mmm1 = "Yes";
+        string cantidadaReintNeto = "", verciongratis = "Yes";
         string tsoftwareidm = "", tformversion = "", tsoftwareversion = "";
 
         public int TipoPlanilla { get => tipoplanilla; set => tipoplanilla = value; }
         public string Servidor { get => servidor; set => servidor = value; }
-        public string CantidadaReintNeto { get => mmm; set => mmm = value; }
-        public string Verciongratis { get => mmm1; set => mmm1 = value; }
+        public string CantidadaReintNeto { get => cantidadaReintNeto; set => cantidadaReintNeto = value; }
+        public string Verciongratis { get => verciongratis; set => verciongratis = value; }
 
         public string TSoftwareIdm { get => tsoftwareidm; set => tsoftwareidm = value; }
         public string TFormVersion { get => tformversion; set => tformversion = value; }
@@ -40,7 +40,7 @@ namespace Garmebex
         string urlpath = "RTN.IITPRM.xsd";
 
         /// <summary>
-        /// Not wired to the reader settings; validarXlm uses settingsValidationEventHandler
+        /// Not wired to the reader settings; validarXlm uses ErroresValidationEventHandler
         /// instead.
         /// </summary>
         public void ValidationHandler(object sender, ValidationEventArgs args)
@@ -72,7 +72,7 @@ namespace Garmebex
               
                 settings.ValidationFlags = System.Xml.Schema.XmlSchemaValidationFlags.ReportValidationWarnings;
                 settings.ValidationType = ValidationType.Schema;
-                settings.ValidationEventHandler += new ValidationEventHandler(settingsValidationEventHandler);
+                settings.ValidationEventHandler += new ValidationEventHandler(ErroresValidationEventHandler);
 
                 using (XmlReader reader = XmlReader.Create(strXMLDoc, settings))
                     while (reader.Read()) ;
@@ -104,7 +104,7 @@ namespace Garmebex
         /// Collects only Error severity; warnings reach this handler but are dropped, so they never
         /// make validarXlm return false.
         /// </summary>
-        private static void settingsValidationEventHandler(object sender, System.Xml.Schema.ValidationEventArgs e)
+        private static void ErroresValidationEventHandler(object sender, System.Xml.Schema.ValidationEventArgs e)
         {
             // Each entry carries the line number of the failing node.
             if (e.Severity == XmlSeverityType.Error)
