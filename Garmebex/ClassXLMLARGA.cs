@@ -26,22 +26,22 @@ namespace Garmebex
                     if (DSP == datadeanejoh[i])
                     {
                         tl = false;
-                        string ccr = "";
+                        string valor = "";
 
                         if (origen == "h")
                         {
                             // For "h" the selection flag is at offset 77. For "w" it is at offset
                             // 62.
-                            ccr = datadeanejoh[77 + i];
+                            valor = datadeanejoh[77 + i];
                         }
                         if (origen == "w")
                         {
-                            ccr = datadeanejoh[62 + i];
+                            valor = datadeanejoh[62 + i];
                         }
                        
                         // Only a flag of exactly "1" writes the record. For any origen other than
-                        // "h" or "w", ccr stays "" and nothing is written.
-                        if (ccr == "1")
+                        // "h" or "w", valor stays "" and nothing is written.
+                        if (valor == "1")
                         {
                             tl = true;
                         }
@@ -49,92 +49,92 @@ namespace Garmebex
                         {
                             wlm.WriteStartElement("ScheduleH");
                            
-                            ccr = "";
+                            valor = "";
                             // The default is "Taxpayer". Only a "2" in the recipient field (74 for
                             // "h", 55 for "w") switches it to "Spouse".
-                            ccr = "Taxpayer";
+                            valor = "Taxpayer";
 
 
 
 
-                            if ((origen == "h") && ((datadeanejoh[74 + i]) == "2")) { ccr = "Spouse"; }
-                            if ((origen == "w") && ((datadeanejoh[55 + i]) == "2")) { ccr = "Spouse"; }
+                            if ((origen == "h") && ((datadeanejoh[74 + i]) == "2")) { valor = "Spouse"; }
+                            if ((origen == "w") && ((datadeanejoh[55 + i]) == "2")) { valor = "Spouse"; }
                             
-                            wlm.WriteElementString("H_RecipientOfPension",ccr);
+                            wlm.WriteElementString("H_RecipientOfPension",valor);
                             // For "h", either flag at 65 or 70 gives "Annuity". For "w" the flag
                             // at 160 is tested last, so it wins when both 160 and 168 are "1".
-                            ccr = "Pension";
+                            valor = "Pension";
                             if (origen == "h")
                             {
-                                if ((datadeanejoh[65 + i]) == "1") { ccr = "Annuity"; }
-                                if ((datadeanejoh[70 + i]) == "1") { ccr = "Annuity"; }
+                                if ((datadeanejoh[65 + i]) == "1") { valor = "Annuity"; }
+                                if ((datadeanejoh[70 + i]) == "1") { valor = "Annuity"; }
                             }
                             if (origen == "w")
                             {
-                                if ((datadeanejoh[168 + i]) == "1") { ccr = "Pension"; }
-                                if ((datadeanejoh[160 + i]) == "1") { ccr = "Annuity"; }
+                                if ((datadeanejoh[168 + i]) == "1") { valor = "Pension"; }
+                                if ((datadeanejoh[160 + i]) == "1") { valor = "Annuity"; }
                             }
-                            wlm.WriteElementString("H_TypeOfIncome", ccr);
-                            ccr = "";
+                            wlm.WriteElementString("H_TypeOfIncome", valor);
+                            valor = "";
                             
                             if (origen == "h")
                             {
                                 // The default is "ELA". The flag at 158 is tested after 157, so
                                 // "PVT" wins when both are "1". "w" records are always "FED".
-                                ccr = "ELA";
-                                if ((datadeanejoh[157 + i]) == "1") { ccr = "FED"; }
-                                if ((datadeanejoh[158 + i]) == "1") { ccr = "PVT"; }
+                                valor = "ELA";
+                                if ((datadeanejoh[157 + i]) == "1") { valor = "FED"; }
+                                if ((datadeanejoh[158 + i]) == "1") { valor = "PVT"; }
                             }
                             if (origen == "w")
                             {
-                                ccr = "FED";
+                                valor = "FED";
                             }
 
-                            wlm.WriteElementString("H_PensionGranter", ccr);
-                            ccr = "";
+                            wlm.WriteElementString("H_PensionGranter", valor);
+                            valor = "";
 
                             // Both statement types read offsets 169 and 170. "NQP" wins when both
                             // are "1", and the element is written empty when neither is.
                             if (origen == "h")
                             {
-                                if ((datadeanejoh[169 + i]) == "1") { ccr = "ELA"; }
-                                if ((datadeanejoh[170 + i]) == "1") { ccr = "NQP"; }
+                                if ((datadeanejoh[169 + i]) == "1") { valor = "ELA"; }
+                                if ((datadeanejoh[170 + i]) == "1") { valor = "NQP"; }
 
                             }
                             if (origen == "w")
                             {
-                                if ((datadeanejoh[169 + i]) == "1") { ccr = "ELA"; }
-                                if ((datadeanejoh[170 + i]) == "1") { ccr = "NQP"; }
+                                if ((datadeanejoh[169 + i]) == "1") { valor = "ELA"; }
+                                if ((datadeanejoh[170 + i]) == "1") { valor = "NQP"; }
                             }
 
 
-                            wlm.WriteElementString("H_GrantedPrivateBusinessSub", ccr);
+                            wlm.WriteElementString("H_GrantedPrivateBusinessSub", valor);
                             // XmlWriter only accepts attributes before content, so H_OtherDesc has
                             // to be written before WriteValue. It is added whenever field 104 is
                             // non-empty, whichever place flag is set.
                             wlm.WriteStartElement("H_PlaceServicePerformed");
-                            ccr = "";
+                            valor = "";
                             if (origen == "h")
                             {
                                 if ((datadeanejoh[104 + i]) != "") { wlm.WriteAttributeString("H_OtherDesc", c.iso3contryE(datadeanejoh[104 + i])); }
                                 // The flags are tested in order, so a later one wins: with 153 and
                                 // 155 both "1" the value is "Other". With no flag set the element
                                 // is written empty.
-                                if ((datadeanejoh[153 + i]) == "1") { ccr = "PR"; }
-                                if ((datadeanejoh[154 + i]) == "1") { ccr = "USA"; }
-                                if ((datadeanejoh[155 + i]) == "1") { ccr = "Other"; }
-                                wlm.WriteValue(ccr);
+                                if ((datadeanejoh[153 + i]) == "1") { valor = "PR"; }
+                                if ((datadeanejoh[154 + i]) == "1") { valor = "USA"; }
+                                if ((datadeanejoh[155 + i]) == "1") { valor = "Other"; }
+                                wlm.WriteValue(valor);
                             }
 
                             if (origen == "w")
                             {
                                 if ((datadeanejoh[104 + i]) != "") { wlm.WriteAttributeString("H_OtherDesc", c.iso3contryE(datadeanejoh[104 + i])); }
                                 
-                                ccr = "";
-                                if ((datadeanejoh[153 + i]) == "1") { ccr = "PR"; }
-                                if ((datadeanejoh[154 + i]) == "1") { ccr = "USA"; }
-                                if ((datadeanejoh[155 + i]) == "1") { ccr = "Other"; }
-                                wlm.WriteValue(ccr);
+                                valor = "";
+                                if ((datadeanejoh[153 + i]) == "1") { valor = "PR"; }
+                                if ((datadeanejoh[154 + i]) == "1") { valor = "USA"; }
+                                if ((datadeanejoh[155 + i]) == "1") { valor = "Other"; }
+                                wlm.WriteValue(valor);
                             }
                             wlm.WriteEndElement();
                             if (origen == "w")
@@ -142,43 +142,43 @@ namespace Garmebex
                                 // The three fields are joined day-position first with hyphens:
                                 // "15", "06", "98" give "15-06-98", passed together with Ano. The
                                 // "h" and "w" branches build the same string.
-                                ccr = fc.fConviertedd_mm_YYaCCYY_MM_DDE(datadeanejoh[103 + i] + "-" + datadeanejoh[102 + i] + "-" + datadeanejoh[101 + i], Ano);
+                                valor = fc.fConviertedd_mm_YYaCCYY_MM_DDE(datadeanejoh[103 + i] + "-" + datadeanejoh[102 + i] + "-" + datadeanejoh[101 + i], Ano);
                             }
                             if (origen == "h")
                             {
-                                ccr = fc.fConviertedd_mm_YYaCCYY_MM_DDE(datadeanejoh[103 + i] + "-" + datadeanejoh[102 + i] + "-" + datadeanejoh[101 + i], Ano);
+                                valor = fc.fConviertedd_mm_YYaCCYY_MM_DDE(datadeanejoh[103 + i] + "-" + datadeanejoh[102 + i] + "-" + datadeanejoh[101 + i], Ano);
                             }
 
-                            wlm.WriteElementString("H_DateStartedPension", ccr);
-                            ccr = "";
+                            wlm.WriteElementString("H_DateStartedPension", valor);
+                            valor = "";
                           
                             if (origen == "w")
                             {
                                 // The payer name comes from offset 24 for "w" and offset 150 for
                                 // "h".
-                                ccr = (datadeanejoh[24 + i]);
+                                valor = (datadeanejoh[24 + i]);
                             }
                             if (origen == "h")
                             { 
-                                ccr =(datadeanejoh[150 + i]);
+                                valor =(datadeanejoh[150 + i]);
                            }
                             
 
-                            wlm.WriteElementString("H_PensionerPayerName",ccr);
+                            wlm.WriteElementString("H_PensionerPayerName",valor);
                             // The ID type is the same fixed value for both statement types.
                             wlm.WriteElementString("H_PensionPayerIDType","FEIN");
                             if (origen == "h")
                             {
                                 // Hyphens are stripped, so "66-0123456" becomes "660123456". The
                                 // field is at 12 for "h" and 32 for "w".
-                                ccr = (datadeanejoh[12 + i]).Replace("-", "");
+                                valor = (datadeanejoh[12 + i]).Replace("-", "");
                             }
                             if (origen == "w")
                             {
-                                 ccr = (datadeanejoh[32 + i]).Replace("-", "");
+                                 valor = (datadeanejoh[32 + i]).Replace("-", "");
 
                             }
-                            wlm.WriteElementString("H_PensionerID",ccr);
+                            wlm.WriteElementString("H_PensionerID",valor);
                             wlm.WriteStartElement("H_PensionReportedForm");
                             if (origen == "h")
                             {
@@ -190,15 +190,15 @@ namespace Garmebex
 
                             // "h" records always report "7C" and "w" records always report "1099".
                             // No other field affects this value.
-                            ccr = "7C";
+                            valor = "7C";
 
-                            wlm.WriteValue(ccr);
+                            wlm.WriteValue(valor);
                             }
                             if (origen == "w")
                             {
-                                 ccr = "1099";
+                                 valor = "1099";
 
-                                wlm.WriteValue(ccr);
+                                wlm.WriteValue(valor);
 
 
                             }
@@ -207,17 +207,17 @@ namespace Garmebex
                             wlm.WriteStartElement("Part1");
                             if (origen == "w")
                             {
-                                 ccr = (datadeanejoh[105 + i]);
+                                 valor = (datadeanejoh[105 + i]);
                             }
                             if (origen == "h")
                             {
-                                ccr = (datadeanejoh[105 + i]);
+                                valor = (datadeanejoh[105 + i]);
                             }
                         
 
                             // Item 1 comes from offset 105. Amounts go through Formatint, and
                             // years go through Formatintb.
-                            wlm.WriteElementString("H_Item1",c.Formatint(ccr));
+                            wlm.WriteElementString("H_Item1",c.Formatint(valor));
                             // Years 119-122 pair with amounts 123-126 (the year offset plus 4).
                             // The fifth pair is reversed: year 144, amount 143. A pair is written
                             // only when its year field is non-empty, so an amount with no year is
@@ -225,64 +225,64 @@ namespace Garmebex
                             wlm.WriteStartElement("H_Item2");
                             if (origen == "w")
                             { 
-                                ccr = (datadeanejoh[119 + i]);
+                                valor = (datadeanejoh[119 + i]);
                           }if(origen=="h")
                           {
-                                ccr = (datadeanejoh[119 + i]);
+                                valor = (datadeanejoh[119 + i]);
                             }
                             // All attributes must be written before the element text (WriteValue), or
                             // XmlWriter throws.
-                            if (ccr != "")
+                            if (valor != "")
                             {
                                 wlm.WriteAttributeString("H_Year1",c.Formatintb(datadeanejoh[119 + i]));
                                 wlm.WriteAttributeString("H_Amount1",c.Formatint(datadeanejoh[123 + i]));
                             }
                             if (origen == "h")
                             { 
-                                ccr = (datadeanejoh[120 + i]);
+                                valor = (datadeanejoh[120 + i]);
                        }
                             if (origen == "w")
                             { 
-                                ccr = (datadeanejoh[120 + i]);
+                                valor = (datadeanejoh[120 + i]);
                             }
-                            if (ccr != "")
+                            if (valor != "")
                             {
                                 wlm.WriteAttributeString("H_Year2",c.Formatintb(datadeanejoh[120 + i]));
                                 wlm.WriteAttributeString("H_Amount2",c.Formatint(datadeanejoh[124 + i]));
                             }
                             if (origen == "h")
                             {
-                                ccr = (datadeanejoh[121 + i]);
+                                valor = (datadeanejoh[121 + i]);
                             }
                             if (origen == "w")
                             {
-                                ccr = (datadeanejoh[121 + i]);
+                                valor = (datadeanejoh[121 + i]);
                             }
-                            if (ccr != "")
+                            if (valor != "")
                             {
                                 wlm.WriteAttributeString("H_Year3",c.Formatintb(datadeanejoh[121 + i]));
                                 wlm.WriteAttributeString("H_Amount3",c.Formatint(datadeanejoh[125 + i]));
                             }
                             if (origen == "h")
                             {
-                                ccr = (datadeanejoh[122 + i]);
+                                valor = (datadeanejoh[122 + i]);
                             }
                             if (origen == "w")
                             {
-                                ccr = (datadeanejoh[122 + i]);
+                                valor = (datadeanejoh[122 + i]);
                             }
-                            if (ccr != "")
+                            if (valor != "")
                             {
                                 wlm.WriteAttributeString("H_Year4",c.Formatintb(datadeanejoh[122 + i]));
                                 wlm.WriteAttributeString("H_Amount4",c.Formatint(datadeanejoh[126 + i]));
                             }
                             if (origen == "h")
                             {
-                                ccr = (datadeanejoh[144 + i]);
+                                valor = (datadeanejoh[144 + i]);
                             }
                             if (origen == "w")
                             {
-                                ccr = (datadeanejoh[144 + i]);
+                                valor = (datadeanejoh[144 + i]);
                             }
                             if ((datadeanejoh[144 + i]) != "")
                             {
@@ -294,53 +294,53 @@ namespace Garmebex
 
                             if (origen == "w")
                             {
-                                ccr = (datadeanejoh[106 + i]);
+                                valor = (datadeanejoh[106 + i]);
                             }
                             if (origen == "h")
                             {
-                                ccr = (datadeanejoh[106 + i]);
+                                valor = (datadeanejoh[106 + i]);
                             }
                             
-                            wlm.WriteValue(c.Formatint(ccr));
+                            wlm.WriteValue(c.Formatint(valor));
                             wlm.WriteEndElement();
                             // Years 127-130 pair with amounts 131-134, and the fifth pair is year
                             // 146 with amount 145. Each pair depends only on its year field.
                             wlm.WriteStartElement("H_Item3A");
                             if (origen == "w")
                             {
-                                ccr = (datadeanejoh[127 + i]);
+                                valor = (datadeanejoh[127 + i]);
                             }
                             if (origen == "h")
                             {
-                                ccr = (datadeanejoh[127 + i]);
+                                valor = (datadeanejoh[127 + i]);
                             }
 
-                            if (ccr != "")
+                            if (valor != "")
                             {
                                 wlm.WriteAttributeString("H_Year1",c.Formatintb(datadeanejoh[127 + i]));
                                 wlm.WriteAttributeString("H_Amount1",c.Formatint(datadeanejoh[131 + i]));
                             }
                             if (origen == "h")
                             {
-                                ccr = (datadeanejoh[128 + i]);
+                                valor = (datadeanejoh[128 + i]);
                             }
                             if (origen == "w")
                             {
-                                ccr = (datadeanejoh[128 + i]);
+                                valor = (datadeanejoh[128 + i]);
                             }
 
-                            if (ccr != "")
+                            if (valor != "")
                             {
                                 wlm.WriteAttributeString("H_Year2",c.Formatintb(datadeanejoh[128 + i]));
                                 wlm.WriteAttributeString("H_Amount2",c.Formatint(datadeanejoh[132 + i]));
                             }
                             if (origen == "w")
                             {
-                                ccr = (datadeanejoh[129 + i]);
+                                valor = (datadeanejoh[129 + i]);
                             }
                             if (origen == "h")
                             {
-                                ccr = (datadeanejoh[129 + i]);
+                                valor = (datadeanejoh[129 + i]);
                             }
 
                             if ((datadeanejoh[129 + i]) != "")
@@ -350,11 +350,11 @@ namespace Garmebex
                             }
                             if (origen == "w")
                             {
-                                ccr = (datadeanejoh[130 + i]);
+                                valor = (datadeanejoh[130 + i]);
                             }
                             if (origen == "h")
                             {
-                                ccr = (datadeanejoh[130 + i]);
+                                valor = (datadeanejoh[130 + i]);
                             }
 
                             if ((datadeanejoh[130 + i]) != "")
@@ -364,11 +364,11 @@ namespace Garmebex
                             }
                             if (origen == "w")
                             {
-                                ccr = (datadeanejoh[146 + i]);
+                                valor = (datadeanejoh[146 + i]);
                             }
                             if (origen == "h")
                             {
-                                ccr = (datadeanejoh[146 + i]);
+                                valor = (datadeanejoh[146 + i]);
                             }
 
                             if ((datadeanejoh[146 + i]) != "")
@@ -378,84 +378,84 @@ namespace Garmebex
                             }
                             if (origen == "w")
                             {
-                                ccr = (datadeanejoh[107 + i]);
+                                valor = (datadeanejoh[107 + i]);
                             }
                             if (origen == "h")
                             {
-                                ccr = (datadeanejoh[107 + i]);
+                                valor = (datadeanejoh[107 + i]);
                             }
                             
-                            wlm.WriteValue(c.Formatint(ccr));
+                            wlm.WriteValue(c.Formatint(valor));
                             wlm.WriteEndElement();
                             // Years 135-138 pair with amounts 139-142, and the fifth pair is year
                             // 148 with amount 147. Each pair depends only on its year field.
                             wlm.WriteStartElement("H_Item3B");
                             if (origen == "w")
                             {
-                                ccr = (datadeanejoh[135 + i]);
+                                valor = (datadeanejoh[135 + i]);
                             }
                             if (origen == "h")
                             {
-                                ccr = (datadeanejoh[135 + i]);
+                                valor = (datadeanejoh[135 + i]);
                             }
 
-                            if (ccr != "")
+                            if (valor != "")
                             {
                                 wlm.WriteAttributeString("H_Year1",c.Formatintb(datadeanejoh[135 + i]));
                                 wlm.WriteAttributeString("H_Amount1",c.Formatint(datadeanejoh[139 + i]));
                             }
                             if (origen == "w")
                             {
-                                ccr = (datadeanejoh[136 + i]);
+                                valor = (datadeanejoh[136 + i]);
                             }
                             if (origen == "h")
                             {
-                                ccr = (datadeanejoh[136 + i]);
+                                valor = (datadeanejoh[136 + i]);
                             }
 
-                            if (ccr != "")
+                            if (valor != "")
                             {
                                 wlm.WriteAttributeString("H_Year2",c.Formatintb(datadeanejoh[136 + i]));
                                 wlm.WriteAttributeString("H_Amount2",c.Formatint(datadeanejoh[140 + i]));
                             }
                             if (origen == "w")
                             {
-                                ccr = (datadeanejoh[137 + i]);
+                                valor = (datadeanejoh[137 + i]);
                             }
                             if (origen == "h")
                             {
-                                ccr = (datadeanejoh[137 + i]);
+                                valor = (datadeanejoh[137 + i]);
                             }
 
-                            if (ccr != "")
+                            if (valor != "")
                             {
                                 wlm.WriteAttributeString("H_Year3",c.Formatintb(datadeanejoh[137 + i]));
                                 wlm.WriteAttributeString("H_Amount3",c.Formatint(datadeanejoh[141 + i]));
                             }
                             if (origen == "h")
                             {
-                                ccr = (datadeanejoh[138 + i]);
+                                valor = (datadeanejoh[138 + i]);
                             }
                             if (origen == "w")
                             {
-                                ccr = (datadeanejoh[138 + i]);
+                                valor = (datadeanejoh[138 + i]);
                             }
 
-                            if (ccr != "")
+                            if (valor != "")
                             {
                                 wlm.WriteAttributeString("H_Year4",c.Formatintb(datadeanejoh[138 + i]));
                                 wlm.WriteAttributeString("H_Amount4",c.Formatint(datadeanejoh[142 + i]));
                             }
                             if (origen == "h")
                             {
-                                ccr = (datadeanejoh[148 + i]);
+                                valor = (datadeanejoh[148 + i]);
                             }
                             if (origen == "w")
                             {
-                                ccr = (datadeanejoh[148 + i]);
+                                valor = (datadeanejoh[148 + i]);
                             }
 
-                            if (ccr != "")
+                            if (valor != "")
                             {
                                 wlm.WriteAttributeString("H_Year5",c.Formatintb(datadeanejoh[148 + i]));
                                 wlm.WriteAttributeString("H_Amount5",c.Formatint(datadeanejoh[147 + i]));
@@ -463,108 +463,108 @@ namespace Garmebex
                             
                             if (origen == "w")
                             {
-                                ccr = (datadeanejoh[108 + i]);
+                                valor = (datadeanejoh[108 + i]);
                             }
                             if (origen == "h")
                             {
-                                ccr = (datadeanejoh[108 + i]);
+                                valor = (datadeanejoh[108 + i]);
                             }
                             
-                            wlm.WriteValue(c.Formatint(ccr));
+                            wlm.WriteValue(c.Formatint(valor));
                             wlm.WriteEndElement();
                             
                             if (origen == "w")
                             {
-                                ccr = (datadeanejoh[109 + i]);
+                                valor = (datadeanejoh[109 + i]);
                             }
                             if (origen == "h")
                             {
-                                ccr = (datadeanejoh[109 + i]);
+                                valor = (datadeanejoh[109 + i]);
                             }
-                            wlm.WriteElementString("H_Item4",c.Formatint(ccr));
+                            wlm.WriteElementString("H_Item4",c.Formatint(valor));
                             if (origen == "h")
                             {
-                                ccr = (datadeanejoh[110 + i]);
+                                valor = (datadeanejoh[110 + i]);
                             }
                             if (origen == "w")
                             {
-                                ccr = (datadeanejoh[110 + i]);
+                                valor = (datadeanejoh[110 + i]);
                             }
-                            wlm.WriteElementString("H_Item5",c.Formatint(ccr));
+                            wlm.WriteElementString("H_Item5",c.Formatint(valor));
                             
                             if (origen == "h")
                             {
-                                ccr = (datadeanejoh[111 + i]);
+                                valor = (datadeanejoh[111 + i]);
                             }
                             if (origen == "w")
                             {
-                                ccr = (datadeanejoh[111 + i]);
+                                valor = (datadeanejoh[111 + i]);
                             }
-                            wlm.WriteElementString("H_Item6",c.Formatint(ccr));
+                            wlm.WriteElementString("H_Item6",c.Formatint(valor));
                             // The closing order matters. This call closes Part1, and the last two
                             // calls close Part2 and then the ScheduleH opened at the top.
                             wlm.WriteEndElement();
                             wlm.WriteStartElement("Part2");
                             if (origen == "w")
                             {
-                                ccr = (datadeanejoh[112 + i]);
+                                valor = (datadeanejoh[112 + i]);
                             }
                             if (origen == "h")
                             {
-                                ccr = (datadeanejoh[112 + i]);
+                                valor = (datadeanejoh[112 + i]);
                             }
-                            wlm.WriteElementString("H_Item7",c.Formatint(ccr));
+                            wlm.WriteElementString("H_Item7",c.Formatint(valor));
                              // Item 8 reads offset 113 without checking origen.
-                             ccr = (datadeanejoh[113 + i]);
+                             valor = (datadeanejoh[113 + i]);
                             
                             
-                            wlm.WriteElementString("H_Item8",c.Formatint(ccr));
+                            wlm.WriteElementString("H_Item8",c.Formatint(valor));
                             
                             if (origen == "h")
                             {
-                                ccr = (datadeanejoh[114 + i]);
+                                valor = (datadeanejoh[114 + i]);
                             }
                             if (origen == "w")
                             {
-                                ccr = (datadeanejoh[114 + i]);
+                                valor = (datadeanejoh[114 + i]);
                             }
-                            wlm.WriteElementString("H_Item9",c.Formatint(ccr));
+                            wlm.WriteElementString("H_Item9",c.Formatint(valor));
                             if (origen == "h")
                             {
-                                ccr = (datadeanejoh[115 + i]);
+                                valor = (datadeanejoh[115 + i]);
                             }
                             if (origen == "w")
                             {
-                                ccr = (datadeanejoh[115 + i]);
+                                valor = (datadeanejoh[115 + i]);
                             }
-                            wlm.WriteElementString("H_Item10",c.Formatint(ccr));
+                            wlm.WriteElementString("H_Item10",c.Formatint(valor));
                             if (origen == "w")
                             {
-                                ccr = (datadeanejoh[116 + i]);
-                            }
-                            if (origen == "h")
-                            {
-                                ccr = (datadeanejoh[116 + i]);
-                            }
-                            wlm.WriteElementString("H_Item11",c.Formatint(ccr));
-                            if (origen == "w")
-                            {
-                                ccr = (datadeanejoh[117 + i]);
+                                valor = (datadeanejoh[116 + i]);
                             }
                             if (origen == "h")
                             {
-                                ccr = (datadeanejoh[117 + i]);
+                                valor = (datadeanejoh[116 + i]);
                             }
-                            wlm.WriteElementString("H_Item12",c.Formatint(ccr));
+                            wlm.WriteElementString("H_Item11",c.Formatint(valor));
                             if (origen == "w")
                             {
-                                ccr = (datadeanejoh[118 + i]);
+                                valor = (datadeanejoh[117 + i]);
                             }
                             if (origen == "h")
                             {
-                                ccr = (datadeanejoh[118 + i]);
+                                valor = (datadeanejoh[117 + i]);
                             }
-                            wlm.WriteElementString("H_Item13",c.Formatint(ccr));
+                            wlm.WriteElementString("H_Item12",c.Formatint(valor));
+                            if (origen == "w")
+                            {
+                                valor = (datadeanejoh[118 + i]);
+                            }
+                            if (origen == "h")
+                            {
+                                valor = (datadeanejoh[118 + i]);
+                            }
+                            wlm.WriteElementString("H_Item13",c.Formatint(valor));
                             wlm.WriteEndElement();
                             wlm.WriteEndElement();
                         }
